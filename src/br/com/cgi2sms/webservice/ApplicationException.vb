@@ -1,0 +1,3 @@
+Namespace br.com.cgi2sms.webservice
+
+End Namespace

@@ -1,0 +1,55 @@
+Partial Class cadastro_configuracao
+    Inherits System.Windows.Forms.Form
+
+    Public WithEvents msk_hora_fechamento_4 As AxMSMask.AxMaskEdBox
+    Public WithEvents msk_hora_fechamento_5 As AxMSMask.AxMaskEdBox
+    Public WithEvents msk_hora_fechamento_6 As AxMSMask.AxMaskEdBox
+    Public WithEvents msk_hora_fechamento_7 As AxMSMask.AxMaskEdBox
+    Public WithEvents msk_hora_fechamento_8 As AxMSMask.AxMaskEdBox
+    Public WithEvents lbl_hora_fechamento_8 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_7 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_6 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_5 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_4 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_3 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_2 As System.Windows.Forms.Label
+    Public WithEvents Label32 As System.Windows.Forms.Label
+    Public WithEvents lbl_hora_fechamento_1 As System.Windows.Forms.Label
+    Public WithEvents frm_fechamento_caixa As System.Windows.Forms.GroupBox
+    Public WithEvents _tab_dados_TabPage2 As System.Windows.Forms.TabPage
+    Public WithEvents tab_dados As System.Windows.Forms.TabControl
+    Public WithEvents frm_dados As Microsoft.VisualBasic.Compatibility.VB6.GroupBoxArray
+    Friend WithEvents rbtnFormularioContinuo As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtnFolhaAvulsa As System.Windows.Forms.RadioButton
+    Friend WithEvents tab_dados_tef_outros As System.Windows.Forms.TabPage
+    Friend WithEvents grbTefOutros As System.Windows.Forms.GroupBox
+    Public WithEvents txt_vias_tef As System.Windows.Forms.TextBox
+    Public WithEvents txt_solicitacao_tef As System.Windows.Forms.TextBox
+    Public WithEvents chk_tef As System.Windows.Forms.CheckBox
+    Public WithEvents Label31 As System.Windows.Forms.Label
+    Public WithEvents Label27 As System.Windows.Forms.Label
+    Public WithEvents Label33 As System.Windows.Forms.Label
+    Public WithEvents txtCodigoPgTcsEcf As System.Windows.Forms.TextBox
+    Public WithEvents chkLegislacaoISS As System.Windows.Forms.CheckBox
+    Public WithEvents txtCodigoFornecedorFaltaCaixa As System.Windows.Forms.TextBox
+    Public WithEvents Label38 As System.Windows.Forms.Label
+    Public WithEvents txtCodigoFornecedorVale As System.Windows.Forms.TextBox
+    Public WithEvents Label39 As System.Windows.Forms.Label
+    Public WithEvents chkCriaNotaAbastecimento As System.Windows.Forms.CheckBox
+    Public WithEvents txtQuantidadeBico As System.Windows.Forms.TextBox
+    Public WithEvents chkMovBombaCaixa As System.Windows.Forms.CheckBox
+    Public WithEvents chbAlteraAberturaBomba As System.Windows.Forms.CheckBox
+    Public WithEvents chbAlteraPrecoMovimentoBomba As System.Windows.Forms.CheckBox
+    Public WithEvents chbECFBaixaEstoque As System.Windows.Forms.CheckBox
+    Public WithEvents chbAlteracaoCaixaPeloResponsavel As System.Windows.Forms.CheckBox
+    Public WithEvents txtNomeclaturaCaixa As System.Windows.Forms.TextBox
+    Public WithEvents Label19 As System.Windows.Forms.Label
+    Public WithEvents chbAlteraPrecoProdutoVenda As System.Windows.Forms.CheckBox
+    Public WithEvents chbInverteEncerrantePlanilha As System.Windows.Forms.CheckBox
+    Public WithEvents chbIdentificaFuncionarioCadaCupom As System.Windows.Forms.CheckBox
+    Public WithEvents chbRelacaoNotaNoCaixa As System.Windows.Forms.CheckBox
+    Public WithEvents chkBloqueiaVendaEstoque As System.Windows.Forms.CheckBox
+    Public WithEvents chkBloqueiaVendaSubEstoque As System.Windows.Forms.CheckBox
+    Public WithEvents txtUltimaDuplicata As System.Windows.Forms.TextBox
+    Public WithEvents Label40 As System.Windows.Forms.Label
+End Class
