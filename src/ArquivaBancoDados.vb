@@ -1,4 +1,4 @@
-Imports System.Data.OleDb
+Imports OleDb
 
 ''' <summary>
 ''' Lists the main database's tables with more than 50,000 rows, then copies each checked table's
@@ -20,8 +20,8 @@ Public Class ArquivaBancoDados
     ''' source row.
     ''' </summary>
     Private lQtdCampoTabela As Short
-    Dim conn As System.Data.OleDb.OleDbConnection
-    Dim cmd As System.Data.OleDb.OleDbCommand
+    Dim conn As OleDb.OleDbConnection
+    Dim cmd As OleDb.OleDbCommand
     Private lTableStyle As DataGridTableStyle
     Private dsDadosGridTabela As New DataSet
     ''' <summary>
@@ -35,7 +35,7 @@ Public Class ArquivaBancoDados
     ''' Reassigned twice: first to the server with no catalog in ExisteBancoDadosArquivo, then to
     ''' the archive catalog in btnOk_Click.
     ''' </summary>
-    Dim lConnNova As System.Data.OleDb.OleDbConnection
+    Dim lConnNova As OleDb.OleDbConnection
 
 
     Dim Grupo As New CadastroDLL.cGrupo
@@ -294,7 +294,7 @@ Public Class ArquivaBancoDados
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         If ValidaCampos() = True Then
             If ExisteBancoDadosArquivo() Then
-                lConnNova = New System.Data.OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1" & _
+                lConnNova = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1" & _
                 ";DATA SOURCE=" & gNomeBancoDados & _
                 ";INITIAL CATALOG=" & txtNomeBancoArquivo.Text & _
                 ";USER ID=sa" & _
@@ -323,7 +323,7 @@ Public Class ArquivaBancoDados
         'Verificando Conexão
 
         Try
-            lConnNova = New System.Data.OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1" & _
+            lConnNova = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1" & _
                 ";DATA SOURCE=" & gNomeBancoDados & _
             ";INITIAL CATALOG=;USER ID=sa" & _
                 ";PASSWORD=" & gSenhaBD & _

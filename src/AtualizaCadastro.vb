@@ -18,9 +18,9 @@ Public Class AtualizaCadastro
     Public TabelaGenerica As Object
     Public ConfiguracaoDiversa As New CadastroDLL.cConfiguracaoDiversa
 
-    Private conn As System.Data.OleDb.OleDbConnection
-    Private cmd As System.Data.OleDb.OleDbCommand
-    Private drTabela As System.Data.OleDb.OleDbDataReader
+    Private conn As OleDb.OleDbConnection
+    Private cmd As OleDb.OleDbCommand
+    Private drTabela As OleDb.OleDbDataReader
 
     Public Sub New()
         InitializeComponent()
@@ -313,7 +313,7 @@ Public Class AtualizaCadastro
                 ' in as parameters, bound in the order of the ? marks.
                 gSQL = gSQL & " AND Codigo = " & CLng(dvSenha.Item(i).Item("Codigo"))
 
-                cmd = New System.Data.OleDb.OleDbCommand(gSQL, gConnCentral)
+                cmd = New OleDb.OleDbCommand(gSQL, gConnCentral)
                 cmd.Parameters.AddWithValue("@Senha", dvSenha.Item(i).Item("Senha"))
                 cmd.Parameters.AddWithValue("@CodigoUsuario", dvSenha.Item(i).Item("Codigo do Usuario"))
                 ' No matching row is only logged and is not treated as a failed update.
@@ -488,7 +488,7 @@ Public Class AtualizaCadastro
             Next
             lsbInserir.Append(" ) VALUES ( ")
 
-            Me.conn = New System.Data.OleDb.OleDbConnection(gConnectionString)
+            Me.conn = New OleDb.OleDbConnection(gConnectionString)
             Me.conn.Open()
 
             '*** Apagar os registros da empresa ***
@@ -513,7 +513,7 @@ Public Class AtualizaCadastro
 
                 lsbSelect.Append(lsbWhere.ToString)
 
-                Me.cmd = New System.Data.OleDb.OleDbCommand(lsbSelect.ToString, Me.conn)
+                Me.cmd = New OleDb.OleDbCommand(lsbSelect.ToString, Me.conn)
                 ' The count feeds the audit messages. The DELETE runs only when it is above zero.
                 lQtd = Me.cmd.ExecuteScalar
 
@@ -530,7 +530,7 @@ Public Class AtualizaCadastro
                     lsbDelete.Append(pNomeTabela)
                     lsbDelete.Append(lsbWhere.ToString)
 
-                    Me.cmd = New System.Data.OleDb.OleDbCommand(lsbDelete.ToString, Me.conn)
+                    Me.cmd = New OleDb.OleDbCommand(lsbDelete.ToString, Me.conn)
 
                     If Me.cmd.ExecuteNonQuery = 0 Then
                         lMsg = "Erro ao excluir registro"
@@ -560,7 +560,7 @@ Public Class AtualizaCadastro
                 ' Each insert is tried on its own. A failing row flags the run and is reported,
                 ' and the loop goes on with the next row.
                 Try
-                    Me.cmd = New System.Data.OleDb.OleDbCommand(lsbSQL.ToString, Me.conn)
+                    Me.cmd = New OleDb.OleDbCommand(lsbSQL.ToString, Me.conn)
 
                     If Me.cmd.ExecuteNonQuery = 0 Then
                         lMsg = "Registro não foi incluído."

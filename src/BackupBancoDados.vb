@@ -1,6 +1,6 @@
 Imports System.IO
 Imports System.Drawing.Printing
-Imports System.Management
+Imports Management
 
 ''' <summary>
 ''' Progress form for the daily backup. All work starts from Timer1 rather than Load, and the form

@@ -2,15 +2,15 @@ Public Class ConverteBancoDados
 
     Dim lSQL, lCondicao, lNomeTabela As String
     Dim lQtdGridTabela, lQtdCampoTabela As Short
-    Dim conn As System.Data.OleDb.OleDbConnection
-    Dim cmd As System.Data.OleDb.OleDbCommand
+    Dim conn As OleDb.OleDbConnection
+    Dim cmd As OleDb.OleDbCommand
     Dim lTableStyle As DataGridTableStyle
     Dim dsDadosGridTabela As New DataSet
     Dim lStringInsert As String
     Dim lQtdRegistroBanco As Integer
     Dim lQtdTabelaBanco As Short
     ''Toda conexão tem o objetivo de permitir acesso aos dados
-    Dim lConnOrigem, lConnDestino As System.Data.OleDb.OleDbConnection
+    Dim lConnOrigem, lConnDestino As OleDb.OleDbConnection
     Dim Grupo As CadastroDLL.cGrupo = New CadastroDLL.cGrupo
 
 
@@ -99,7 +99,7 @@ Public Class ConverteBancoDados
             '------------------------------------------------------
             'Pega todas as TABELAS do banco filtrando apenas: "TABLE"
             dsDadosGridTabela.Clear()
-            lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+            lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
             For Each dr In lDtTabelaSchema.Rows
 
                 drNew = dsDadosGridTabela.Tables(0).NewRow()
@@ -144,7 +144,7 @@ Public Class ConverteBancoDados
     Private Function ConectarDestino() As Boolean
         ConectarDestino = False
         Try
-            lConnDestino = New System.Data.OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorDestino.Text & ";INITIAL CATALOG=" & txtBancoDestino.Text & ";USER ID=" & txtUsuarioDestino.Text & ";PASSWORD=" & txtSenhaDestino.Text & ";")
+            lConnDestino = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorDestino.Text & ";INITIAL CATALOG=" & txtBancoDestino.Text & ";USER ID=" & txtUsuarioDestino.Text & ";PASSWORD=" & txtSenhaDestino.Text & ";")
             lConnDestino.Open()
             ConectarDestino = True
         Catch ex As Exception
@@ -156,7 +156,7 @@ Public Class ConverteBancoDados
     Private Function ConectarOrigem() As Boolean
         ConectarOrigem = False
         Try
-            lConnOrigem = New System.Data.OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorOrigem.Text & ";INITIAL CATALOG=" & txtBancoOrigem.Text & ";USER ID=" & txtUsuarioOrigem.Text & ";PASSWORD=" & txtSenhaOrigem.Text & ";")
+            lConnOrigem = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorOrigem.Text & ";INITIAL CATALOG=" & txtBancoOrigem.Text & ";USER ID=" & txtUsuarioOrigem.Text & ";PASSWORD=" & txtSenhaOrigem.Text & ";")
             lConnOrigem.Open()
             ConectarOrigem = True
         Catch ex As Exception
@@ -235,7 +235,7 @@ Public Class ConverteBancoDados
 
 
         'Pega todas as COLUNAS da tabela
-        lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, lNomeTabela, Nothing})
+        lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, lNomeTabela, Nothing})
         If lDtTabelaSchema.Rows.Count > 0 Then
             For Each drTemp In lDtTabelaSchema.Rows
                 lQtdCampoTabela = lQtdCampoTabela + 1
@@ -297,7 +297,7 @@ Public Class ConverteBancoDados
             lSQLTemp = lSQLTemp & ";" & ControlChars.CrLf
 
             'Inicia DT de Índices
-            lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Indexes, New Object() {Nothing, Nothing, Nothing, Nothing, lNomeTabela})
+            lDtTabelaSchema = lConnOrigem.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Indexes, New Object() {Nothing, Nothing, Nothing, Nothing, lNomeTabela})
             If lDtTabelaSchema.Rows.Count > 0 Then
                 '*******************************************************
                 For Each dr In lDtTabelaSchema.Rows
@@ -338,7 +338,7 @@ Public Class ConverteBancoDados
 
             Try
                 If pCriaTabela = True Then
-                    cmd = New System.Data.OleDb.OleDbCommand(lSQLTemp, lConnDestino)
+                    cmd = New OleDb.OleDbCommand(lSQLTemp, lConnDestino)
                     cmd.ExecuteNonQuery()
                     CriaTabelaNoBanco = True
 
@@ -356,7 +356,7 @@ Public Class ConverteBancoDados
     Private Function ExisteTabelaNoBanco() As Boolean
         Dim dt As DataTable
         ExisteTabelaNoBanco = False
-        dt = lConnDestino.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, lNomeTabela, Nothing})
+        dt = lConnDestino.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, lNomeTabela, Nothing})
         If dt.Rows.Count > 0 Then
             ExisteTabelaNoBanco = True
         End If
@@ -371,7 +371,7 @@ Public Class ConverteBancoDados
         Dim lReg As Integer
         Dim lQtdCampoShort As Short
         Dim lSQL As String = Nothing
-        Dim cmdImagem As System.Data.OleDb.OleDbCommand
+        Dim cmdImagem As OleDb.OleDbCommand
         Dim lSQLImagem As String
         Dim dsTemp As New DataSet
         Dim lColunaSQL As Byte()
@@ -394,7 +394,7 @@ Public Class ConverteBancoDados
                 If lNomeTabela = "MovimentoNFeXml" Then
                     'SE for a tabela de XML então o tratamento é especial para este caso
                     lSQLImagem = "INSERT INTO MovimentoNFeXml ( Empresa, Serie, Numero, [Nome do Arquivo], Imagem ) VALUES (?,?,?,?,?)"
-                    cmdImagem = New System.Data.OleDb.OleDbCommand(lSQLImagem, lConnDestino)
+                    cmdImagem = New OleDb.OleDbCommand(lSQLImagem, lConnDestino)
                     Try
                         lColunaSQL = CType(dvDadosTemp.Item(lReg).Item("Imagem"), Byte())
                         cmdImagem.Parameters.Add("@Empresa", OleDb.OleDbType.Integer, 5).Value = dvDadosTemp.Item(lReg).Item("Empresa")
@@ -430,7 +430,7 @@ Public Class ConverteBancoDados
                         End If
                     Next lQtdCampoShort
                     lSQL = lSQL & " )"
-                    cmd = New System.Data.OleDb.OleDbCommand(lSQL, lConnDestino)
+                    cmd = New OleDb.OleDbCommand(lSQL, lConnDestino)
                     If cmd.ExecuteNonQuery > 0 Then
                         GravaRetistroNaTabela = True
                     Else
@@ -464,7 +464,7 @@ Public Class ConverteBancoDados
                         leCriar = True                         'tem que mandar apagar a tabela
                         Try
                             lStringSQL = "DROP TABLE " & lNomeTabela
-                            cmd = New System.Data.OleDb.OleDbCommand(lStringSQL, lConnDestino)
+                            cmd = New OleDb.OleDbCommand(lStringSQL, lConnDestino)
                             cmd.ExecuteNonQuery()
                             lCriaTabela = True
                         Catch ex As Exception
@@ -501,9 +501,9 @@ Public Class ConverteBancoDados
 
     Private Function MontaDsDestino(ByVal pSQL As String) As DataSet
         Dim dsRetorno As New DataSet
-        Dim da As System.Data.OleDb.OleDbDataAdapter
+        Dim da As OleDb.OleDbDataAdapter
         Try
-            da = New System.Data.OleDb.OleDbDataAdapter(pSQL, lConnDestino)
+            da = New OleDb.OleDbDataAdapter(pSQL, lConnDestino)
             da.Fill(dsRetorno)
             Return dsRetorno
         Catch
@@ -513,9 +513,9 @@ Public Class ConverteBancoDados
 
     Private Function MontaDsOrigem(ByVal pSQL As String) As DataSet
         Dim dsRetorno As New DataSet
-        Dim da As System.Data.OleDb.OleDbDataAdapter
+        Dim da As OleDb.OleDbDataAdapter
         Try
-            da = New System.Data.OleDb.OleDbDataAdapter(pSQL, lConnOrigem)
+            da = New OleDb.OleDbDataAdapter(pSQL, lConnOrigem)
             da.Fill(dsRetorno)
             Return dsRetorno
         Catch
@@ -525,10 +525,10 @@ Public Class ConverteBancoDados
 
     Private Function MontaDsOrigemComApenas1Retorno(ByVal pSQL As String, ByVal pTempo As Short) As String
         Dim lRetorno As String = ""
-        Dim cmdTemp As System.Data.OleDb.OleDbCommand = Nothing
+        Dim cmdTemp As OleDb.OleDbCommand = Nothing
 
         Try
-            cmdTemp = New System.Data.OleDb.OleDbCommand(pSQL, lConnOrigem)
+            cmdTemp = New OleDb.OleDbCommand(pSQL, lConnOrigem)
             cmdTemp.CommandTimeout = pTempo
             lRetorno = cmdTemp.ExecuteScalar
         Catch
@@ -557,13 +557,13 @@ Public Class ConverteBancoDados
         connSGP.Open()
 
         'Pega todas as TABELAS do banco filtrando apenas: "TABLE"
-        dt = connSGP.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+        dt = connSGP.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
         For Each dr In dt.Rows
             MessageBox.Show(dr("TABLE_NAME"))
         Next dr
 
         'Pega todas as COLUNAS de uma tabela
-        dt = connSGP.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "MovimentoFinanceiro", Nothing})
+        dt = connSGP.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Columns, New Object() {Nothing, Nothing, "MovimentoFinanceiro", Nothing})
         For Each dr In dt.Rows
             MessageBox.Show("Nome do Campo: " & dr("COLUMN_NAME") & vbCrLf & _
                                 "Tipo do Campo: " & dr("DATA_TYPE") & vbCrLf & _
@@ -572,7 +572,7 @@ Public Class ConverteBancoDados
         Next dr
 
         'Pega todos os ÍNDICES de uma tabela
-        dt = connSGP.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Indexes, New Object() {Nothing, Nothing, Nothing, Nothing, "Sub_Grupo"})
+        dt = connSGP.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Indexes, New Object() {Nothing, Nothing, Nothing, Nothing, "Sub_Grupo"})
         For Each dr In dt.Rows
             MessageBox.Show("Nome da Tabela: " & dr(2) & vbCrLf & _
                           "Nome do Indice: " & dr(5) & vbCrLf & _
@@ -594,7 +594,7 @@ Public Class ConverteBancoDados
 
     Private Function VerificaExisteBancoDestino() As Boolean
         Dim ldsDados As New DataView
-        Dim cmd As System.Data.OleDb.OleDbCommand
+        Dim cmd As OleDb.OleDbCommand
         Dim lVersaoSQL As String = ""
         VerificaExisteBancoDestino = False
         Try
@@ -659,7 +659,7 @@ Public Class ConverteBancoDados
                         " FILEGROWTH = 5MB )"
                 End If
                 'TENTA CRIAR UM NOVO BANCO
-                cmd = New System.Data.OleDb.OleDbCommand(lSQL, lConnDestino)
+                cmd = New OleDb.OleDbCommand(lSQL, lConnDestino)
                 If cmd.ExecuteNonQuery() = -1 Then 'EXECUTANDO COM SUCESSO, É RETORNADO -1
                     MsgBox("Banco de destino " & txtBancoDestino.Text & " criado com sucesso.", MsgBoxStyle.Information, "BD de Destino Criado!")
                 Else
@@ -710,7 +710,7 @@ Public Class ConverteBancoDados
         If ValidaCampos() = False Then
             Exit Sub
         End If
-        lConnDestino = New System.Data.OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorDestino.Text & ";INITIAL CATALOG=" & txtBancoDestino.Text & ";USER ID=" & txtUsuarioDestino.Text & ";PASSWORD=" & txtSenhaDestino.Text & ";")
+        lConnDestino = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;DATA SOURCE=" & txtServidorDestino.Text & ";INITIAL CATALOG=" & txtBancoDestino.Text & ";USER ID=" & txtUsuarioDestino.Text & ";PASSWORD=" & txtSenhaDestino.Text & ";")
 
         'Conecta com o banco de destino
         lConnDestino.Open()

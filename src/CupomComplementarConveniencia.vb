@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On 
 Imports Bematech.Fiscal.ECF
-Imports System.Data.OleDb
+Imports OleDb
 Imports Microsoft.VisualBasic.Compatibility
 ''' <summary>
 ''' Lists convenience-store items sold in a date range in larger quantities than the ECF recorded,

@@ -1,6 +1,6 @@
 Imports System.Windows.Forms
 Imports System.Data
-Imports System.Data.OleDb
+Imports OleDb
 
 Public Class CupomComplementarEstoque
     Inherits System.Windows.Forms.Form

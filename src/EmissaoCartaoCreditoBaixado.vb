@@ -1,7 +1,7 @@
 Option Strict Off
 Option Explicit On
 
-Imports System.Data.OleDb
+Imports OleDb
 Imports Microsoft.VisualBasic.Compatibility.VB6
 Imports CadastroDLL
 Imports System.Drawing.Printing

@@ -442,7 +442,7 @@ Public Class EnviaDadosEmail
                 sbSQLVerifica.Append(" AND Data <= ")
                 sbSQLVerifica.Append(preparaData(CType(pDataFinal, Date)))
 
-                cmd = New System.Data.OleDb.OleDbCommand(sbSQLVerifica.ToString, conn)
+                cmd = New OleDb.OleDbCommand(sbSQLVerifica.ToString, conn)
 
                 lIndice = CType(cmd.ExecuteScalar, Integer)
 
@@ -464,7 +464,7 @@ Public Class EnviaDadosEmail
                         sbSQLDelete.Append(" AND Data <= ")
                         sbSQLDelete.Append(preparaData(CType(pDataFinal, Date)))
 
-                        cmd = New System.Data.OleDb.OleDbCommand(sbSQLDelete.ToString, conn)
+                        cmd = New OleDb.OleDbCommand(sbSQLDelete.ToString, conn)
 
                         If cmd.ExecuteNonQuery = 0 Then
                             MessageBox.Show("Erro ao excluir registro", "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -501,7 +501,7 @@ Public Class EnviaDadosEmail
                 sbSQL.Append(sbSQLInsertValues.ToString)
 
                 Try
-                    cmd = New System.Data.OleDb.OleDbCommand(sbSQL.ToString, conn)
+                    cmd = New OleDb.OleDbCommand(sbSQL.ToString, conn)
 
                     If cmd.ExecuteNonQuery = 0 Then
                         MessageBox.Show("Registro não foi incluído.", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Warning)

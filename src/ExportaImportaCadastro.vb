@@ -1,7 +1,7 @@
 Option Explicit On 
 
 Imports System.IO
-Imports System.Management
+Imports Management
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
 
 Public Class ExportaImportaCadastro
@@ -293,7 +293,7 @@ Public Class ExportaImportaCadastro
         ElseIf bdAccess Then
 
             connSGP.Open()
-            oDt = connSGP.GetOleDbSchemaTable(System.Data.OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+            oDt = connSGP.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
 
         End If
 

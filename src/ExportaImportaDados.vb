@@ -4,7 +4,7 @@ Imports Microsoft.VisualBasic.Compatibility
 Imports System.Text
 Imports System.IO
 Imports System.Xml
-Imports System.Data.OleDb
+Imports OleDb
 Public Class ExportaImportaDados
     Inherits System.Windows.Forms.Form
     Private Sub ExportaImportaDados_Activated(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Activated

@@ -1,6 +1,6 @@
 Imports System.Text
 Imports System.IO
-Imports System.Data.OleDb
+Imports OleDb
 Imports Microsoft.VisualBasic.Compatibility
 Imports CadastroDLL
 

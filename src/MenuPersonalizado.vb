@@ -3,7 +3,7 @@ Imports CadastroDLL
 Imports System.IO
 Imports AxMaskEdBoxArray.AxMaskEdBox
 Imports AxMaskEdBoxArray.AxMaskEdBoxProp
-Imports System.Data.OleDb
+Imports OleDb
 
 Partial Friend Class MenuPersonalizado
   Inherits System.Windows.Forms.Form

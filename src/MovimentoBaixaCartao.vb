@@ -7,7 +7,7 @@ Imports CadastroDLL
 Imports ComunicaDLL
 #End If
 Imports System.Data
-Imports System.Data.OleDb
+Imports OleDb
 
 ''' <summary>
 ''' Form that settles credit-card sales. It filters sales, works out administration and anticipation

@@ -1,7 +1,7 @@
 Option Explicit On
 
 Imports CadastroDLL
-Imports System.Data.OleDb
+Imports OleDb
 
 Public Class MovimentoBaixaFaltaCaixa
     Inherits System.Windows.Forms.Form

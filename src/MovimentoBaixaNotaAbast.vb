@@ -65,9 +65,9 @@ Public Class MovimentoBaixaNotaAbast
     Private PortadorFinanceiro As New CadastroDLL.cPortadorFinanceiro
     Private TipoRecebimento As New CadastroDLL.cTipoRecebimento
 
-    Private conn As System.Data.OleDb.OleDbConnection
-    Private cmd As System.Data.OleDb.OleDbCommand
-    Private drTabela As System.Data.OleDb.OleDbDataReader
+    Private conn As OleDb.OleDbConnection
+    Private cmd As OleDb.OleDbCommand
+    Private drTabela As OleDb.OleDbDataReader
 
 
 #Region " Windows Form Designer generated code "

@@ -4,7 +4,7 @@ Option Explicit On
 Imports CadastroDLL
 Imports ComunicaDLL
 Imports System.Text
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.IO
 Public Class RecebeDadosEmail
 
@@ -38,9 +38,9 @@ Public Class RecebeDadosEmail
     Private MovimentoLubrificante As New CadastroDLL.cMovimentoLubrificante
     Private Produto As New CadastroDLL.cProduto
     Private SubEstoque As New CadastroDLL.cSubEstoque
-    Private conn As System.Data.OleDb.OleDbConnection
-    Private cmd As System.Data.OleDb.OleDbCommand
-    Private drTabela As System.Data.OleDb.OleDbDataReader
+    Private conn As OleDb.OleDbConnection
+    Private cmd As OleDb.OleDbCommand
+    Private drTabela As OleDb.OleDbDataReader
 
 
 #Region "Processamentos iniciais da classe"
@@ -404,7 +404,7 @@ Public Class RecebeDadosEmail
                 vSbSqlCabecalho.Append(value)
             Next
             vSbSqlCabecalho.Append(" ) VALUES ( ")
-            conn = New System.Data.OleDb.OleDbConnection(gConnectionString)
+            conn = New OleDb.OleDbConnection(gConnectionString)
             conn.Open()
             If vDtTabela.Rows.Count > 0 Then
                 vSbSqlComplemento.Append("SELECT COUNT(1) FROM ")
@@ -438,7 +438,7 @@ Public Class RecebeDadosEmail
                     End If
                 Next
 
-                cmd = New System.Data.OleDb.OleDbCommand(vSbSqlComplemento.ToString(), conn)
+                cmd = New OleDb.OleDbCommand(vSbSqlComplemento.ToString(), conn)
                 vLinha = CInt(cmd.ExecuteScalar)
                 If vLinha > 0 Then
                     Me.lMensagem = "A tabela " & pNomeTabela & Chr(10) & _
@@ -453,7 +453,7 @@ Public Class RecebeDadosEmail
                         End If
 
                         vExcluiRegistro = "DELETE FROM " & pNomeTabela & vSbSqlSelect.ToString
-                        cmd = New System.Data.OleDb.OleDbCommand(vExcluiRegistro, conn)
+                        cmd = New OleDb.OleDbCommand(vExcluiRegistro, conn)
                         If cmd.ExecuteNonQuery() = 0 Then
                             Me.lMensagem = "Erro ao excluir registro"
                             GravaAuditoria(1, Me.Name, 22, lMensagem)
@@ -505,7 +505,7 @@ Public Class RecebeDadosEmail
                 vSbSqlCompleto.Append(vSbSqlRegistro.ToString)
 
                 Try
-                    cmd = New System.Data.OleDb.OleDbCommand(vSbSqlCompleto.ToString, conn)
+                    cmd = New OleDb.OleDbCommand(vSbSqlCompleto.ToString, conn)
                     If cmd.ExecuteNonQuery() = 0 Then
                         Me.lMensagem = "Registro não foi incluído."
                         GravaAuditoria(1, Me.Name, 22, lMensagem)

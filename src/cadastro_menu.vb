@@ -13,9 +13,9 @@ Friend Class cadastro_menu
     Private Programa As New CadastroDLL.cPrograma
     Private Usuario As New CadastroDLL.cUsuario
 
-    Dim conn As System.Data.OleDb.OleDbConnection
-    Dim drTabela As System.Data.OleDb.OleDbDataReader
-    Dim cmd As System.Data.OleDb.OleDbCommand
+    Dim conn As OleDb.OleDbConnection
+    Dim drTabela As OleDb.OleDbDataReader
+    Dim cmd As OleDb.OleDbCommand
 
 
     Sub New()
@@ -101,8 +101,8 @@ Friend Class cadastro_menu
         lSQl = lSQl & " ORDER BY Menu"
         Try
 
-            conn = New System.Data.OleDb.OleDbConnection(gConnectionString)
-            cmd = New System.Data.OleDb.OleDbCommand(lSQl, conn)
+            conn = New OleDb.OleDbConnection(gConnectionString)
+            cmd = New OleDb.OleDbCommand(lSQl, conn)
 
             conn.Open()
 
@@ -145,8 +145,8 @@ Friend Class cadastro_menu
         lSQl = lSQl & " ORDER BY [Nome para Menu]"
         Try
 
-            conn = New System.Data.OleDb.OleDbConnection(gConnectionString)
-            cmd = New System.Data.OleDb.OleDbCommand(lSQl, conn)
+            conn = New OleDb.OleDbConnection(gConnectionString)
+            cmd = New OleDb.OleDbCommand(lSQl, conn)
 
             conn.Open()
 

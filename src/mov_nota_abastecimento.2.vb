@@ -2,7 +2,7 @@
 
 Imports VB = Microsoft.VisualBasic
 Imports VB6 = Microsoft.VisualBasic.Compatibility.VB6
-Imports System.Data.OleDb
+Imports OleDb
 Imports CadastroDLL
 
 #End Region

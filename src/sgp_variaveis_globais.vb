@@ -1,6 +1,6 @@
 Option Strict Off
 Option Explicit On
-Imports System.Data.OleDb
+Imports OleDb
 Imports System.Data.Odbc
 Imports System.Data.SqlClient
 Imports System.IO
@@ -903,15 +903,15 @@ valor_X:
         Dim wEspLivre, wTamTotal As Long
         Dim wTxtMensagem As String
 
-        Dim objWMIService As System.Management.ManagementClass
-        Dim objItems As System.Management.ManagementObjectCollection
-        Dim objItem As System.Management.ManagementObject
+        Dim objWMIService As Management.ManagementClass
+        Dim objItems As Management.ManagementObjectCollection
+        Dim objItem As Management.ManagementObject
 
         Try
 
             ' Returns the C: volume serial number, or "" when no C: is listed; the low-space
             ' warning is shown only when lNotificaUsuario is True.
-            objWMIService = New System.Management.ManagementClass("Win32_LogicalDisk")
+            objWMIService = New Management.ManagementClass("Win32_LogicalDisk")
             objItems = objWMIService.GetInstances()
             CalculaEspacoHD = ""
 

@@ -1,0 +1,55 @@
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
+''' <summary>
+''' The run folder every test works in, prepared once as the start command prepares one: Sgp.ini
+''' from db/Sgp.ini, the link C: to /, the database created from db/*.sql, the folder as the
+''' working folder and as the OLE DB stand-in's data folder, pt-BR culture, the connection open.
+''' </summary>
+Public Module Ambiente
+
+    Public ReadOnly Pasta As String = IO.Path.Combine(IO.Path.GetTempPath(), "sgp-testes-" & Process.GetCurrentProcess().Id) & "/"
+    Private mPronto As Boolean
+
+    ''' <summary>The repository's folder (the one holding db/).</summary>
+    Public Function Raiz() As String
+        Dim lPasta As String = AppDomain.CurrentDomain.BaseDirectory
+        Do Until IO.Directory.Exists(IO.Path.Combine(lPasta, "db"))
+            lPasta = IO.Path.GetDirectoryName(lPasta.TrimEnd("/"c))
+        Loop
+        Return lPasta
+    End Function
+
+    Public Sub Prepara()
+        If mPronto Then Return
+        mPronto = True
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        IO.Directory.CreateDirectory(Pasta)
+        Process.Start("ln", "-sfn / """ & Pasta & "C:""").WaitForExit()
+        IO.File.WriteAllText(Pasta & "c:\Bradeza.Net\Sgp.ini", IO.File.ReadAllText(IO.Path.Combine(Raiz(), "db", "Sgp.ini")).Replace("{PASTA}", Pasta))
+        CriaBanco("sgp_data")
+        Environment.SetEnvironmentVariable("SGP_DADOS", Pasta)
+        IO.Directory.SetCurrentDirectory(Pasta)
+        Call New CadastroDLL.CConexao().AbreConexao()
+    End Sub
+
+    ''' <summary>A new database file from db/*.sql, through the sqlite3 program as the start
+    ''' command does.</summary>
+    Public Sub CriaBanco(ByVal pNome As String)
+        Dim lInicio As New ProcessStartInfo("sqlite3", """" & Pasta & pNome & ".db""") With {.UseShellExecute = False, .RedirectStandardInput = True}
+        Using lProcesso As Process = Process.Start(lInicio)
+            For Each lArquivo As String In IO.Directory.GetFiles(IO.Path.Combine(Raiz(), "db"), "*.sql").OrderBy(Function(a) a)
+                lProcesso.StandardInput.WriteLine(IO.File.ReadAllText(lArquivo))
+            Next
+            lProcesso.StandardInput.Close()
+            lProcesso.WaitForExit()
+        End Using
+    End Sub
+
+    ''' <summary>Runs SQL on the test database directly, to set up or read back rows.</summary>
+    Public Function Consulta(ByVal pSQL As String) As DataTable
+        Dim lDados As New DataSet
+        Call New OleDb.OleDbDataAdapter(pSQL, New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;INITIAL CATALOG=sgp_data")).Fill(lDados)
+        Return lDados.Tables(0)
+    End Function
+
+End Module
