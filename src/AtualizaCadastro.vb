@@ -754,4 +754,7 @@ Public Class AtualizaCadastro
         Me.Close()
     End Sub
 
+    Private Sub AtualizaCadastro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -417,4 +417,8 @@ Partial Public Class BaseCadastro
             End If
         End If
     End Sub
+
+    Private Sub BaseCadastro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

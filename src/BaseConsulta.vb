@@ -371,4 +371,7 @@ Public Class BaseConsulta
 
     End Sub
 
+    Private Sub BaseConsulta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

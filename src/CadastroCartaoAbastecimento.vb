@@ -818,4 +818,7 @@ TRATA_ERRO:
         End If
     End Sub
 
+    Private Sub CadastroCartaoAbastecimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

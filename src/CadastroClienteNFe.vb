@@ -930,4 +930,7 @@ Friend Class CadastroClienteNFe
 
     End Sub
 
+    Private Sub cadastro_cliente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -688,4 +688,7 @@ Friend Class CadastroClienteTemporario
 
     End Sub
 
+    Private Sub CadastroClienteTemporario_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -669,4 +669,7 @@ cmd_ok_Click_Error:
         End If
     End Sub
 
+    Private Sub CadastroIntegracaoCaixa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

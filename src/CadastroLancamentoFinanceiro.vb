@@ -823,4 +823,8 @@ Friend Class CadastroLancamentoFinanceiro
         If nChr = 0 Then e.Handled = True
     End Sub
 #End Region
+
+    Private Sub CadastroLancamentoFinanceiro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -832,4 +832,7 @@ Friend Class CadastroPortadorFinanceiro
         AtivaInstituicaoFinanceira(chkbInstituicaoFinanceira.Checked)
     End Sub
 
+    Private Sub CadastroPortadorFinanceiro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

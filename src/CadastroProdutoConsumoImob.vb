@@ -1036,4 +1036,8 @@ Friend Class CadastroProdutoConsumoImob
             e.Handled = True
         End If
     End Sub
+
+    Private Sub CadastroProdutoConsumoImob_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

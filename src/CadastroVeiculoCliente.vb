@@ -674,4 +674,7 @@ Friend Class CadastroVeiculoCliente
     End Sub
 
 
+    Private Sub CadastroVeiculoCliente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -344,4 +344,7 @@ Trata_Erro:
         End If
     End Sub
 
+    Private Sub cadastro_grau_dependencia_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

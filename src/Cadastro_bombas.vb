@@ -910,4 +910,7 @@ Erro_Definir_Impressora:
 		End If
 	End Sub
 
+    Private Sub cadastro_bomba_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

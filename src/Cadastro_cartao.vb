@@ -447,4 +447,8 @@ Erro_Processamento:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_cartao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

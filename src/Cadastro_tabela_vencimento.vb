@@ -578,4 +578,7 @@ Trata_Erro:
 
     End Sub
 
+    Private Sub cadastro_tabela_vencimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -442,4 +442,8 @@ Friend Class ConsultaAbastecimento
             dgDados.Select(hti.Row)
         End If
     End Sub
+
+    Private Sub ConsultaAbastecimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, BtnOk, btnSair)
+    End Sub
 End Class

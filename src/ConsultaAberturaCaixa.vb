@@ -543,4 +543,7 @@ Public Class ConsultaAberturaCaixa
     End Sub
 
 
+    Private Sub ConsultaAberturaCaixa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -475,4 +475,8 @@ Friend Class ConsultaBaixaCheque
             dgDados.Select(hti.Row)
         End If
     End Sub
+
+    Private Sub ConsultaBaixaCheque_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

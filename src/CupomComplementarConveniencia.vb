@@ -685,4 +685,8 @@ Public Class CupomComplementarConveniencia
         ' Formats the discount with two decimals when leaving the field.
         txtDesconto.Text = VB6.Format(txtDesconto.Text, "##0.00")
     End Sub
+
+    Private Sub CupomComplementarConveniencia_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -743,4 +743,8 @@ Public Class CupomComplementarEstoque
             ExecutaCellChanged = True
         End If
     End Sub
+
+    Private Sub CupomComplementarEstoque_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, Nothing, btnSair)
+    End Sub
 End Class

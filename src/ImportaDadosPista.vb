@@ -1436,4 +1436,8 @@ Public Class ImportaDadosPista
         Next
 
     End Sub
+
+    Private Sub ImportaDadosPista_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, Nothing, btnSair)
+    End Sub
 End Class

@@ -276,4 +276,7 @@ Friend Class InformaLancamentoFinanceiro
 	End Function
 #End Region 
 
+	Private Sub InformaLancamentoFinanceiro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		' Esc é tratado em ProcessCmdKey; a tela não tem outras teclas de função.
+	End Sub
 End Class

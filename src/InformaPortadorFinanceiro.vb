@@ -293,4 +293,8 @@ Friend Class InformaPortadorFinanceiro
 		End If
 		
 	End Function
+
+    Private Sub InformaPortadorFinanceiro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Esc é tratado em ProcessCmdKey; a tela não tem outras teclas de função.
+    End Sub
 End Class

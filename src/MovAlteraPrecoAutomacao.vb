@@ -1109,4 +1109,7 @@ Partial Friend Class MovAlteraPrecoAutomacao
 
     End Sub
 
+    Private Sub MovAlteraPrecoAutomacao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

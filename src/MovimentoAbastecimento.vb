@@ -788,4 +788,8 @@ Friend Class MovimentoAbastecimento
             End Get
         End Property
     End Structure
+
+    Private Sub MovimentoAbastecimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

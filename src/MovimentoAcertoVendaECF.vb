@@ -756,4 +756,7 @@ Friend Class MovimentoAcertoVendaECF
     End Sub
 #End Region
 
+    Private Sub MovimentoAcertoVendaECF_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -1595,4 +1595,8 @@ Public Class MovimentoBaixaCartao
     Private Sub rbtDataVencimento_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles rbtDataVencimento.CheckedChanged
         CalculaDatas()
     End Sub
+
+    Private Sub MovimentoBaixaCartao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -891,4 +891,7 @@ Public Class MovimentoBaixaFaltaCaixa
     End Sub
 
 
+    Private Sub MovimentoBaixaFaltaCaixa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

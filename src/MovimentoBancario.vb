@@ -894,4 +894,12 @@ Friend Class MovimentoBancario
 
     End Sub
 
+    Private Sub MovimentoBancario_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
+
+    Private Sub cboOperacao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Enter passa ao valor, como Enter nas outras caixas da tela.
+        If e.KeyCode = Keys.Enter Then txtValor.Focus()
+    End Sub
 End Class

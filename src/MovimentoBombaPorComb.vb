@@ -1840,4 +1840,8 @@ ErroCalculo:
         Timer1.Enabled = False
         ExecutaCellChanged = True
     End Sub
+
+    Private Sub MovimentoBombaPorComb_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -1288,4 +1288,7 @@ Friend Class MovimentoCaixaPista
 
 #End Region
 
+    Private Sub MovimentoCaixaPista_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, Nothing, btnSair)
+    End Sub
 End Class

@@ -1101,4 +1101,7 @@ Partial Friend Class MovimentoCaixaPistaDiverso
         Call MarcaCelulas()
     End Sub
 
+    Private Sub MovimentoCaixaPistaDiverso_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -416,4 +416,7 @@ Partial Public Class MovimentoComunicacaoGIC
 
     End Sub
 
+    Private Sub MovimentoComunicacaoGIC_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

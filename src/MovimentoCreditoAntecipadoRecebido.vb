@@ -897,4 +897,7 @@ Friend Class MovimentoCreditoAntecipadoRecebido
         End If
     End Sub
 
+    Private Sub MovimentoCreditoAntecipadoRecebido_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

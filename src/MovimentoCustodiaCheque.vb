@@ -458,4 +458,8 @@ Public Class MovimentoCustodiaCheque
             ExecutaCellChanged = True
         End If
     End Sub
+
+    Private Sub MovimentoCustodiaCheque_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -1121,4 +1121,7 @@ Friend Class MovimentoDespesa
         txt_valor.Text = VB6.Format(txt_valor.Text, "###,##0.00")
     End Sub
 
+    Private Sub MovimentoDespesa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

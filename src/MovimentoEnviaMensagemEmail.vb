@@ -369,4 +369,8 @@ Public Class MovimentoEnviaMensagemEmail
     Private Sub txtRemetente_GotFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtRemetente.GotFocus
         Me.txtRemetente.SelectAll()
     End Sub
+
+    Private Sub MovimentoEnviaMensagemEmail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

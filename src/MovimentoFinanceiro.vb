@@ -1140,4 +1140,7 @@ Partial Friend Class MovimentoFinanceiro
 
 	End Function
 
+	Private Sub MovimentoFinanceiro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, Nothing, btnSair)
+	End Sub
 End Class

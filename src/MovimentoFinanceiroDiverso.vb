@@ -852,4 +852,8 @@ Friend Class MovimentoFinanceiroDiverso
         ' row's movement.
         Call MarcaCelulas()
     End Sub
+
+    Private Sub MovimentoFinanceiroDiverso_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -381,4 +381,8 @@ Friend Class MovimentoObservacao
     Private Sub txtObservacao_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtObservacao.Enter
         txtObservacao.SelectAll()
     End Sub
+
+    Private Sub MovimentoObservacao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

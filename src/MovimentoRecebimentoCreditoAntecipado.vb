@@ -1035,4 +1035,8 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
             e.Handled = True
         End If
     End Sub
+
+    Private Sub MovimentoRecebimentoCreditoAntecipado_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

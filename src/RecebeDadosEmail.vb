@@ -940,4 +940,7 @@ Public Class RecebeDadosEmail
     End Sub
 #End Region
 
+    Private Sub RecebeDadosEmail_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, Nothing, btnSair)
+    End Sub
 End Class

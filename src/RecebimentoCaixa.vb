@@ -1288,4 +1288,7 @@ Public Class RecebimentoCaixa
         Me.Close()
     End Sub
 
+    Private Sub RecebimentoCaixa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

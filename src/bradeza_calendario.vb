@@ -81,7 +81,7 @@ Partial Friend Class bradeza_calendario
         l_dia = CShort(CDbl(VB6.Format(l_data_aux2, "w")) - 1)
         Do While Month(l_data_aux2) = Month(l_data_aux)
             l_dia = l_dia + 1
-            cmd_dia(l_dia).Text = CStr(Day(l_data_aux2))
+            cmd_dia(l_dia).Text = CStr(DateAndTime.Day(l_data_aux2))
             cmd_dia(l_dia).Enabled = True
             l_data_aux2 = System.DateTime.FromOADate(l_data_aux2.ToOADate + 1)
         Loop
@@ -341,5 +341,15 @@ Partial Friend Class bradeza_calendario
     End Sub
 
     Private Sub _cmd_dia_3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles _cmd_dia_3.Click
+    End Sub
+
+    Private Sub cbo_ano_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Redesenha o mês depois que a tecla mudou o mês ou o ano escolhido.
+        MontaCalendario()
+    End Sub
+
+    Private Sub cbo_mes_KeyUp(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        ' Redesenha o mês depois que a tecla mudou o mês ou o ano escolhido.
+        MontaCalendario()
     End Sub
 End Class

@@ -520,4 +520,8 @@ Partial Friend Class cadastro_aliquota
             End If
         End If
     End Sub
+
+    Private Sub cadastro_aliquota_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -343,4 +343,8 @@ Erro_Cmd_OK:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_banco_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -81,4 +81,7 @@ Partial Friend Class cadastro_cliente
         MyBase.Dispose(Disposing)
     End Sub
 
+    Private Sub cadastro_cliente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

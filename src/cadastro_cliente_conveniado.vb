@@ -429,4 +429,8 @@ End Sub
             End If
         End If
     End Sub
+
+    Private Sub cadastro_cliente_conveniado_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

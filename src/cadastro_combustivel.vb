@@ -476,4 +476,7 @@ trata_erro:
            End If
        End Sub
 
+    Private Sub cadastro_combustivel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
    End Class

@@ -435,4 +435,8 @@ TrataErro:
         AddHandler MyBase.KeyDown, AddressOf cadastro_composicao_caixa_KeyDown
 
     End Sub
+
+    Private Sub cadastro_composicao_caixa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

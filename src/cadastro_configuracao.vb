@@ -67,4 +67,8 @@ Partial Friend Class cadastro_configuracao
 		MyBase.Dispose(Disposing)
 	End Sub
 #End Region
+
+	Private Sub cadastro_configuracao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+		TeclaFuncao(e, cmd_ok, cmd_sair)
+	End Sub
 End Class

@@ -397,4 +397,8 @@ TrataErro:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_conta_bancaria_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -430,4 +430,8 @@ Erro:
         End If
 
     End Sub
+
+    Private Sub cadastro_convenio_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -433,4 +433,8 @@ Trata_Erro:
 		' does.
 		AddHandler Me.KeyDown, AddressOf cadastro_conversao_medicao_KeyDown
 	End	Sub
+
+    Private Sub cadastro_conversao_medicao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

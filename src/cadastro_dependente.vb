@@ -572,4 +572,8 @@ TrataErro:
         ' does.
         AddHandler MyBase.KeyDown, AddressOf cadastro_dependente_KeyDown
     End Sub
+
+    Private Sub cadastro_dependente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -939,4 +939,8 @@ Friend Class cadastro_fornecedor
             End If
         End If
     End Function
+
+    Private Sub cadastro_fornecedor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

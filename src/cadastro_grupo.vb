@@ -818,4 +818,8 @@ Partial Friend Class cadastro_grupo
             End If
         End If
     End Sub
+
+    Private Sub cadastro_grupo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

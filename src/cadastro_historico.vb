@@ -496,4 +496,8 @@ Erro_:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_historico_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -425,4 +425,7 @@ trata_erro:
 
 	End Sub
 
+    Private Sub cadastro_local_cobranca_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -621,4 +621,8 @@ ERRO:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_plano_conta_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -107,4 +107,7 @@ Partial Class cadastro_produto
         MyBase.Dispose(disposing)
     End Sub
 
+    Private Sub cadastro_produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -447,4 +447,8 @@ ErroOK:
 	End Sub
 	
 	
+
+	Private Sub cadastro_programa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, cmd_ok, cmd_sair)
+	End Sub
 End Class

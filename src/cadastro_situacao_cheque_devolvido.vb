@@ -339,4 +339,7 @@ TrataErro:
         End If
     End Sub
 
+    Private Sub cadastro_situacao_cheque_devolvido_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -464,4 +464,7 @@ Friend Class cadastro_sub_grupo
 
 #End Region
 
+    Private Sub cadastro_sub_grupo_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -889,4 +889,8 @@ L0:
 		
 	End Sub
 	
+
+	Private Sub cadastro_tabela_folha_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, cmd_ok, cmd_sair)
+	End Sub
 End Class

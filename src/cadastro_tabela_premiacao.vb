@@ -622,4 +622,7 @@ TRATA_ERRO:
 
     End Sub
 
+    Private Sub cadastro_tabela_premiacao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

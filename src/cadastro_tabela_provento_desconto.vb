@@ -673,4 +673,7 @@ erro:
 
     End Sub
 
+    Private Sub cadastro_tabela_provento_desconto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

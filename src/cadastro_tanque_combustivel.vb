@@ -540,4 +540,8 @@ Erro_cmd_ok:
         End If
 
     End Sub
+
+    Private Sub cadastro_tanque_combustivel_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

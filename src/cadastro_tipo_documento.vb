@@ -369,4 +369,8 @@ TrataErro:
             End If
         End If
     End Sub
+
+    Private Sub cadastro_tipo_documento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -424,4 +424,7 @@ Friend Class cadastro_usuario
 		End If
 	End Sub
 
+    Private Sub cadastro_usuario_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

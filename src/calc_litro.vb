@@ -66,4 +66,8 @@ Friend Class calc_litro
 		txt_total_venda.Text = VB6.Format(txt_total_venda.Text, "###,##0.00")
 		lbl_quantidade_litros.Text = VB6.Format(fValidaValor2(txt_total_venda.Text) / fValidaValor4(lbl_preco_venda.Text), "###,##0.00")
 	End Sub
+
+	Private Sub calc_litro_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, cmd_ok, cmd_cancelar)
+	End Sub
 End Class

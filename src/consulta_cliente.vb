@@ -581,4 +581,8 @@ Erro_Atualiza_Grid:
             dgDados.Select(hti.Row)
         End If
     End Sub
+
+    Private Sub consulta_cliente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -362,4 +362,8 @@ Partial Friend Class consulta_cliente_conveniado
             dgDados.Select(hti.Row)
         End If
     End Sub
+
+    Private Sub consulta_cliente_conveniado_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -352,4 +352,7 @@ Erro:
         End If
     End Sub
 
+    Private Sub consulta_conversao_medicao_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -305,4 +305,8 @@ TrataErro:
             dgDados.Select(lHit.Row)
         End If
     End Sub
+
+    Private Sub consulta_dependente_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -325,4 +325,8 @@ trataerro:
             dgDados.Select(ht.Row)
         End If
     End Sub
+
+    Private Sub consulta_fornecedor_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

@@ -480,4 +480,7 @@ Friend Class consulta_nota_abastecimento
 
     End Sub
 
+    Private Sub consulta_nota_abastecimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, BtnOk, btnSair)
+    End Sub
 End Class

@@ -413,4 +413,7 @@ Friend Class consulta_produto
 
     End Sub
 
+    Private Sub consulta_produto_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

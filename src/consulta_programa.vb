@@ -438,4 +438,8 @@ Error_Handler:
         End If
 		
 	End Sub
+
+    Private Sub consulta_programa_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

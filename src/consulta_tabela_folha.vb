@@ -335,4 +335,8 @@ Trata_erro:
 			dgDados.Select(hti.Row)
 		End If
 	End Sub
+
+	Private Sub consulta_tabela_folha_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, cmd_ok, cmd_sair)
+	End Sub
 End Class

@@ -156,4 +156,8 @@ Partial Friend Class mov_nota_abastecimento
         ' always released.
         MyBase.Dispose(Disposing)
     End Sub
+
+    Private Sub mov_nota_abastecimento_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

@@ -1006,4 +1006,8 @@ Daqui:
             End Get
         End Property
     End Structure
+
+    Private Sub movimento_cheque_devolvido_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, cmd_ok, cmd_sair)
+    End Sub
 End Class

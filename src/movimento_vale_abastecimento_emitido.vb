@@ -1420,4 +1420,8 @@ Partial Friend Class movimento_vale_abastecimento_emitido
             End Get
         End Property
     End Structure
+
+    Private Sub movimento_vale_abastecimento_emitido_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+        TeclaFuncao(e, btnOk, btnSair)
+    End Sub
 End Class

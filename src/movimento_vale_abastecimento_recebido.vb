@@ -1072,4 +1072,8 @@ Friend Class movimento_vale_abastecimento_recebido
 		' The mask is reapplied on leaving, in the same form AtualizaTela shows.
 		Me.txtDataRecebimento.Text = fMascaraData(Me.txtDataRecebimento.Text)
 	End Sub
+
+	Private Sub movimento_vale_abastecimento_emitido_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+		TeclaFuncao(e, cmd_ok, cmd_sair)
+	End Sub
 End Class

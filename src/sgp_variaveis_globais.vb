@@ -626,7 +626,7 @@ valor_X:
         ' The name is the day of month, then hhmmss, then ".TMV", twelve characters such as
         ' "07143005.TMV". It repeats every month, and two calls in the same second reuse it, with
         ' CreateTextFile overwriting.
-        mNomeArquivoTmv = VB6.Format(Day(Today), "00") & VB6.Format(TimeOfDay, "hhmmss") & ".TMV"
+        mNomeArquivoTmv = VB6.Format(DateAndTime.Day(Today), "00") & VB6.Format(TimeOfDay, "hhmmss") & ".TMV"
 
         gArquivoTMV = gArqTxt.CreateTextFile(mNomeArquivoTmv, True, False)
 
@@ -692,12 +692,12 @@ valor_X:
         ' Period 1 is taken when today's day is past its final day, else period 2 when past its
         ' final day, otherwise period 3.
         If mCfgVenci.LocalizarCodigo(mCodigoVencimento) Then
-            If Day(mDataHoje) > mCfgVenci.Dia1Final Then
+            If DateAndTime.Day(mDataHoje) > mCfgVenci.Dia1Final Then
                 mDia1 = mCfgVenci.Dia1Inicial
                 mDia2 = mCfgVenci.Dia1Final
                 mDia3 = mCfgVenci.Dia1Vencimento
             Else
-                If Day(mDataHoje) > mCfgVenci.Dia2Final Then
+                If DateAndTime.Day(mDataHoje) > mCfgVenci.Dia2Final Then
                     mDia1 = mCfgVenci.Dia2Inicial
                     mDia2 = mCfgVenci.Dia2Final
                     mDia3 = mCfgVenci.Dia2Vencimento
@@ -977,7 +977,7 @@ valor_X:
         Next mQuantidadeCaracter
     End Function
 
-    Public Function GravaAuditoria(ByVal pSequencia As Integer, ByVal pNomeInternoPrograma As String, ByVal pOperacao As Integer, ByVal pObservacao As String) As Boolean
+    Public Function GravaAuditoria(ByVal pSequencia As Integer, ByVal pNomeInternoPrograma As String, ByVal pOperacao As Integer, Optional ByVal pObservacao As String = "") As Boolean
         'Registro de Auditoria - Quem, O que, Quanto, Onde e Quando ele fez?
         Dim mObjetoAuditoria As New CadastroDLL.cAuditoria
         Dim mRetorno As Boolean
@@ -1347,7 +1347,7 @@ valor_X:
 
         ' Moves the date one month: forward for "+", back for anything else; the year rolls at
         ' December and January.
-        mDia = Day(mData)
+        mDia = DateAndTime.Day(mData)
         mMes = Month(mData)
         mAno = Year(mData)
         If mOperacao = "+" Then
@@ -2024,6 +2024,19 @@ Erro:
         unForm.Top = VB6.TwipsToPixelsY((VB6.PixelsToTwipsY(System.Windows.Forms.Screen.PrimaryScreen.Bounds.Height) - VB6.PixelsToTwipsY(unForm.Height)) / 2)
     End Sub
 
+    ''' <summary>
+    ''' Teclas de função das telas, tratadas no KeyDown de cada formulário: F3 confirma (pOk), Esc e
+    ''' F2 saem (pSair), como um clique no botão; botão oculto ou desabilitado não responde. pOk é
+    ''' Nothing nas telas sem Ok.
+    ''' </summary>
+    Public Sub TeclaFuncao(ByVal e As System.Windows.Forms.KeyEventArgs, ByVal pOk As System.Windows.Forms.Button, ByVal pSair As System.Windows.Forms.Button)
+        If e.KeyCode = Keys.F3 And Not pOk Is Nothing Then
+            pOk.PerformClick()
+        ElseIf e.KeyCode = Keys.Escape Or e.KeyCode = Keys.F2 Then
+            pSair.PerformClick()
+        End If
+    End Sub
+
     Public Function ChamaDrive() As String
         Try
             Dim mreg1 As String
@@ -2680,7 +2693,7 @@ Erro:
         End Try
 
     End Sub
-    Public Sub CriaLogSGP(ByVal pLinhaDeLog As String, ByVal pMensagemErro As String, ByVal pDetalhe As String)
+    Public Sub CriaLogSGP(ByVal pLinhaDeLog As String, Optional ByVal pMensagemErro As String = "", Optional ByVal pDetalhe As String = "")
         Dim fs As FileStream
         Dim mArquivo As String
         Dim sw As StreamWriter

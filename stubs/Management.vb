@@ -24,6 +24,7 @@ Namespace Management
             For Each lDisco In lDiscos
                 Dim lObjeto As New ManagementObject
                 lObjeto.Properties.Add("Name", New PropertyData With {.Value = Chr(Asc("C") + lInstancias.Count) & ":"})
+                ' System.IO.DriveType numbers the kinds of disk as Win32_LogicalDisk's DriveType does.
                 lObjeto.Properties.Add("DriveType", New PropertyData With {.Value = CUInt(lDisco.DriveType)})
                 lObjeto.Properties.Add("FreeSpace", New PropertyData With {.Value = CULng(lDisco.AvailableFreeSpace)})
                 lObjeto.Properties.Add("Size", New PropertyData With {.Value = CULng(lDisco.TotalSize)})
@@ -40,7 +41,6 @@ Namespace Management
         Inherits List(Of ManagementObject)
     End Class
 
-    ''' <summary>System.IO.DriveType numbers its kinds as Win32_LogicalDisk's DriveType does.</summary>
     Public Class ManagementObject
 
         Public ReadOnly Property Properties As New Dictionary(Of String, PropertyData)(StringComparer.OrdinalIgnoreCase)

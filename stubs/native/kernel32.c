@@ -1,8 +1,10 @@
 /* Stands in for the Windows kernel32 functions that the program Declares and calls: the private
    profile (INI file) functions GetPrivateProfileStringA and WritePrivateProfileStringA, working
    as Windows does (section and key names case-insensitive, blanks around names and values
-   ignored, quotes around a value dropped, CRLF lines written). The file name is used as given. */
+   ignored, quotes around a value dropped, CRLF lines written). The file name is used as given,
+   matched without regard to case as on Windows when no file has it exactly. */
 #include <ctype.h>
+#include <dirent.h>
 #include <stdio.h>
 #include <stdlib.h>
 #include <string.h>
@@ -12,6 +14,32 @@
 typedef struct {
     const char *ini, *fim, *prox;
 } Linha;
+
+/* The existing file whose name differs from nome only in case, else nome itself. */
+static const char *arquivo_real(const char *nome, char *achado, size_t tamanho)
+{
+    const char *barra = strrchr(nome, '/');
+    char pasta[4096] = ".";
+    DIR *d;
+    struct dirent *e;
+    FILE *f = fopen(nome, "rb");
+    if (f) {
+        fclose(f);
+        return nome;
+    }
+    if (barra)
+        snprintf(pasta, sizeof pasta, "%.*s", (int)(barra - nome + 1), nome);
+    if (!(d = opendir(pasta)))
+        return nome;
+    while ((e = readdir(d)))
+        if (!strcasecmp(e->d_name, barra ? barra + 1 : nome)) {
+            snprintf(achado, tamanho, "%s%s", barra ? pasta : "", e->d_name);
+            nome = achado;
+            break;
+        }
+    closedir(d);
+    return nome;
+}
 
 static char *le_arquivo(const char *nome, long *tamanho)
 {
@@ -87,7 +115,8 @@ int GetPrivateProfileStringA(const char *secao, const char *chave, const char *p
                              char *retorno, int tamanho, const char *arquivo)
 {
     long n;
-    char *dados = le_arquivo(arquivo, &n);
+    char real[4096];
+    char *dados = le_arquivo(arquivo_real(arquivo, real, sizeof real), &n);
     const char *p = dados ? dados : "", *valor = padrao, *fim, *nome, *nome_fim,
                *achado;
     int na_secao = 0, bytes, caracteres, i;
@@ -127,7 +156,8 @@ int WritePrivateProfileStringA(const char *secao, const char *chave, const char 
                                const char *arquivo)
 {
     long n;
-    char *dados = le_arquivo(arquivo, &n);
+    char real[4096];
+    char *dados = le_arquivo(arquivo = arquivo_real(arquivo, real, sizeof real), &n);
     const char *p = dados ? dados : "", *antes = NULL, *depois = NULL, *valor = NULL, *nome,
                *nome_fim;
     int na_secao = 0;
