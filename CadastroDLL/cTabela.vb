@@ -9,7 +9,7 @@ Namespace CadastroDLL
     ''' </summary>
     Public MustInherit Class cTabela
 
-        Private ReadOnly mTabela As String
+        Private mTabela As String
         Private ReadOnly mChave As String()
         Private Shared ReadOnly mCampos As New Dictionary(Of Type, List(Of KeyValuePair(Of Reflection.PropertyInfo, String)))
 
@@ -36,10 +36,15 @@ Namespace CadastroDLL
             End SyncLock
         End Function
 
-        Protected ReadOnly Property NomeTabela() As String
+        ''' <summary>The table; a class whose rows stand in several tables of one layout
+        ''' (Movimento_Bomba, Movimento_Bomba_LMC, ...) is pointed at one of them.</summary>
+        <Coluna("")> Property NomeTabela() As String
             Get
                 Return mTabela
             End Get
+            Set(ByVal value As String)
+                mTabela = value
+            End Set
         End Property
 
         ''' <summary>"[a], [b], ..." for the given columns.</summary>
@@ -61,10 +66,19 @@ Namespace CadastroDLL
             Return mChave.Select(Function(c) Campos.First(Function(p) p.Value = c).Key.GetValue(Me, Nothing)).ToArray()
         End Function
 
-        Private Shared Function Comando(ByVal pSQL As String, ByVal pValores As IEnumerable(Of Object)) As OleDb.OleDbCommand
-            Dim lComando As New OleDb.OleDbCommand(pSQL, CConexao.Conn)
+        ''' <summary>The connection the commands run on: CConexao's; ComunicaDLL's classes run on
+        ''' the communication database's.</summary>
+        Protected Overridable ReadOnly Property Conexao() As OleDb.OleDbConnection
+            Get
+                Return CConexao.Conn
+            End Get
+        End Property
+
+        Private Function Comando(ByVal pSQL As String, ByVal pValores As IEnumerable(Of Object)) As OleDb.OleDbCommand
+            Dim lComando As New OleDb.OleDbCommand(pSQL, Conexao)
             For Each lValor As Object In pValores
-                If lValor Is Nothing Then
+                ' A zero date (CDate("00:00:00")) is no date: written as Null, as the program's sqlData does.
+                If lValor Is Nothing OrElse (TypeOf lValor Is Date AndAlso CDate(lValor) = Date.MinValue) Then
                     lComando.Parameters.AddWithValue("?", DBNull.Value)
                 ElseIf TypeOf lValor Is Date Then
                     lComando.Parameters.Add("?", OleDb.OleDbType.Date).Value = lValor
@@ -89,6 +103,18 @@ Namespace CadastroDLL
             End Try
         End Function
 
+        ''' <summary>The number pSQL's first column gives (a SUM or COUNT over "?" parameters); 0
+        ''' when it gives none.</summary>
+        Protected Function Total(ByVal pSQL As String, ByVal ParamArray pValores() As Object) As Decimal
+            Total = 0
+            Try
+                Dim lValor As Object = Comando(pSQL, pValores).ExecuteScalar()
+                If lValor IsNot Nothing AndAlso Not IsDBNull(lValor) Then Total = CDec(lValor)
+            Catch ex As Exception
+                CConexao.CriaLog(Me.GetType.Name & ":Total - Erro não identificado.", ex.Message, pSQL)
+            End Try
+        End Function
+
         ''' <summary>Reads the first row of SELECT TOP 1 ... WHERE pCondicao ORDER BY pOrdem into
         ''' the properties; False when there is none.</summary>
         Protected Function Localizar(ByVal pCondicao As String, ByVal pOrdem As String, ByVal ParamArray pValores() As Object) As Boolean
@@ -102,6 +128,8 @@ Namespace CadastroDLL
                         For Each lCampo As KeyValuePair(Of Reflection.PropertyInfo, String) In Campos()
                             Dim lValor As Object = lLeitor(lCampo.Value)
                             If IsDBNull(lValor) Then lValor = If(lCampo.Key.PropertyType Is GetType(String), "", Nothing)
+                            ' A time alone is stored on SQL Server's base date; it reads back as a time alone.
+                            If TypeOf lValor Is Date AndAlso CDate(lValor).Date = #1/1/1900# Then lValor = New Date(CDate(lValor).TimeOfDay.Ticks)
                             lCampo.Key.SetValue(Me, CTypeDynamic(lValor, lCampo.Key.PropertyType), Nothing)
                         Next
                         Localizar = True
@@ -157,7 +185,7 @@ Namespace CadastroDLL
         Function MontaDS(ByVal pSQL As String) As DataSet
             MontaDS = New DataSet()
             Try
-                Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, CConexao.Conn)
+                Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, Conexao)
                 lAdaptador.Fill(MontaDS, mTabela)
             Catch ex As Exception
                 CConexao.CriaLog(Me.GetType.Name & ":MontaDS - Erro não identificado.", ex.Message, pSQL)

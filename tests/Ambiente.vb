@@ -27,6 +27,7 @@ Public Module Ambiente
         Process.Start("ln", "-sfn / """ & Pasta & "C:""").WaitForExit()
         IO.File.WriteAllText(Pasta & "c:\Bradeza.Net\Sgp.ini", IO.File.ReadAllText(IO.Path.Combine(Raiz(), "db", "Sgp.ini")).Replace("{PASTA}", Pasta))
         CriaBanco("sgp_data")
+        CriaBanco("sgp_comunica")
         Environment.SetEnvironmentVariable("SGP_DADOS", Pasta)
         IO.Directory.SetCurrentDirectory(Pasta)
         Call New CadastroDLL.CConexao().AbreConexao()
@@ -38,6 +39,8 @@ Public Module Ambiente
         Dim lInicio As New ProcessStartInfo("sqlite3", """" & Pasta & pNome & ".db""") With {.UseShellExecute = False, .RedirectStandardInput = True}
         Using lProcesso As Process = Process.Start(lInicio)
             For Each lArquivo As String In IO.Directory.GetFiles(IO.Path.Combine(Raiz(), "db"), "*.sql").OrderBy(Function(a) a)
+                ' The communication database (sgp_comunica) is made of comunica.sql alone, the program's of the others.
+                If (IO.Path.GetFileName(lArquivo) = "comunica.sql") <> (pNome = "sgp_comunica") Then Continue For
                 lProcesso.StandardInput.WriteLine(IO.File.ReadAllText(lArquivo))
             Next
             lProcesso.StandardInput.Close()
