@@ -313,6 +313,10 @@ Namespace OleDb
             SelectCommand = New OleDbCommand(pSQL, pConexao)
         End Sub
 
+        Public Sub New(ByVal pSQL As String, ByVal pConnectionString As String)
+            SelectCommand = New OleDbCommand(pSQL, New OleDbConnection(pConnectionString))
+        End Sub
+
         ''' <summary>As OLE DB's adapter: opens a closed connection for the fill and closes it
         ''' again, leaves an open one open.</summary>
         Public Function Fill(ByVal pDataSet As DataSet, Optional ByVal pTabela As String = "Table") As Integer

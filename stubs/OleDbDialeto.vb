@@ -75,6 +75,8 @@ Namespace OleDb
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "(?<=\x01\d+\x01\s*)\+|\+(?=\s*\x01\d+\x01)", "||")
             ' CONVERT(type, x) and CONVERT(type(n), x)
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\bCONVERT\s*\(\s*([A-Za-z]+)(?:\s*\(\s*\d+\s*\))?\s*,", "CONVERT('$1',", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            ' a number run into the next keyword ("= 1ORDER BY"), which SQL Server reads apart
+            lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "(?<=\b\d+)(?=(?:ORDER|GROUP|AND|OR|UNION|WHERE|FROM)\b)", " ", Text.RegularExpressions.RegexOptions.IgnoreCase)
             ' CREATE [NON]CLUSTERED INDEX and DROP INDEX table.index
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\b(?:NON)?CLUSTERED\s+(?=INDEX\b)", "", Text.RegularExpressions.RegexOptions.IgnoreCase)
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\bDROP\s+INDEX\s+\w+\.(\w+)", "DROP INDEX $1", Text.RegularExpressions.RegexOptions.IgnoreCase)
