@@ -74,6 +74,13 @@ Namespace OleDb
             End Get
         End Property
 
+        ''' <summary>The server the string names (never opened: see Arquivo).</summary>
+        Public ReadOnly Property DataSource() As String
+            Get
+                Return Chave("DATA SOURCE")
+            End Get
+        End Property
+
         Public ReadOnly Property State() As ConnectionState
             Get
                 If Sqlite Is Nothing Then Return ConnectionState.Closed
