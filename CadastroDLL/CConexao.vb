@@ -32,6 +32,11 @@ Namespace CadastroDLL
         ''' <summary>Builds the connection string from Sgp.ini, the same one the program builds in
         ''' MenuPersonalizado; AbreConexao opens it.</summary>
         Sub New()
+            Me.New("")
+        End Sub
+
+        ''' <summary>pCatalogo: another database of the same server (ComunicaDLL's); "" for the program's.</summary>
+        Protected Sub New(ByVal pCatalogo As String)
             Const lArquivoINI As String = "c:\Bradeza.Net\Sgp.ini"
             Dim lNomeBancoDados As String = LeINI("LOCAL", "Nome do Banco de Dados", lArquivoINI)
             Dim lNomeInternoBD As String = LeINI("LOCAL", "Nome Interno BD", lArquivoINI)
@@ -39,6 +44,7 @@ Namespace CadastroDLL
             mConexaoDrive = LeINI("LOCAL", "Drive", lArquivoINI)
             mConexaoDiretorio = LeINI("LOCAL", "Diretorio BD", lArquivoINI)
             If lNomeInternoBD <> "sgp_data" Then lNomeInternoBD = "sgp_data" & lNomeInternoBD
+            If pCatalogo <> "" Then lNomeInternoBD = pCatalogo
             If LeINI("SGBD", "Gerenciador de Banco de Dados", lArquivoINI) = "ACCESS" Then
                 mConexaoConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & mConexaoDrive & mConexaoDiretorio & lNomeBancoDados
             Else
@@ -65,12 +71,23 @@ Namespace CadastroDLL
             End Try
         End Sub
 
+        ''' <summary>The connection the methods use: the shared one; ComunicaDLL's CConexao has its
+        ''' database's.</summary>
+        Protected Overridable Property Conexao() As OleDb.OleDbConnection
+            Get
+                Return Conn
+            End Get
+            Set(ByVal value As OleDb.OleDbConnection)
+                Conn = value
+            End Set
+        End Property
+
         Function AbreConexao() As Boolean
             AbreConexao = False
             Try
-                If Not Conn Is Nothing AndAlso Conn.State = ConnectionState.Open Then Conn.Close()
-                Conn = New OleDb.OleDbConnection(mConexaoConnectionString)
-                Conn.Open()
+                If Not Conexao Is Nothing AndAlso Conexao.State = ConnectionState.Open Then Conexao.Close()
+                Conexao = New OleDb.OleDbConnection(mConexaoConnectionString)
+                Conexao.Open()
                 AbreConexao = True
             Catch ex As Exception
                 CriaLog(Me.GetType.Name + ":AbreConexao - Erro inesperado", ex.Message, "mConexaoConnectionString: " & mConexaoConnectionString)
@@ -80,8 +97,8 @@ Namespace CadastroDLL
         Function FechaConexao() As Boolean
             FechaConexao = False
             Try
-                If Conn.State = ConnectionState.Open Then
-                    Conn.Close()
+                If Conexao.State = ConnectionState.Open Then
+                    Conexao.Close()
                     FechaConexao = True
                 End If
             Catch ex As Exception
@@ -90,7 +107,7 @@ Namespace CadastroDLL
         End Function
 
         Sub IniciaTransacao()
-            mTransacao = Conn.BeginTransaction()
+            mTransacao = Conexao.BeginTransaction()
         End Sub
 
         Sub ConfirmaTransacao()
@@ -104,7 +121,7 @@ Namespace CadastroDLL
         Function ExecutaComandoSQLSemRetorno(ByVal pSQL As String, ByVal pTempo As Short) As Boolean
             ExecutaComandoSQLSemRetorno = False
             Try
-                Dim lComando As New OleDb.OleDbCommand(pSQL, Conn)
+                Dim lComando As New OleDb.OleDbCommand(pSQL, Conexao)
                 lComando.CommandTimeout = pTempo
                 lComando.ExecuteNonQuery()
                 ExecutaComandoSQLSemRetorno = True
@@ -116,7 +133,7 @@ Namespace CadastroDLL
         Function MontaDS(ByVal pSQL As String, Optional ByVal pNomeTabela As String = "Table") As DataSet
             MontaDS = New DataSet()
             Try
-                Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, Conn)
+                Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, Conexao)
                 lAdaptador.Fill(MontaDS, pNomeTabela)
             Catch ex As Exception
                 CriaLog(Me.GetType.Name + ":MontaDS - Erro inesperado", ex.Message, "pSQL: " & pSQL)
@@ -128,7 +145,7 @@ Namespace CadastroDLL
         Function MontaDsComApenas1Retorno(ByVal pSQL As String, ByVal pTempo As Short) As String
             MontaDsComApenas1Retorno = ""
             Try
-                Dim lComando As New OleDb.OleDbCommand(pSQL, Conn)
+                Dim lComando As New OleDb.OleDbCommand(pSQL, Conexao)
                 lComando.CommandTimeout = pTempo
                 MontaDsComApenas1Retorno = "" & Convert.ToString(lComando.ExecuteScalar())
             Catch ex As Exception

@@ -1,0 +1,60 @@
+''' <summary>
+''' Drives the program's screens in tests as a person would: opens a screen (its Load runs),
+''' types into its controls, clicks its buttons. Message boxes and other modal windows the screen
+''' opens are answered by a timer on the screen's thread (message boxes with Resposta, other
+''' windows by Dialogo or closed with Cancel), and their texts are kept in Mensagens.
+''' </summary>
+Public Module Telas
+
+    Public Resposta As DialogResult = DialogResult.Yes
+    Public Dialogo As Func(Of Form, DialogResult)
+    Public ReadOnly Mensagens As New List(Of String)
+    Private mRelogio As Timer
+
+    Public Function Abre(Of T As Form)() As T
+        Ambiente.Prepara()
+        If mRelogio Is Nothing Then
+            mRelogio = New Timer With {.Interval = 50}
+            AddHandler mRelogio.Tick, AddressOf Responde
+            mRelogio.Start()
+        End If
+        Mensagens.Clear()
+        Resposta = DialogResult.Yes
+        Dialogo = Nothing
+        Dim lTela As T = Activator.CreateInstance(Of T)()
+        lTela.Show()
+        Application.DoEvents()
+        Return lTela
+    End Function
+
+    Private Sub Responde(ByVal sender As Object, ByVal e As EventArgs)
+        For Each lJanela As Form In Application.OpenForms
+            If lJanela.Modal AndAlso lJanela.Visible Then
+                Dim lTexto As Reflection.FieldInfo = lJanela.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                If lTexto IsNot Nothing Then
+                    Mensagens.Add(lJanela.Text & ": " & CStr(lTexto.GetValue(lJanela)))
+                    lJanela.DialogResult = Resposta
+                Else
+                    Mensagens.Add(lJanela.Name)
+                    lJanela.DialogResult = If(Dialogo Is Nothing, DialogResult.Cancel, Dialogo(lJanela))
+                End If
+                Exit For
+            End If
+        Next
+    End Sub
+
+    Public Function Controle(ByVal pTela As Form, ByVal pNome As String) As Control
+        Return pTela.Controls.Find(pNome, True)(0)
+    End Function
+
+    Public Sub Digita(ByVal pTela As Form, ByVal pNome As String, ByVal pTexto As String)
+        Controle(pTela, pNome).Text = pTexto
+        Application.DoEvents()
+    End Sub
+
+    Public Sub Clica(ByVal pTela As Form, ByVal pBotao As String)
+        CType(Controle(pTela, pBotao), Button).PerformClick()
+        Application.DoEvents()
+    End Sub
+
+End Module
