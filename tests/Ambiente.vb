@@ -2,8 +2,8 @@
 
 ''' <summary>
 ''' The run folder every test works in, prepared once as the start command prepares one: Sgp.ini
-''' from db/Sgp.ini, the link C: to /, the database created from db/*.sql, the folder as the
-''' working folder and as the OLE DB stand-in's data folder, pt-BR culture, the connection open.
+''' from db/Sgp.ini, the link C: to /, the databases created from db/*.sql (see CriaBanco), the
+''' folder as the working folder and as the OLE DB stand-in's data folder, pt-BR culture, the connection open.
 ''' </summary>
 Public Module Ambiente
 
@@ -34,12 +34,11 @@ Public Module Ambiente
     End Sub
 
     ''' <summary>A new database file from db/*.sql, through the sqlite3 program as the start
-    ''' command does.</summary>
+    ''' command does: sgp_comunica from comunica.sql, any other from the rest.</summary>
     Public Sub CriaBanco(ByVal pNome As String)
         Dim lInicio As New ProcessStartInfo("sqlite3", """" & Pasta & pNome & ".db""") With {.UseShellExecute = False, .RedirectStandardInput = True}
         Using lProcesso As Process = Process.Start(lInicio)
             For Each lArquivo As String In IO.Directory.GetFiles(IO.Path.Combine(Raiz(), "db"), "*.sql").OrderBy(Function(a) a)
-                ' The communication database (sgp_comunica) is made of comunica.sql alone, the program's of the others.
                 If (IO.Path.GetFileName(lArquivo) = "comunica.sql") <> (pNome = "sgp_comunica") Then Continue For
                 lProcesso.StandardInput.WriteLine(IO.File.ReadAllText(lArquivo))
             Next
