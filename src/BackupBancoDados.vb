@@ -255,7 +255,8 @@ Public Class BackupBancoDados
     End Sub
     ''' <summary>
     ''' Deletes files matching pNomeArquivo under \VB5\Sgp\Data\ once they are at least pDiasAtras
-    ''' days old. It scans C: first and then pUnidade, unless pUnidade is itself on C:.
+    ''' days old. It scans C: first and then pUnidade, unless pUnidade is itself on C: (an empty
+    ''' Drive is the current drive, as for ChDrive).
     ''' </summary>
     Private Sub VerificaDeletaLogAntigo(ByVal pUnidade As String, ByVal pNomeArquivo As String, ByVal pDiasAtras As Short)
         Dim arquivos_backup As String(), Unids() As String
@@ -263,7 +264,7 @@ Public Class BackupBancoDados
         Dim n As Integer
         Dim File As System.IO.FileInfo
 
-        If pUnidade.Substring(0, 1).ToUpper = "C" Then
+        If pUnidade = "" OrElse pUnidade.Substring(0, 1).ToUpper = "C" Then
             UnidFinal = 1
         Else
             UnidFinal = 2

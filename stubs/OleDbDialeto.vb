@@ -10,11 +10,16 @@ Namespace OleDb
         Private Shared mRegistrado As Boolean
         Private Const FormatoData As String = "yyyy-MM-dd HH:mm:ss"
 
-        ''' <summary>The SQLite file of a SQL Server catalog.</summary>
+        ''' <summary>The SQLite file of a SQL Server catalog; catalog names are not case-sensitive
+        ''' (BACKUP DATABASE [CheqPosto_data] finds CheqPosto_Data.db). No catalog is the server
+        ''' alone (CREATE DATABASE is sent there): an empty database in memory.</summary>
         Shared Function ArquivoBanco(ByVal pCatalogo As String) As String
+            If pCatalogo = "" Then Return ":memory:"
             Dim lPasta As String = Environment.GetEnvironmentVariable("SGP_DADOS")
             If String.IsNullOrEmpty(lPasta) Then lPasta = System.IO.Directory.GetCurrentDirectory()
-            Return System.IO.Path.Combine(lPasta, pCatalogo & ".db")
+            Dim lArquivo As String = System.IO.Path.Combine(lPasta, pCatalogo & ".db")
+            If System.IO.File.Exists(lArquivo) OrElse Not System.IO.Directory.Exists(lPasta) Then Return lArquivo
+            Return If(System.IO.Directory.GetFiles(lPasta, "*.db").FirstOrDefault(Function(a) String.Compare(a, lArquivo, True) = 0), lArquivo)
         End Function
 
         ''' <summary>SQL Server functions the program's SQL calls and SQLite lacks.</summary>

@@ -13,7 +13,8 @@ Namespace OleDb
             pSQL = Text.RegularExpressions.Regex.Replace(pSQL, "\bmaster\.dbo\.sysdatabases\b|\bsys\.databases\b", Function(m) "(" & Bancos("name") & ")", lOpcao)
             pSQL = Text.RegularExpressions.Regex.Replace(pSQL, "\bINFORMATION_SCHEMA\.SCHEMATA\b", Function(m) "(SELECT CATALOG_NAME, 'dbo' AS SCHEMA_NAME FROM (" & Bancos("CATALOG_NAME") & "))", lOpcao)
             pSQL = Text.RegularExpressions.Regex.Replace(pSQL, "\bINFORMATION_SCHEMA\.TABLES\b", Function(m) "(SELECT '" & pConexao.Database.Replace("'", "''") & "' AS TABLE_CATALOG, 'dbo' AS TABLE_SCHEMA, name AS TABLE_NAME, 'BASE TABLE' AS TABLE_TYPE FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%')", lOpcao)
-            Return pSQL
+            ' dbo, the one schema, names no database in SQLite (CREATE TABLE dbo.X)
+            Return Text.RegularExpressions.Regex.Replace(pSQL, "\bdbo\.", "", lOpcao)
         End Function
 
         ''' <summary>The databases of the data folder as a one-column query.</summary>
@@ -60,14 +61,20 @@ Namespace OleDb
                 lTabela.Columns("UNIQUE").DataType = GetType(Boolean)
                 lTabela.Columns("CLUSTERED").DataType = GetType(Boolean)
                 lTabela.Columns("ORDINAL_POSITION").DataType = GetType(Integer)
-            Else
+            ElseIf pSchema = OleDbSchemaGuid.Columns Then
                 If pRestricoes IsNot Nothing AndAlso pRestricoes.Length > 2 Then lFiltro = pRestricoes(2)
-                For Each lColuna As String In "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME TABLE_TYPE COLUMN_NAME ORDINAL_POSITION DATA_TYPE CHARACTER_MAXIMUM_LENGTH IS_NULLABLE".Split(" "c)
+                For Each lColuna As String In "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME COLUMN_NAME COLUMN_GUID COLUMN_PROPID ORDINAL_POSITION COLUMN_HASDEFAULT COLUMN_DEFAULT COLUMN_FLAGS IS_NULLABLE DATA_TYPE TYPE_GUID CHARACTER_MAXIMUM_LENGTH".Split(" "c)
                     lTabela.Columns.Add(lColuna)
                 Next
+                lTabela.Columns("ORDINAL_POSITION").DataType = GetType(Integer)
                 lTabela.Columns("DATA_TYPE").DataType = GetType(Integer)
                 lTabela.Columns("CHARACTER_MAXIMUM_LENGTH").DataType = GetType(Integer)
                 lTabela.Columns("IS_NULLABLE").DataType = GetType(Boolean)
+            Else
+                If pRestricoes IsNot Nothing AndAlso pRestricoes.Length > 2 Then lFiltro = pRestricoes(2)
+                For Each lColuna As String In "TABLE_CATALOG TABLE_SCHEMA TABLE_NAME TABLE_TYPE".Split(" "c)
+                    lTabela.Columns.Add(lColuna)
+                Next
             End If
             lComando.CommandText = "SELECT name FROM sqlite_master WHERE type = 'table' AND name NOT LIKE 'sqlite%' ORDER BY name"
             Dim lNomes As New List(Of String)
@@ -85,9 +92,9 @@ Namespace OleDb
                         While lLeitor.Read()
                             Dim lTipo As String = CStr(lLeitor("type")).ToUpper
                             Dim lTamanho As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(lTipo, "CHAR\s*\((\d+)\)")
-                            lTabela.Rows.Add(pConexao.Database, "dbo", lNome, Nothing, lLeitor("name"), CInt(lLeitor("cid")) + 1, TipoOleDb(lTipo),
-                                             If(lTamanho.Success, CInt(lTamanho.Groups(1).Value), If(lTipo.Contains("CHAR") OrElse lTipo = "TEXT", 2147483647, CObj(DBNull.Value))),
-                                             CLng(lLeitor("notnull")) = 0)
+                            lTabela.Rows.Add(pConexao.Database, "dbo", lNome, lLeitor("name"), Nothing, Nothing, CInt(lLeitor("cid")) + 1, Nothing, Nothing, Nothing,
+                                             CLng(lLeitor("notnull")) = 0, TipoOleDb(lTipo), Nothing,
+                                             If(lTamanho.Success, CInt(lTamanho.Groups(1).Value), If(lTipo.Contains("CHAR") OrElse lTipo = "TEXT", 2147483647, CObj(DBNull.Value))))
                         End While
                     End Using
                 Else
@@ -95,11 +102,12 @@ Namespace OleDb
                     lComando.CommandText = "PRAGMA index_list([" & lNome & "])"
                     Using lLeitor As Mono.Data.Sqlite.SqliteDataReader = lComando.ExecuteReader()
                         While lLeitor.Read()
-                            lIndices.Add(New Object() {lLeitor("name"), CLng(lLeitor("unique")) = 1, CStr(lLeitor("origin")) = "pk"})
+                            ' SQLite reserves its own name for a primary key's index; the rowset names it as SQL Server does.
+                            lIndices.Add(New Object() {If(CStr(lLeitor("origin")) = "pk", "PK_" & lNome, lLeitor("name")), CLng(lLeitor("unique")) = 1, CStr(lLeitor("origin")) = "pk", lLeitor("name")})
                         End While
                     End Using
                     For Each lIndice As Object() In lIndices
-                        lComando.CommandText = "PRAGMA index_info([" & CStr(lIndice(0)) & "])"
+                        lComando.CommandText = "PRAGMA index_info([" & CStr(lIndice(3)) & "])"
                         Using lLeitor As Mono.Data.Sqlite.SqliteDataReader = lComando.ExecuteReader()
                             While lLeitor.Read()
                                 lTabela.Rows.Add(pConexao.Database, "dbo", lNome, Nothing, Nothing, lIndice(0), lIndice(2), lIndice(1), lIndice(2),

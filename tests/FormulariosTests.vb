@@ -2,7 +2,7 @@
 Public Class FormulariosTests
 
     Public Sub New()
-        Ambiente.Prepara()
+        Telas.Atende()
     End Sub
 
     <Fact>

@@ -11,7 +11,8 @@ Public Module Telas
     Public ReadOnly Mensagens As New List(Of String)
     Private mRelogio As Timer
 
-    Public Function Abre(Of T As Form)() As T
+    ''' <summary>From now on, modal windows on this thread are answered.</summary>
+    Public Sub Atende()
         Ambiente.Prepara()
         If mRelogio Is Nothing Then
             mRelogio = New Timer With {.Interval = 50}
@@ -21,6 +22,10 @@ Public Module Telas
         Mensagens.Clear()
         Resposta = DialogResult.Yes
         Dialogo = Nothing
+    End Sub
+
+    Public Function Abre(Of T As Form)() As T
+        Atende()
         Dim lTela As T = Activator.CreateInstance(Of T)()
         lTela.Show()
         Application.DoEvents()
