@@ -54,4 +54,12 @@ Public Module Ambiente
         Return lDados.Tables(0)
     End Function
 
+    ''' <summary>Runs a statement on the test database (pBanco: another database of the data folder).</summary>
+    Public Sub Executa(ByVal pSQL As String, Optional ByVal pBanco As String = "sgp_data")
+        Using lConexao As New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;INITIAL CATALOG=" & pBanco)
+            lConexao.Open()
+            Call New OleDb.OleDbCommand(pSQL, lConexao).ExecuteNonQuery()
+        End Using
+    End Sub
+
 End Module
