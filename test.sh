@@ -6,4 +6,4 @@ cd "$(dirname "$0")"
 dotnet build sgp.sln -nologo -v q -clp:NoSummary
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd bin
-LANG=pt_BR.UTF-8 LC_ALL=pt_BR.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests.dll -noshadow "$@"
+LANG=pt_BR.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests.dll -noshadow "$@"
