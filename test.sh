@@ -6,4 +6,5 @@ cd "$(dirname "$0")"
 dotnet build sgp.sln -nologo -v q -clp:NoSummary
 runner="$(dotnet nuget locals global-packages --list | sed 's/^global-packages: //')/xunit.runner.console/2.9.3/tools/net472/xunit.console.exe"
 cd bin
-LANG=pt_BR.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" mono "$runner" tests.dll -noshadow "$@"
+# A window manager on the display, as on a desktop: Mono raises Activated only under one.
+LANG=pt_BR.UTF-8 xvfb-run -a -s "-screen 0 1280x1024x24" sh -c 'openbox >/dev/null 2>&1 & exec mono "$0" tests.dll -noshadow "$@"' "$runner" "$@"

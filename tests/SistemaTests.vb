@@ -13,14 +13,14 @@ Public Class SistemaTests
 
     <Fact>
     Public Sub ProgramaPorNomeNoDiscoCodigoETipoEMenu()
-        Assert.True(NovoPrograma(30901, "sis_caixa", "Caixa de Teste", "MO").Incluir())
-        Assert.True(NovoPrograma(30900, "sis_relatorio", "Caixa de Teste", "RE").Incluir())
+        Assert.True(NovoPrograma(32701, "sis_caixa", "Caixa de Teste", "MO").Incluir())
+        Assert.True(NovoPrograma(32700, "sis_relatorio", "Caixa de Teste", "RE").Incluir())
         Dim lPrograma As New CadastroDLL.cPrograma
-        Assert.Equal(30902S, lPrograma.ProximoCodigo())
-        Assert.True(lPrograma.LocalizarCodigo(30900))
+        Assert.Equal(32702S, lPrograma.ProximoCodigo())
+        Assert.True(lPrograma.LocalizarCodigo(32700))
         Assert.Equal("sis_relatorio", lPrograma.NomenoDisco)
         Assert.True(lPrograma.LocalizarNomeMenu("Caixa de Teste", "MO"))
-        Assert.Equal(30901S, lPrograma.Codigo)
+        Assert.Equal(32701S, lPrograma.Codigo)
         Assert.True(lPrograma.LocalizarTipoNome("RE", "Caixa de Teste"))
         Assert.Equal("sis_relatorio", lPrograma.NomenoDisco)
         Assert.False(lPrograma.LocalizarTipoNome("CA", "Caixa de Teste"))
@@ -29,9 +29,9 @@ Public Class SistemaTests
         Assert.True(lPrograma.Alterar("sis_relatorio"))
         Assert.False(New CadastroDLL.cPrograma().LocalizarNomeDisco("sis_relatorio"))
         Assert.True(lPrograma.LocalizarNomeDisco("sis_relatorio2"))
-        Assert.Equal(30900S, lPrograma.Codigo)
+        Assert.Equal(32700S, lPrograma.Codigo)
         Assert.True(lPrograma.Excluir("sis_relatorio2"))
-        Assert.False(lPrograma.LocalizarCodigo(30900))
+        Assert.False(lPrograma.LocalizarCodigo(32700))
     End Sub
 
     <Fact>
