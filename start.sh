@@ -19,6 +19,9 @@ ini='c:\Bradeza.Net\Sgp.ini'
 [ -f 'c:\CheqPosto.ini' ] || printf '[LOCAL]\r\nNome do Banco de Dados=localhost\r\n' > 'c:\CheqPosto.ini'
 ln -sfn / C:
 valor() { sed -n "/^\[$1\]/I,/^\[/s/^$2=//p" "$ini" | tr -d '\r'; }
+dados=$(valor LOCAL 'Diretorio BD')
+ln -sfn . "$dados"
+ln -sfn . "C:$dados"
 
 # The databases, as the OLE DB stand-in opens them: catalog <name> is the file <name>.db here.
 banco() {

@@ -54,7 +54,8 @@ Namespace CadastroDLL
 
         Friend Shared Function LeINI(ByVal pSecao As String, ByVal pChave As String, ByVal pArquivo As String) As String
             Dim lBuffer As New String(Chr(0), 255)
-            Return Left(lBuffer, GetPrivateProfileString(pSecao, pChave, "", lBuffer, Len(lBuffer), pArquivo))
+            Dim lTamanho As Integer = GetPrivateProfileString(pSecao, pChave, "", lBuffer, Len(lBuffer), pArquivo)
+            Return Left(lBuffer, lTamanho)
         End Function
 
         ''' <summary>Appends to SGP_DLL_dd_MM_yyyy.LOG in the current folder, as the program's

@@ -11,7 +11,7 @@ Namespace CadastroDLL
         Property Empresa As Short
         <Coluna("Data da Entrada")> Property DataEntrada As Date
         <Coluna("Numero do Documento")> Property NumeroDocumento As String
-        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Short
+        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Integer
         <Coluna("Tipo da Entrada")> Property TipoEntrada As String
         Property SubEstoque As Short
         <Coluna("Total do Produto")> Property TotalProduto As Decimal

@@ -6,7 +6,7 @@ Namespace CadastroDLL
         Inherits cTabela
 
         Property Empresa As Short
-        Property Codigo As Short
+        Property Codigo As Integer
         Property Nome As String
         Property Endereco As String
         Property Bairro As String

@@ -15,7 +15,7 @@ Namespace CadastroDLL
         Property Periodo As Short
         <Coluna("Numero da Ilha")> Property NumeroIlha As Short
         <Coluna("Tipo do Movimento")> Property TipoMovimento As Short
-        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Short
+        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Integer
         Property Valor As Decimal
         <Coluna("Numero do Documento")> Property NumeroDocumento As String
         <Coluna("Codigo da Conta")> Property CodigoConta As Short
@@ -33,7 +33,7 @@ Namespace CadastroDLL
         End Function
 
         ''' <summary>The supplier's latest expense, by movement date.</summary>
-        Function LocalizarUltimoFornecedor(ByVal pEmpresa As Short, ByVal pCodigoFornecedor As Short) As Boolean
+        Function LocalizarUltimoFornecedor(ByVal pEmpresa As Short, ByVal pCodigoFornecedor As Integer) As Boolean
             Return Localizar("Empresa = ? AND [Codigo do Fornecedor] = ?", "[Data do Movimento] DESC, Registro DESC", pEmpresa, pCodigoFornecedor)
         End Function
 

@@ -11,7 +11,7 @@ Namespace CadastroDLL
         Property Empresa As Short
         Property Numero As Integer
         Property Data As Date
-        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Short
+        <Coluna("Codigo do Fornecedor")> Property CodigoFornecedor As Integer
         <Coluna("Nome do Fornecedor")> Property NomeFornecedor As String
         <Coluna("Codigo do Produto")> Property CodigoProduto As Integer
         <Coluna("Nome do Produto")> Property NomeProduto As String

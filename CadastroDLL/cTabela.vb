@@ -181,9 +181,11 @@ Namespace CadastroDLL
             Return Localizar("(" & Lista(mChave) & ") < (" & String.Join(", ", mChave.Select(Function(c) "?")) & ")", Lista(mChave, " DESC"), ValoresChave())
         End Function
 
-        ''' <summary>A DataSet holding pSQL's rows in a table of this class's table name.</summary>
+        ''' <summary>A DataSet holding pSQL's rows in a table of this class's table name, the DataSet
+        ''' named as its table: Mono's DataGrid, given a new DataSet while bound, first lists it
+        ''' under the DataSet's name and clears the columns of a table style that name does not match.</summary>
         Function MontaDS(ByVal pSQL As String) As DataSet
-            MontaDS = New DataSet()
+            MontaDS = New DataSet(mTabela)
             Try
                 Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, Conexao)
                 lAdaptador.Fill(MontaDS, mTabela)

@@ -39,7 +39,7 @@ CREATE TABLE BaixaFaltaCaixa (
   [Data da Baixa] DATETIME, PRIMARY KEY (Empresa, [Codigo do Funcionario], Data, Periodo, [Tipo de Movimento], Ordem));
 CREATE TABLE Movimento_Despesa_Caixa (
   Empresa SMALLINT NOT NULL, Registro INT NOT NULL, [Data da Digitacao] DATETIME, [Data do Movimento] DATETIME,
-  Periodo SMALLINT, [Numero da Ilha] SMALLINT, [Tipo do Movimento] SMALLINT, [Codigo do Fornecedor] SMALLINT,
+  Periodo SMALLINT, [Numero da Ilha] SMALLINT, [Tipo do Movimento] SMALLINT, [Codigo do Fornecedor] INT,
   Valor DECIMAL(15,4), [Numero do Documento] VARCHAR(20), [Codigo da Conta] SMALLINT, Complemento VARCHAR(50),
   [Numero da Conta Contabil] VARCHAR(15), [Numero do Movimento do Caixa Credito] INT, [Numero do Movimento do Caixa Debito] INT,
   PRIMARY KEY (Empresa, Registro));

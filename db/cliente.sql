@@ -38,7 +38,7 @@ CREATE TABLE Vencimento (
   [Dia 2 Inicial] SMALLINT, [Dia 2 Final] SMALLINT, [Dia 2 Vencimento] SMALLINT,
   [Dia 3 Inicial] SMALLINT, [Dia 3 Final] SMALLINT, [Dia 3 Vencimento] SMALLINT);
 CREATE TABLE Fornecedor (
-  Empresa SMALLINT NOT NULL, Codigo SMALLINT NOT NULL, Nome VARCHAR(40), Endereco VARCHAR(50),
+  Empresa SMALLINT NOT NULL, Codigo INT NOT NULL, Nome VARCHAR(40), Endereco VARCHAR(50),
   Bairro VARCHAR(30), Cidade VARCHAR(30), UF VARCHAR(2), CEP VARCHAR(8), Telefone VARCHAR(15),
   [Telefone 2] VARCHAR(15), Fax VARCHAR(15), Vendedor VARCHAR(30), CGC VARCHAR(14),
   [Inscricao Estadual] VARCHAR(20), [Codigo da Conta] SMALLINT, [Conta Contabil] VARCHAR(20),

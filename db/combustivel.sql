@@ -15,7 +15,9 @@ CREATE TABLE BicoAutomacao (Codigo SMALLINT PRIMARY KEY, [Codigo da Automacao] V
 CREATE TABLE Tanque_Combustivel (
   Empresa SMALLINT NOT NULL, [Numero do Tanque] SMALLINT NOT NULL, [Tipo de Combustivel] VARCHAR(2),
   [Capacidade de Armazenamento] DECIMAL(15,4), PRIMARY KEY (Empresa, [Numero do Tanque]));
-CREATE TABLE Capacidade_Tanque ([Capacidade de Armazenamento] DECIMAL(15,4) PRIMARY KEY);
+-- The tank screen lists the capacities and picks the tank's one by its text (CStr): STRING keeps
+-- them numbers (stored and sorted as such) that reach the screen as text.
+CREATE TABLE Capacidade_Tanque ([Capacidade de Armazenamento] STRING PRIMARY KEY);
 CREATE TABLE Conversao_Medicao_Combustivel (
   Empresa SMALLINT NOT NULL, Medida SMALLINT NOT NULL, [Medicao tanque 10] DECIMAL(15,4), [Medicao tanque 15] DECIMAL(15,4),
   [Medicao tanque 20] DECIMAL(15,4), [Medicao tanque 30] DECIMAL(15,4), PRIMARY KEY (Empresa, Medida));

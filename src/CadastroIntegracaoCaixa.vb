@@ -635,7 +635,7 @@ cmd_ok_Click_Error:
         If Not txtHistoricoPadrao.Text.Trim = "" Then
             ' MaxLength 4 keeps the text within Short range for CShort.
             If HistoricoPadrao.LocalizarCodigo(CShort(txtHistoricoPadrao.Text)) Then
-                cboHistoricoPadrao.SelectedValue = CInt(txtHistoricoPadrao.Text)
+                cboHistoricoPadrao.SelectedValue = CShort(txtHistoricoPadrao.Text)
                 cmd_ok.Focus()
             Else
                 MessageBox.Show("Histórico não Cadastrado.", "Registro Inexistente!", MessageBoxButtons.OK, MessageBoxIcon.Information)

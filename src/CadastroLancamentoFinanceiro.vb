@@ -685,7 +685,7 @@ Friend Class CadastroLancamentoFinanceiro
             ' MaxLength 4 keeps a digit-only entry at 9999 at most, inside Short's 32767 limit for
             ' CShort.
             If HistoricoPadrao.LocalizarCodigo(CShort(Me.txtHistoricoPadrao.Text)) = True Then
-                Me.cboHistoricoPadrao.SelectedValue = CInt(Me.txtHistoricoPadrao.Text)
+                Me.cboHistoricoPadrao.SelectedValue = CShort(Me.txtHistoricoPadrao.Text)
                 Me.btnOk.Focus()
             Else
                 MessageBox.Show("Histórico não Cadastrado.", "Registro Inexistente!", MessageBoxButtons.OK, MessageBoxIcon.Information)

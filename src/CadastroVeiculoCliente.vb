@@ -117,7 +117,7 @@ Friend Class CadastroVeiculoCliente
         lCodigoCliente = VeiculoCliente.CodigoCliente
         lCodigoVeiculo = VeiculoCliente.CodigoVeiculo
 
-        cboCliente.SelectedValue = CStr(VeiculoCliente.CodigoCliente)
+        cboCliente.SelectedValue = VeiculoCliente.CodigoCliente
         txtCodigo.Text = VeiculoCliente.CodigoVeiculo
         txtNome.Text = VeiculoCliente.Nome
         txtCor.Text = VeiculoCliente.Cor

@@ -307,8 +307,8 @@ Friend Class ConsultaAbastecimento
             With dgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(Tabela)
-                .DataSource = MovimentoAbastecimento.MontaDS(lSQl)
-                .DataMember = "Movimento_Abastecimento"
+                ' Both at once: Mono's DataGrid, given DataSource and then DataMember, empties the table style.
+                .SetDataBinding(MovimentoAbastecimento.MontaDS(lSQl), "Movimento_Abastecimento")
             End With
 
         Catch

@@ -338,8 +338,7 @@ Friend Class ConsultaBaixaCheque
             With dgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(TableStyle)
-                .DataSource = MovimentoBaixaCheque.MontaDS(lSQl)
-                .DataMember = "Baixa_Cheque"
+                .SetDataBinding(MovimentoBaixaCheque.MontaDS(lSQl), "Baixa_Cheque")
             End With
         Catch ex As Exception
             MessageBox.Show(ErrorToString(), "Erro: MontaGrid.", MessageBoxButtons.OK, MessageBoxIcon.Error)

@@ -199,8 +199,8 @@ Public Class CupomComplementarConveniencia
             With dtgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = dsDadosGrid
-                .DataMember = "Table1"
+                ' Both at once: Mono's DataGrid, given DataSource and then DataMember, empties the table style.
+                .SetDataBinding(dsDadosGrid, "Table1")
             End With
             lQtdGrid = dsDadosGrid.Tables(0).Rows.Count
         Catch

@@ -6,6 +6,17 @@
 Public Class DataGridTeste
     Inherits System.Windows.Forms.DataGrid
 
+    ''' <summary>A new source keeps the grid's DataMember, as .NET's DataGrid does (Mono's drops
+    ''' it, and with it the table style's columns).</summary>
+    Public Shadows Property DataSource() As Object
+        Get
+            Return MyBase.DataSource
+        End Get
+        Set(ByVal Value As Object)
+            SetDataBinding(Value, DataMember)
+        End Set
+    End Property
+
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Enter And Not Me.DataSource Is Nothing Then
             Dim lGerente As CurrencyManager = CType(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager)

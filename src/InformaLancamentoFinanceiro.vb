@@ -127,7 +127,7 @@ Friend Class InformaLancamentoFinanceiro
 			txtCodigo.Text = Val(dgDados.Item(dgDados.CurrentRowIndex, 0))
             ' The grid and the combo are loaded into separate datasets, so a row is matched to a
             ' combo item by code value, not by position.
-            cboFinanceiro.SelectedValue = Val(txtCodigo.Text)
+            cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
 
 		End If
 	End Sub
@@ -221,7 +221,7 @@ Friend Class InformaLancamentoFinanceiro
 		' in the code box.
 		If Val(txtCodigo.Text) > 0 Then
             If LancamentoFinanceiro.LocalizarCodigo(Val(txtCodigo.Text)) Then
-                cboFinanceiro.SelectedValue = Val(txtCodigo.Text)
+                cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
             Else
                 MessageBox.Show("Lançamento financeiro não cadastrado.", "Atenção!", System.Windows.Forms.MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cboFinanceiro.SelectedIndex = -1

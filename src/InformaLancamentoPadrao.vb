@@ -190,7 +190,7 @@ Friend Class InformaLancamentoPadrao
         ' unchanged.
         If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
             Me.txtCodigo.Text = CStr(Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
-            Me.cboPadrao.SelectedValue = Val(txtCodigo.Text)
+            Me.cboPadrao.SelectedValue = CShort(Val(txtCodigo.Text))
         End If
 
     End Sub
@@ -331,7 +331,7 @@ Friend Class InformaLancamentoPadrao
         ' An empty or zero code skips the lookup and hands over to the name box.
         If Val(txtCodigo.Text) > 0 Then
             If LancamentoPadrao.LocalizarCodigo(lEmpresa, CShort(Val(txtCodigo.Text))) = True Then
-				cboPadrao.SelectedValue = Val(txtCodigo.Text)
+				cboPadrao.SelectedValue = CShort(Val(txtCodigo.Text))
 			Else
                 MessageBox.Show("Lançamento Padrão não cadastrado.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cboPadrao.SelectedIndex = -1

@@ -137,7 +137,7 @@ Friend Class InformaPortadorFinanceiro
 		' and Confirma judges that.
 		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			txtCodigo.Text = CStr(Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
-			cboFinanceiro.SelectedValue = Val(txtCodigo.Text)
+			cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
 		End If
 		
 	End Sub
@@ -239,7 +239,7 @@ Friend Class InformaPortadorFinanceiro
         ' An empty or zero code skips the lookup and moves on to the name.
         If Val(txtCodigo.Text) > 0 Then
             If PortadorFinanceiro.LocalizarCodigo(CShort(Val(txtCodigo.Text))) Then
-                cboFinanceiro.SelectedValue = Val(txtCodigo.Text)
+                cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
             Else
                 MessageBox.Show("Portador financeiro não cadastrado.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 cboFinanceiro.SelectedIndex = -1

@@ -332,8 +332,7 @@ Public Class MovimentoBaixaCartao
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
 
-                .DataSource = dsDadosGrid
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGrid, "Table1")
 
                 lQtdGrid = dsDadosGrid.Tables(0).Rows.Count
             End With
@@ -465,8 +464,7 @@ Public Class MovimentoBaixaCartao
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
 
-                .DataSource = dsDadosGrid
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGrid, "Table1")
 
                 lQtdGrid = dsDadosGrid.Tables(0).Rows.Count
             End With

@@ -149,15 +149,14 @@ Public Class MovimentoBaixaFaltaCaixa
                 linha.Item("Ordem") = dtvMovimento.Item(i).Item("Ordem")
                 ' This value is for display only. LoopBaixaFaltaCaixa takes the receipt date from
                 ' txtDataRecebimento.
-                linha.Item("DataBaixa") = preparaData(txtDataRecebimento.Text)
+                linha.Item("DataBaixa") = CDate(txtDataRecebimento.Text)
                 dsDadosGridDados.Tables(0).Rows.Add(linha)
                 dsDadosGridDados.AcceptChanges()
             Next
             With dtgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = dsDadosGridDados
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGridDados, "Table1")
             End With
             lQtdGridDados = dsDadosGridDados.Tables(0).Rows.Count
         Catch
@@ -243,8 +242,7 @@ Public Class MovimentoBaixaFaltaCaixa
             With dtgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = dsDadosGridDados
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGridDados, "Table1")
             End With
             lQtdGridDados = dsDadosGridDados.Tables(0).Rows.Count
         Catch
@@ -316,7 +314,7 @@ Public Class MovimentoBaixaFaltaCaixa
                         BaixaFaltaCaixa.Ordem = MovimentoFaltaCaixa.Ordem
                         ' Every row gets the same receipt date, read again from the text box
                         ' rather than from the grid's DataBaixa column.
-                        BaixaFaltaCaixa.DataBaixa = preparaData(txtDataRecebimento.Text)
+                        BaixaFaltaCaixa.DataBaixa = CDate(txtDataRecebimento.Text)
                         ' The settled copy is inserted before the open record is deleted, so a
                         ' failed insert leaves the open record untouched. No transaction spans the
                         ' two calls.

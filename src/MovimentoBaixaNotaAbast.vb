@@ -297,8 +297,7 @@ Public Class MovimentoBaixaNotaAbast
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
 
-                .DataSource = dsDadosGridDados
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGridDados, "Table1")
 
                 lQtdGridDados = dsDadosGridDados.Tables(0).Rows.Count()
 
@@ -414,8 +413,7 @@ Public Class MovimentoBaixaNotaAbast
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
 
-                .DataSource = dsDadosGridDados
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGridDados, "Table1")
 
                 lQtdGridDados = dsDadosGridDados.Tables(0).Rows.Count()
 
@@ -505,8 +503,7 @@ Public Class MovimentoBaixaNotaAbast
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyleRecebimento)
 
-                .DataSource = dsDadosGridRecebimento
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGridRecebimento, "Table1")
 
                 lQtdGridRecebimento = dsDadosGridRecebimento.Tables(0).Rows.Count()
 
@@ -538,7 +535,7 @@ Public Class MovimentoBaixaNotaAbast
         lDataBaixa = MovimentoFinanceiro.Data
         lNumeroMovRec = 0
 
-        cboCliente.SelectedValue = lCodigoCliente
+        cboCliente.SelectedValue = CInt(lCodigoCliente)
         txtDataRecebimento.Text = fMascaraData(MovimentoFinanceiro.Data)
         ' Complemento is written as "REF. A " & start & " A " & end. With both dates as
         ' 10-character dd/MM/yyyy text, the start occupies characters 8 to 17 and the end 21 to
@@ -644,7 +641,7 @@ Public Class MovimentoBaixaNotaAbast
                             BaixaNotaAbastecimento.Origem = MovimentoNotaAbastecimento.Origem
 
                             BaixaNotaAbastecimento.DataPagamento = txtDataRecebimento.Text
-                            BaixaNotaAbastecimento.ValorPago = dtgDados.Item(linha, 6)
+                            BaixaNotaAbastecimento.ValorPago = dtgDados.Item(linha, 7)
                             ' EstornaBaixa searches on this number ([Numero do Movimento do Caixa
                             ' Baixa]). It is whatever MovimentoFinanceiro.NumeroMovimento holds
                             ' after the last IncluiMovimentoFinanceiro call, and AtualizaTelaBaixa

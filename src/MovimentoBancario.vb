@@ -132,10 +132,10 @@ Friend Class MovimentoBancario
         lCxCodigoLancamentoPadrao = Val(RetiraString(8, StrAux))
 
         lData = lCxData
-        cboPortador.SelectedValue = 2
+        cboPortador.SelectedValue = CShort(2)
         txtData.Text = VB6.Format(lCxData, "dd/mm/yyyy")
         cboOperacao.Text = "C"
-        cboHistoricoPadrao.SelectedValue = 6
+        cboHistoricoPadrao.SelectedValue = CShort(6)
 
         If Funcao = "Incluir" Then
             btnNovo_Click(btnNovo, New System.EventArgs())
@@ -466,12 +466,12 @@ Friend Class MovimentoBancario
     End Sub
 
     Private Sub cmd_data_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_data.Click
-        Dim ucCalendario As Object
+        Dim ucCalendario As New bradeza_calendario
 
         gString = txtData.Text
 
         System.Windows.Forms.Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        ucCalendario.Show(1)
+        ucCalendario.ShowDialog()
         txtData.Text = RetiraGString(1)
 
         txtValor.Focus()

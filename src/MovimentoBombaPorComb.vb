@@ -267,8 +267,8 @@ Friend Class MovimentoBombaPorComb
             With dgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = lDs
-                .DataMember = lNomeTabela
+                ' Both at once: Mono's DataGrid, given DataSource and then DataMember, empties the table style.
+                .SetDataBinding(lDs, lNomeTabela)
                 lQtdGrid = lDs.Tables(0).Rows.Count
             End With
 
@@ -371,8 +371,8 @@ Friend Class MovimentoBombaPorComb
             With dgDados
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = lDS2
-                .DataMember = "Table1"
+                ' Both at once: Mono's DataGrid, given DataSource and then DataMember, empties the table style.
+                .SetDataBinding(lDS2, "Table1")
 
             End With
         Catch

@@ -506,8 +506,7 @@ Friend Class MovimentoCaixaPista
                 ' MappingName.
                 .TableStyles.Clear()
                 .TableStyles.Add(DtGridStyle)
-                .DataSource = DsDestino
-                .DataMember = "Table1"
+                .SetDataBinding(DsDestino, "Table1")
             End With
 
         Catch excp As Exception

@@ -128,8 +128,7 @@ Public Class MovimentoCustodiaCheque
                 ' raises an error on every reload.
                 .TableStyles.Clear()
                 .TableStyles.Add(lTableStyle)
-                .DataSource = dsDadosGrid
-                .DataMember = "Table1"
+                .SetDataBinding(dsDadosGrid, "Table1")
 
                 ' The count is set only after binding succeeds, so a failed load leaves it at
                 ' zero.

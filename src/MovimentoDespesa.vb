@@ -244,7 +244,7 @@ Friend Class MovimentoDespesa
         ' Islands are listed 1..N in PreencheCboIlha, so island 3 sits at index 2.
         cboIlha.SelectedIndex = MovDespesaCaixa.NumeroIlha - 1
         cboTipoMovimento.SelectedValue = MovDespesaCaixa.TipoMovimento
-        cboFornecedor.SelectedValue = CStr(MovDespesaCaixa.CodigoFornecedor)
+        cboFornecedor.SelectedValue = MovDespesaCaixa.CodigoFornecedor
         txt_valor.Text = VB6.Format(MovDespesaCaixa.Valor, "###,##0.00")
         txt_numero_documento.Text = MovDespesaCaixa.NumeroDocumento
         cbo_conta.SelectedValue = MovDespesaCaixa.CodigoConta

@@ -96,7 +96,7 @@ End Sub
         ' Keeps the key of the displayed record for a later Cancel or reload.
         lCodigoConvenio = ClienteConveniado.CodigoConvenio
         lCodigoConveniado = ClienteConveniado.CodigoConveniado
-        cboConvenio.SelectedValue = CStr(ClienteConveniado.CodigoConvenio)
+        cboConvenio.SelectedValue = ClienteConveniado.CodigoConvenio
         txtCodigo.Text = ClienteConveniado.CodigoConveniado
         txtNome.Text = ClienteConveniado.Nome
         ' Record fields stay read-only until Novo or Alterar enables them.

@@ -91,7 +91,7 @@ Friend Class cadastro_conta_bancaria
         lConta = ContaBancaria.Codigo
         txtCodigo.Text = ContaBancaria.Codigo
         txtNome.Text = ContaBancaria.Nome
-        CboBanco.SelectedValue = CStr(ContaBancaria.Banco)
+        CboBanco.SelectedValue = ContaBancaria.Banco
         txtAgencia.Text = ContaBancaria.Agencia
         ' Showing a record leaves the panel read-only. Only Novo and Alterar enable it again.
         GrpbDados.Enabled = False

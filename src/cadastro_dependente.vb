@@ -50,10 +50,10 @@ Friend Class cadastro_dependente
 
 
         txt_funcionario.Text = CStr(Dependente.CodigoFuncionario)
-        cboFuncionario.SelectedValue = CStr(Dependente.CodigoFuncionario)
+        cboFuncionario.SelectedValue = Dependente.CodigoFuncionario
         txt_codigo.Text = CStr(Dependente.CodigoDependente)
         txt_nome.Text = Dependente.Nome
-        cboGrauDependencia.SelectedValue = CStr(Dependente.GrauDependencia)
+        cboGrauDependencia.SelectedValue = Dependente.GrauDependencia
         ' In VB6.Format, "mm" after "dd" means month, giving e.g. 05/03/2010, which fits the mask
         ' layout.
         msk_data_nascimento.defaultText = VB6.Format(Dependente.DataNascimento, "dd/mm/yyyy")
@@ -427,9 +427,9 @@ TrataErro:
                     Exit Sub
                 End If
 
-                ' CStr(Val()) normalises the typed code to match the combo's ValueMember, e.g.
-                ' "007" becomes "7".
-                cboFuncionario.SelectedValue = CStr(Val(txt_funcionario.Text))
+                ' CShort(Val()) gives the typed code the type of the combo's ValueMember, e.g.
+                ' "007" becomes 7.
+                cboFuncionario.SelectedValue = CShort(Val(txt_funcionario.Text))
 
                 If lOpcao = 1 Then
                     CriaNovoDependente()
@@ -530,7 +530,7 @@ TrataErro:
         CentraForm(Me)
 
         ' The degree combo's SelectedValue is the Codigo column, which is why AtualTela assigns it
-        ' as a string code.
+        ' the degree's code.
         cboGrauDependencia.DataSource = GrauDependencia.MontaDS("SELECT Codigo, Nome FROM Grau_Dependencia ORDER BY Nome").Tables("Grau_Dependencia").DefaultView
         cboGrauDependencia.DisplayMember = "Nome"
         cboGrauDependencia.ValueMember = "Codigo"

@@ -459,11 +459,11 @@ Partial Friend Class cadastro_produto
         lCodigo = Produto.Codigo
 
 
-        cboGrupo.SelectedValue = CStr(Val(CStr(Produto.CodigoGrupo)))
+        cboGrupo.SelectedValue = Produto.CodigoGrupo
 
-        cboSubGrupo.SelectedValue = CStr(Val(CStr(Produto.CodigoSubGrupo)))
+        cboSubGrupo.SelectedValue = Produto.CodigoSubGrupo
 
-        cboAliquota.SelectedValue = CStr(Val(CStr(Produto.CodigoAliquota)))
+        cboAliquota.SelectedValue = Produto.CodigoAliquota
 
         ' Codes are padded to at least three digits, so 7 shows as "007".
         txt_codigo.Text = VB6.Format(Produto.Codigo, "#000")
@@ -624,7 +624,7 @@ Partial Friend Class cadastro_produto
 
         If TicketCarDePara.LocalizarCodigo(Produto.Codigo) Then
 
-            cboTCS.SelectedValue = Val(TicketCarDePara.CodigoTCS)
+            cboTCS.SelectedValue = TicketCarDePara.CodigoTCS
 
         End If
 

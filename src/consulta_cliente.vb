@@ -175,7 +175,7 @@ Erro_Atualiza_Grid:
         Dim lCont As Short
         Dim lConfCampo, lConfOperador, lConfExpressao As String
 
-        lConfCampo = "Razao Social"
+        lConfCampo = "[Razao Social]"
         lConfOperador = "Semelhante"
 
         ' Without a saved search the screen opens with Razao Social Semelhante "A", which lists
@@ -423,8 +423,7 @@ Erro_Atualiza_Grid:
                 .TableStyles.Add(style)
                 ' A failed query is reported here and not raised, so AtualizaGrid's handler never
                 ' sees it.
-                .DataSource = Cliente.MontaDS(lSQl)
-                .DataMember = "Cliente"
+                .SetDataBinding(Cliente.MontaDS(lSQl), "Cliente")
             End With
         Catch
             MessageBox.Show(ErrorToString(), "Erro: MontaGrid.", MessageBoxButtons.OK, MessageBoxIcon.Error)

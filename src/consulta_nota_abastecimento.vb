@@ -323,8 +323,7 @@ Friend Class consulta_nota_abastecimento
             'Ok, set the dgData together
             dg.TableStyles.Clear()
             dg.TableStyles.Add(ts)
-            dg.DataSource = MovNotaAbastecimento.MontaDS(Me.lSQl)
-            dg.DataMember = "Movimento_Nota_Abastecimento"
+            dg.SetDataBinding(MovNotaAbastecimento.MontaDS(Me.lSQl), "Movimento_Nota_Abastecimento")
             dg = Nothing
 
         Catch

@@ -173,9 +173,9 @@ Error_Handler:
 	
 	Private Sub MontaGrid()
 
-        dgDados.DataSource = Programa.MontaDS(lSQl)
-        ' The binding expects a table named Programa in the returned set.
-        dgDados.DataMember = "Programa"
+        ' The binding expects a table named Programa in the returned set; source and member are
+        ' set together, since Mono's grid drops its columns when they are set one after the other.
+        dgDados.SetDataBinding(Programa.MontaDS(lSQl), "Programa")
 
 
     End Sub

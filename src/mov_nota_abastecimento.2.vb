@@ -378,7 +378,7 @@ Partial Friend Class mov_nota_abastecimento
 		
 		txt_produto.Text = MovNotaAbastecimento.CodigoProduto2
 		If Produto.LocalizarCodigo(lCodigoProduto) Then
-			cboProduto.SelectedValue = CStr(MovNotaAbastecimento.CodigoProduto2)
+			cboProduto.SelectedValue = MovNotaAbastecimento.CodigoProduto2
 			' Group 4 products become read-only only when lBloqueiaCombustivel is set.
 			If lBloqueiaCombustivel And Produto.CodigoGrupo = 4 Then
 				txt_produto.Enabled = False

@@ -239,7 +239,7 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub btnAlterar_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub btnAlterar_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnAlterar.Click
 
         GravaAuditoria(1, Name, 3, "")
         ' lOpcao marks the form state: 2 while editing, 3 while deleting, 0 when idle.
@@ -258,7 +258,7 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub btnAnterior_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub btnAnterior_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnAnterior.Click
         GravaAuditoria(1, Name, 13, "")
         If MovNotaAbastecimento.LocalizarAnterior Then
             AtualizaTela()
@@ -269,7 +269,7 @@ Partial Friend Class mov_nota_abastecimento
         End If
     End Sub
 
-    Private Sub btnCancelar_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub btnCancelar_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnCancelar.Click
 
         GravaAuditoria(1, Name, 9, "")
         ' A cash period above zero means the form works within a cash context, so cancelling
@@ -297,7 +297,7 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub btnExcluir_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub btnExcluir_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnExcluir.Click
 
         GravaAuditoria(1, Name, 4, "")
 
@@ -344,7 +344,7 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub btnImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub btnImprimir_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImprimir.Click
 
         lLocal = 0
         lLocal = 1
@@ -358,7 +358,7 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub btnNovo_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs)
+    Private Sub btnNovo_Click(ByVal eventSender As Object, ByVal eventArgs As EventArgs) Handles btnNovo.Click
 
         If gNomeEmpresa Like "*ALVORADA*" Then
             CorrigeNotaZerado()

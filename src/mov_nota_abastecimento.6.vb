@@ -5,7 +5,7 @@ Partial Class mov_nota_abastecimento
 	
 	Public WithEvents btnAnterior As System.Windows.Forms.Button
 	
-	Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOk.Click
 		Try
 			
 			If txt_cliente.text = "" And Val(cboCliente.selectedvalue) > 0 Then
@@ -160,7 +160,7 @@ Partial Class mov_nota_abastecimento
 		End Try
 	End Sub
 	
-	Private Sub btnPesquisa_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnPesquisa_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPesquisa.Click
 		Dim ConsultaNotaAbastecimento As New consulta_nota_abastecimento
 		
 		Call GravaAuditoria(1, Me.Name, 5, "")
@@ -183,7 +183,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub btnPrimeiro_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnPrimeiro_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnPrimeiro.Click
 		Call GravaAuditoria(1, Me.Name, 12, "")
 		
 		If MovNotaAbastecimento.LocalizarPrimeiro Then
@@ -196,7 +196,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub btnProximo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnProximo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnProximo.Click
 		Call GravaAuditoria(1, Me.Name, 14, "")
 		
 		If MovNotaAbastecimento.LocalizarProximo Then
@@ -208,11 +208,11 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub btnSair_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnSair_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnSair.Click
 		Me.Close()
 	End Sub
 	
-	Private Sub btnUltimo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub btnUltimo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnUltimo.Click
 		Call GravaAuditoria(1, Me.Name, 15, "")
 		
 		If MovNotaAbastecimento.LocalizarUltimo(gEmpresa) Then
@@ -224,7 +224,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub cboIlha_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub cboIlha_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboIlha.KeyPress
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 		' Enter moves the focus. Setting KeyAscii to 0 marks the key as handled so the control
 		' never receives it.
@@ -259,7 +259,7 @@ Partial Class mov_nota_abastecimento
 		Call SendMessageLong(Me.cbo_tipo_movimento.Handle.ToInt32, &H14F&, -1, 0)
 	End Sub
 	
-	Private Sub cboProduto_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cboProduto_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboProduto.Leave
 		
 		If lOpcao = 1 Then
 			' A typed name that is not in the list is looked up by name and selected if found.
@@ -331,13 +331,13 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub cboClienteConveniado_Enter(ByVal sender As Object, ByVal e As System.EventArgs)
+	Private Sub cboClienteConveniado_Enter(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboClienteConveniado.Enter
 		If lOpcao > 0 Then
 			lVezes = 0
 		End If
 	End Sub
 	
-	Private Sub cboClienteConveniado_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub cboClienteConveniado_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboClienteConveniado.KeyPress
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 		If KeyAscii = 13 Then
 			KeyAscii = 0
@@ -348,7 +348,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub cboClienteConveniado_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cboClienteConveniado_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboClienteConveniado.Leave
 		
 		' The body only runs on the first Leave since the last Enter. When
 		' txt_cliente_conveniado_Leave calls this directly, it has already raised the count to 1,
@@ -386,7 +386,7 @@ Partial Class mov_nota_abastecimento
 		
 	End Sub
 	
-	Private Sub cboCliente_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs)
+	Private Sub cboCliente_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cboCliente.Leave
 		If lOpcao > 0 Then
 			
 			' A typed name that is not in the list is looked up by name and selected if found.
@@ -435,7 +435,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub cboCliente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub cboCliente_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboCliente.KeyPress
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 		If KeyAscii = 13 Then
 			KeyAscii = 0
@@ -446,7 +446,7 @@ Partial Class mov_nota_abastecimento
 		End If
 	End Sub
 	
-	Private Sub cboProduto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub cboProduto_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboProduto.KeyPress
 		Dim KeyAscii As Short = Asc(e.KeyChar)
 		If KeyAscii = 13 Then
 			KeyAscii = 0

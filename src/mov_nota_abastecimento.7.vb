@@ -27,7 +27,7 @@ Partial Friend Class mov_nota_abastecimento
                         txt_cliente.Focus()
                     Else
 
-                        cboCliente.SelectedValue = Val(txt_cliente.Text)
+                        cboCliente.SelectedValue = CInt(Val(txt_cliente.Text))
 
                         ' Covenant code 1 skips the member list and clears any member already
                         ' chosen.
@@ -61,12 +61,12 @@ Partial Friend Class mov_nota_abastecimento
         End If
 	End Sub
 
-	Private Sub txtNumeroCupom_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub txtNumeroCupom_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNumeroCupom.Enter
 		txtNumeroCupom.SelectionStart = 0
 		txtNumeroCupom.SelectionLength = Len(txtNumeroCupom.Text)
 	End Sub
 	
-	Private Sub txtNumeroCupom_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+	Private Sub txtNumeroCupom_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtNumeroCupom.KeyPress
 		' Enter is turned into 0 before ValidaInteiro, so it only moves focus. Any key left at 0
 		' is swallowed through Handled.
 		Dim KeyAscii As Short = Asc(e.KeyChar)
@@ -80,7 +80,7 @@ Partial Friend Class mov_nota_abastecimento
 		End If
 	End Sub
 
-	Private Sub txtNumeroCupom_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub txtNumeroCupom_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNumeroCupom.Leave
 		If txt_numero_nota.Text <> "" Then
 			txtNumeroCupom.Text = Format(fValidaValor(txtNumeroCupom.Text), "###,###,##0")
 		Else
@@ -116,7 +116,7 @@ Partial Friend Class mov_nota_abastecimento
         End If
     End Sub
 
-    Private Sub txtOrdem_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtOrdem_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOrdem.Enter
 
         ' The order is recalculated every time the field is entered, so a value typed here earlier
         ' is replaced on re-entry. A blank date or a note number of zero gives 1.
@@ -129,7 +129,7 @@ Partial Friend Class mov_nota_abastecimento
         txtOrdem.SelectionLength = Len(txtOrdem.Text)
     End Sub
 
-    Private Sub txtOrdem_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtOrdem_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtOrdem.KeyPress
 
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
@@ -142,7 +142,7 @@ Partial Friend Class mov_nota_abastecimento
         End If
     End Sub
 
-    Private Sub txtOrdem_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtOrdem_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtOrdem.Leave
 
         If txtOrdem.Text.Trim.Length = 0 Then
             txtOrdem.Text = "1"
@@ -328,7 +328,7 @@ Partial Friend Class mov_nota_abastecimento
         txt_valor_unitario.Text = VB6.Format(txt_valor_unitario.Text, "###,##0.0000")
     End Sub
 
-    Private Sub txtDataAbastecimento_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtDataAbastecimento_Enter(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDataAbastecimento.Enter
         ' Only digits are accepted while editing, so the mask is removed on entry and restored on
         ' leave. The first two characters are selected for overtyping.
         txtDataAbastecimento.Text = fDesmascaraData(txtDataAbastecimento.Text)
@@ -336,7 +336,7 @@ Partial Friend Class mov_nota_abastecimento
         txtDataAbastecimento.SelectionLength = 2
     End Sub
 
-    Private Sub txtDataAbastecimento_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtDataAbastecimento_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtDataAbastecimento.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -348,15 +348,15 @@ Partial Friend Class mov_nota_abastecimento
         End If
     End Sub
 
-    Private Sub txtDataAbastecimento_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtDataAbastecimento_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtDataAbastecimento.Leave
         txtDataAbastecimento.Text = fMascaraData(txtDataAbastecimento.Text)
     End Sub
 
-    Private Sub txtPlacaLetra_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPlacaLetra_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPlacaLetra.GotFocus
         txtPlacaLetra.SelectAll()
     End Sub
 
-    Private Sub txtPlacaLetra_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPlacaLetra_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPlacaLetra.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -369,11 +369,11 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub txtPlacaNumero_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtPlacaNumero_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtPlacaNumero.GotFocus
         txtPlacaNumero.SelectAll()
     End Sub
 
-    Private Sub txtPlacaNumero_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtPlacaNumero_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtPlacaNumero.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -386,11 +386,11 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub txtKmVeiculo_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtKmVeiculo_GotFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtKmVeiculo.GotFocus
         txtKmVeiculo.SelectAll()
     End Sub
 
-    Private Sub txtKmVeiculo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
+    Private Sub txtKmVeiculo_KeyPress(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles txtKmVeiculo.KeyPress
         Dim KeyAscii As Short = Asc(e.KeyChar)
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -403,13 +403,13 @@ Partial Friend Class mov_nota_abastecimento
 
     End Sub
 
-    Private Sub txtKmVeiculo_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub txtKmVeiculo_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtKmVeiculo.Leave
         If txtKmVeiculo.Text.Length > 0 Then
             txtKmVeiculo.Text = FormatNumber(CLng(txtKmVeiculo.Text), 0, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
         End If
     End Sub
 
-    Private Sub dgDados_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub dgDados_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dgDados.DoubleClick
 
     End Sub
 End Class

@@ -1125,7 +1125,7 @@ Partial Friend Class movimento_vale_abastecimento_emitido
         ' An unknown code keeps focus on the code field until it is corrected or cleared.
         If Not txtCodigoFuncionario.Text.Trim = "" Then
             If Funcionario.LocalizarCodigo(gEmpresa, CInt(txtCodigoFuncionario.Text)) Then
-                cboFuncionario.SelectedValue = CInt(txtCodigoFuncionario.Text)
+                cboFuncionario.SelectedValue = CShort(txtCodigoFuncionario.Text)
                 cboDocumentoOrigem.Focus()
             Else
                 MessageBox.Show("Funcionario não Cadastrado.", "Registro Inexistente!", MessageBoxButtons.OK, MessageBoxIcon.Information)

@@ -85,6 +85,11 @@ Namespace OleDb
             ' CREATE [NON]CLUSTERED INDEX and DROP INDEX table.index
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\b(?:NON)?CLUSTERED\s+(?=INDEX\b)", "", Text.RegularExpressions.RegexOptions.IgnoreCase)
             lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\bDROP\s+INDEX\s+\w+\.(\w+)", "DROP INDEX $1", Text.RegularExpressions.RegexOptions.IgnoreCase)
+            ' ORDER BY table.alias: SQL Server (compatibility level 80) binds a prefixed name to the
+            ' select list's alias of that name, the prefix ignored; SQLite takes the alias alone.
+            Dim lApelidos As New HashSet(Of String)(Text.RegularExpressions.Regex.Matches(lSQL, "\bAS\s+(\w+)", Text.RegularExpressions.RegexOptions.IgnoreCase).Cast(Of Text.RegularExpressions.Match).Select(Function(m) m.Groups(1).Value), StringComparer.OrdinalIgnoreCase)
+            lSQL = Text.RegularExpressions.Regex.Replace(lSQL, "\bORDER\s+BY\b[^()]*", Function(o) Text.RegularExpressions.Regex.Replace(o.Value, "\b\w+\.(\w+)\b",
+                Function(m) If(lApelidos.Contains(m.Groups(1).Value), m.Groups(1).Value, m.Value)), Text.RegularExpressions.RegexOptions.IgnoreCase)
             lSQL = TraduzTop(lSQL)
             lSQL = Servidor.Traduz(lSQL, pConexao)
             Return Text.RegularExpressions.Regex.Replace(lSQL, "[\x01\x02](\d+)[\x01\x02]", Function(m) lPartes(CInt(m.Groups(1).Value)))

@@ -1,9 +1,9 @@
 <Assembly: CollectionBehavior(DisableTestParallelization:=True)>
 
 ''' <summary>
-''' The run folder every test works in, prepared once as the start command prepares one: Sgp.ini
-''' from db/Sgp.ini, the link C: to /, the databases created from db/*.sql (see CriaBanco), the
-''' folder as the working folder and as the OLE DB stand-in's data folder, pt-BR culture, the connection open.
+''' The run folder every test works in, prepared once by the start command (start.sh -p): its
+''' settings, links and databases; then the folder as the working folder and as the OLE DB
+''' stand-in's data folder, pt-BR culture, the connection open.
 ''' </summary>
 Public Module Ambiente
 
@@ -23,11 +23,9 @@ Public Module Ambiente
         If mPronto Then Return
         mPronto = True
         Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
-        IO.Directory.CreateDirectory(Pasta)
-        Process.Start("ln", "-sfn / """ & Pasta & "C:""").WaitForExit()
-        IO.File.WriteAllText(Pasta & "c:\Bradeza.Net\Sgp.ini", IO.File.ReadAllText(IO.Path.Combine(Raiz(), "db", "Sgp.ini")).Replace("{PASTA}", Pasta))
-        CriaBanco("sgp_data")
-        CriaBanco("sgp_comunica")
+        ' rm, which removes the link C: and not what it points at.
+        Process.Start("rm", "-rf """ & Pasta & """").WaitForExit()
+        Process.Start(New ProcessStartInfo("bash", """" & IO.Path.Combine(Raiz(), "start.sh") & """ -p """ & Pasta & """") With {.UseShellExecute = False}).WaitForExit()
         Environment.SetEnvironmentVariable("SGP_DADOS", Pasta)
         IO.Directory.SetCurrentDirectory(Pasta)
         Call New CadastroDLL.CConexao().AbreConexao()

@@ -11,8 +11,13 @@ Public Class InicioTests
         If mPronto Then Return
         mPronto = True
         ' What start.sh adds to a run folder: the stand-ins' databases, the ODBC driver, the skins.
-        Process.Start(New ProcessStartInfo("bash", """" & IO.Path.Combine(Ambiente.Raiz(), "start.sh") & """ -p """ & Ambiente.Pasta & """") With {.UseShellExecute = False}).WaitForExit()
+        Script("start.sh", "-p", Ambiente.Pasta)
         Environment.SetEnvironmentVariable("ODBCSYSINI", Ambiente.Pasta)
+    End Sub
+
+    ''' <summary>Runs one of the repository's scripts (start.sh, stubs/menu.sh) to its end.</summary>
+    Private Shared Sub Script(ByVal pScript As String, ParamArray pArgumentos() As String)
+        Process.Start(New ProcessStartInfo("bash", String.Join(" ", {IO.Path.Combine(Ambiente.Raiz(), pScript)}.Concat(pArgumentos).Select(Function(a) """" & a & """"))) With {.UseShellExecute = False}).WaitForExit()
     End Sub
 
     ''' <summary>Runs the mail servers' stand-in on the folder's mail as start.sh does, during pAcao.</summary>
@@ -90,6 +95,111 @@ Public Class InicioTests
         Assert.Equal("96100000", lLinha(0))
         Assert.Equal("12.5", Convert.ToString(lLinha(1)).Replace(",", "."))
         Assert.True(lMobile.FechaConexao())
+    End Sub
+
+    ''' <summary>xdotool on the test's display; what it prints.</summary>
+    Private Function Xdotool(ByVal pArgumentos As String) As String
+        Dim lXdotool As Process = Process.Start(New ProcessStartInfo("xdotool", pArgumentos) With {.UseShellExecute = False, .RedirectStandardOutput = True, .RedirectStandardError = True})
+        Dim lSaida As String = lXdotool.StandardOutput.ReadToEnd()
+        lXdotool.WaitForExit()
+        Return lSaida.Trim()
+    End Function
+
+    ''' <summary>Waits for the window whose title matches pTitulo and presses pTecla on it.</summary>
+    Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
+        Dim lLimite As Date = Now.AddSeconds(30)
+        Dim lJanela As String = ""
+        ' Windows come and go while xdotool reads the tree, which fails that search: retried.
+        Do While lJanela = ""
+            Assert.True(Now < lLimite, "Nenhuma janela " & pTitulo)
+            Threading.Thread.Sleep(200)
+            lJanela = Xdotool("search --onlyvisible --name """ & pTitulo & """")
+        Loop
+        Xdotool("windowactivate --sync " & lJanela.Split(CChar(vbLf))(0) & " key " & pTecla)
+    End Sub
+
+    <Fact>
+    Public Sub InicioAbreATelaPedidaPeloMenuETerminaComFinalizaSgp()
+        Dim lPasta As String = Ambiente.Pasta & "inicio/"
+        Script("start.sh", "-p", lPasta)
+        Dim lInicio As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sgp_cadastro.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = lPasta}
+        lInicio.EnvironmentVariables("SGP_DADOS") = lPasta
+        lInicio.EnvironmentVariables("LANG") = "pt_BR.UTF-8"
+        lInicio.EnvironmentVariables("ODBCSYSINI") = lPasta
+        ' The mail server answers the first check for new mail.
+        ComCorreio(Sub()
+                       Dim lPrograma As Process = Process.Start(lInicio)
+                       Try
+                           ' The day's backup, made at the start, says it is done.
+                           Tecla("^C.*pia Conclu", "Return")
+                           Script("stubs/menu.sh", "cadastro_banco", lPasta)
+                           ' Timer1 waits while a screen it opened is open: the screen is closed first.
+                           Tecla("^Cadastro de Bancos$", "Escape")
+                           Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                           Assert.True(lPrograma.WaitForExit(30000))
+                       Finally
+                           If Not lPrograma.HasExited Then lPrograma.Kill()
+                       End Try
+                   End Sub)
+        Assert.True(IO.File.Exists(lPasta & "C:\Bradeza.Net\Backup\sgp_data.bak"))
+        ' The finish request is taken off before the program ends.
+        Assert.False(IO.File.Exists(lPasta & "sgp_cadastro.ini"))
+    End Sub
+
+    ''' <summary>A background MenuPersonalizado whose Timer1 answers requests until pFeito or 10
+    ''' seconds; the screens it opens are answered by Telas.Dialogo.</summary>
+    Private Sub Atende(ByVal pFeito As Func(Of Boolean))
+        ' What the start's Load sets before its timer runs.
+        ChamaDrive()
+        bdSqlServer = True
+        Using lMenu As New MenuPersonalizado
+            lMenu.Timer1.Enabled = True
+            Dim lLimite As Date = Now.AddSeconds(10)
+            Do Until pFeito() OrElse Now > lLimite
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            Loop
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PedidoDoMenuAntesDoPedidoDoCaixaQueRecebeOk()
+        Telas.Atende()
+        Dim lPedidoCaixa As String = Ambiente.Pasta & "VB.NET2008_VB.NET2003.ini"
+        IO.File.WriteAllText(lPedidoCaixa, "[CAIXA]" & vbCrLf & "Nome do Programa=MovimentoObservacao" & vbCrLf & "dados=7|@|" & vbCrLf)
+        Script("stubs/menu.sh", "cadastro_banco", Ambiente.Pasta)
+        ' Each screen as it opens, with the request files still on disk.
+        Dim lAbertas As New List(Of String)
+        Telas.Dialogo = Function(pTela As Form) As DialogResult
+                            lAbertas.Add(pTela.Name & " " & IO.File.Exists(Ambiente.Pasta & "sgp_cadastro.ini") & " " & IO.File.Exists(lPedidoCaixa))
+                            Return DialogResult.Cancel
+                        End Function
+        Atende(Function() lAbertas.Count = 2)
+        Assert.Equal({"cadastro_banco False True", "MovimentoObservacao False False"}, lAbertas)
+        Assert.Equal("7|@|", sgp_variaveis_globais.gStringChamada)
+        Assert.Equal("OK" & vbLf, IO.File.ReadAllText(Ambiente.Pasta & "Retorno_VB.NET2003.ini"))
+        IO.File.Delete(Ambiente.Pasta & "Retorno_VB.NET2003.ini")
+    End Sub
+
+    <Fact>
+    Public Sub RotinaDeEmailEnviaAFilaAteOQueAindaSeEscreve()
+        Telas.Atende()
+        ' Company 0 comes first in the queue.
+        For Each lEmail As CadastroDLL.cEmailEnviado In {
+                New CadastroDLL.cEmailEnviado With {.Numero = 1, .EmailDestinatario = "fila@localhost", .Assunto = "Antigo", .CriadoEm = Now.AddMinutes(-10)},
+                New CadastroDLL.cEmailEnviado With {.Numero = 2, .EmailDestinatario = "fila@localhost", .Assunto = "Escrevendo", .CriadoEm = Now},
+                New CadastroDLL.cEmailEnviado With {.Numero = 3, .EmailDestinatario = "fila@localhost", .Assunto = "Pronto", .CriadoEm = Now, .EmailConcluido = True}}
+            Assert.True(lEmail.Incluir())
+        Next
+        Script("stubs/menu.sh", "MovimentoEnviaMensagemEmailRotina", Ambiente.Pasta)
+        Atende(Function() Not IO.File.Exists(Ambiente.Pasta & "sgp_cadastro.ini"))
+        ' Unfinished after 5 minutes goes as it stands; unfinished before that stops the queue.
+        Dim lFila As DataTable = Ambiente.Consulta("SELECT [Email Enviado], [Enviado Em] FROM EmailEnviado WHERE Empresa = 0 ORDER BY Numero")
+        Assert.Equal({True, False, False}, lFila.Rows.Cast(Of DataRow)().Select(Function(r) CBool(r(0))).ToArray())
+        Assert.True(Now - CDate(lFila.Rows(0)(1)) < TimeSpan.FromMinutes(1))
+        Assert.Contains(Ambiente.Consulta("SELECT Observacao FROM Auditoria WHERE [Nome Interno do Programa] = 'MenuPersonalizado' AND Operacao = 30").Rows.Cast(Of DataRow)(),
+                        Function(r) CStr(r(0)) Like "*P/:fila@localhost - Antigo")
+        Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 0")
     End Sub
 
 End Class
