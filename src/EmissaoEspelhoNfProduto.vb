@@ -92,9 +92,7 @@ Public Class EmissaoEspelhoNfProduto
             ' TipoEntrada take the type of Unidade. Its row is never copied.
             dsDados = EntradaProduto.MontaDS(lSQl)
 
-            ' Named as its table, which Mono's DataGrid needs to keep the table style's columns when
-            ' the grid is bound again (another date).
-            dsDadosGrid = New DataSet("Table1")
+            dsDadosGrid = New DataSet
             ' A DataTable created without a name becomes "Table1" when added to the DataSet.
             ' CriaColunasGrid and DataMember both rely on that name.
             dsDadosGrid.Tables.Add(tbDados)

@@ -391,7 +391,7 @@ Partial Public Class MovimentoComunicacaoGIC
                     MovimentoOcorrencia.CodigoComunicacao = dsDadosComunicacao.Tables(0).DefaultView.Item(Indice).Item("Codigo")
                     ' The creation time is built as text from today's date and the current time,
                     ' then parsed back with CDate.
-                    MovimentoOcorrencia.Criadaem = CDate(preparaData(Now.Date) & " " & preparaHora(Now))
+                    MovimentoOcorrencia.Criadaem = CDate(Format(Now.Date, "dd/MM/yyyy") & " " & Format(Now, "HH:mm:ss"))
                     MovimentoOcorrencia.Texto = ""
                     MovimentoOcorrencia.CodigoUsuarioGlobal = gUsuarioGlobal           ' código de identificação do Usuario Global Remetente da Comunicação
                     MovimentoOcorrencia.CodigoUsuarioLocal = UsuarioComunicacao.CodigoLocal

@@ -39,19 +39,19 @@ Public Class ClienteTests
 
     <Fact>
     Public Sub ClienteNavegaNaOrdemDoCodigoEPropoeOCodigoSeguinte()
-        For Each lCodigo As Integer In {9913, 9911, 9912}
+        For Each lCodigo As Integer In {999913, 999911, 999912}
             Assert.True(New CadastroDLL.cCliente With {.Codigo = lCodigo, .RazaoSocial = "CLIENTE " & lCodigo}.Incluir())
         Next
         Dim lCliente As New CadastroDLL.cCliente
-        Assert.Equal(9914, lCliente.ProximoCodigo())
+        Assert.Equal(999914, lCliente.ProximoCodigo())
         Assert.True(lCliente.LocalizarUltimo())
-        Assert.Equal(9913, lCliente.Codigo)
+        Assert.Equal(999913, lCliente.Codigo)
         Assert.True(lCliente.LocalizarAnterior())
-        Assert.Equal(9912, lCliente.Codigo)
+        Assert.Equal(999912, lCliente.Codigo)
         Assert.True(lCliente.LocalizarAnterior())
-        Assert.Equal(9911, lCliente.Codigo)
+        Assert.Equal(999911, lCliente.Codigo)
         Assert.True(lCliente.LocalizarProximo())
-        Assert.Equal("CLIENTE 9912", lCliente.RazaoSocial)
+        Assert.Equal("CLIENTE 999912", lCliente.RazaoSocial)
         Assert.True(lCliente.LocalizarUltimo())
         Assert.False(lCliente.LocalizarProximo())
         Assert.True(lCliente.LocalizarPrimeiro())

@@ -3,15 +3,11 @@
 ''' mobile database read over ODBC (cConexaoAzureMobile).</summary>
 Public Class InicioTests
 
-    Private Shared mPronto As Boolean
-    Private ReadOnly mPastaCorreio As String = Ambiente.Pasta & "correio/"
+    Private Shared ReadOnly mPastaCorreio As String = Ambiente.Pasta & "correio/"
 
     Public Sub New()
         Ambiente.Prepara()
-        If mPronto Then Return
-        mPronto = True
-        ' What start.sh adds to a run folder: the stand-ins' databases, the ODBC driver, the skins.
-        Script("start.sh", "-p", Ambiente.Pasta)
+        ' As start.sh exports it: the folder's list of ODBC drivers.
         Environment.SetEnvironmentVariable("ODBCSYSINI", Ambiente.Pasta)
     End Sub
 
@@ -21,7 +17,7 @@ Public Class InicioTests
     End Sub
 
     ''' <summary>Runs the mail servers' stand-in on the folder's mail as start.sh does, during pAcao.</summary>
-    Private Sub ComCorreio(ByVal pAcao As Action)
+    Friend Shared Sub ComCorreio(ByVal pAcao As Action)
         Dim lCorreio As Process = Process.Start(New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "correio.exe") & """ """ & mPastaCorreio & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
         Try
             Assert.Equal("pronto", lCorreio.StandardOutput.ReadLine())
