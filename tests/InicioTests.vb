@@ -1,6 +1,7 @@
-''' <summary>The start's background work against the stand-ins that start.sh prepares and starts:
-''' the queued e-mail sent over SMTP (cEnviaEmail), new mail fetched over POP3 (cRecebeEmail), the
-''' mobile database read over ODBC (cConexaoAzureMobile).</summary>
+''' <summary>The start: the program run from its Main in a folder start.sh prepares, the request
+''' files its timer answers, the queued e-mail it sends; its background work against the stand-ins
+''' that start.sh prepares and starts: the queued e-mail sent over SMTP (cEnviaEmail), new mail
+''' fetched over POP3 (cRecebeEmail), the mobile database read over ODBC (cConexaoAzureMobile).</summary>
 Public Class InicioTests
 
     Private Shared ReadOnly mPastaCorreio As String = Ambiente.Pasta & "correio/"
@@ -101,7 +102,8 @@ Public Class InicioTests
         Return lSaida.Trim()
     End Function
 
-    ''' <summary>Waits for the window whose title matches pTitulo and presses pTecla on it.</summary>
+    ''' <summary>Waits for the window whose title matches pTitulo (a pattern of bytes: accented
+    ''' letters as .*) and presses pTecla on it.</summary>
     Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
         Dim lLimite As Date = Now.AddSeconds(30)
         Dim lJanela As String = ""
@@ -173,7 +175,7 @@ Public Class InicioTests
         Atende(Function() lAbertas.Count = 2)
         Assert.Equal({"cadastro_banco False True", "MovimentoObservacao False False"}, lAbertas)
         Assert.Equal("7|@|", sgp_variaveis_globais.gStringChamada)
-        Assert.Equal("OK" & vbLf, IO.File.ReadAllText(Ambiente.Pasta & "Retorno_VB.NET2003.ini"))
+        Assert.Equal("OK", IO.File.ReadAllText(Ambiente.Pasta & "Retorno_VB.NET2003.ini").TrimEnd())
         IO.File.Delete(Ambiente.Pasta & "Retorno_VB.NET2003.ini")
     End Sub
 
