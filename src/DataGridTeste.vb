@@ -6,14 +6,23 @@
 Public Class DataGridTeste
     Inherits System.Windows.Forms.DataGrid
 
-    ''' <summary>A new source keeps the grid's DataMember, as .NET's DataGrid does (Mono's drops
-    ''' it, and with it the table style's columns).</summary>
+    ''' <summary>A new source keeps the grid's DataMember when it has that member, as .NET's
+    ''' DataGrid does (Mono's drops it, and with it the table style's columns); a source without
+    ''' it (a DataView after a DataSet's table) is bound alone, as in .NET.</summary>
     Public Shadows Property DataSource() As Object
         Get
             Return MyBase.DataSource
         End Get
         Set(ByVal Value As Object)
-            SetDataBinding(Value, DataMember)
+            Dim lMembro As String = DataMember
+            If Value IsNot Nothing AndAlso lMembro <> "" Then
+                Try
+                    Dim lGerente As BindingManagerBase = BindingContext(Value, lMembro)
+                Catch
+                    lMembro = ""
+                End Try
+            End If
+            SetDataBinding(Value, lMembro)
         End Set
     End Property
 
