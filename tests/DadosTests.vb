@@ -8,13 +8,16 @@ Public Class DadosTests
 
     <Fact>
     Public Sub AuditoriaGravaQuemOQueEQuando()
-        Dim lAuditoria As New CadastroDLL.cAuditoria With {.CodigoUsuario = 7, .Data = #12/15/2026#, .Hora = #10:30:00 AM#, .Sequencia = 1,
-                                                           .NomeInternoPrograma = "cadastro_banco", .Operacao = 10, .Computador = "caixa1", .Observacao = "Codigo:3"}
-        Assert.True(lAuditoria.Incluir())
-        Dim lLinha As DataRow = Ambiente.Consulta("SELECT * FROM Auditoria WHERE [Codigo do Usuario] = 7").Rows(0)
+        gUsuario = 7007
+        Dim lAntes As Date = Now.AddSeconds(-1)
+        Assert.True(GravaAuditoria(1, "cadastro_banco", 10, "Codigo:3"))
+        Dim lLinha As DataRow = Ambiente.Consulta("SELECT * FROM Auditoria WHERE [Codigo do Usuario] = 7007").Rows(0)
         Assert.Equal("cadastro_banco", lLinha("Nome Interno do Programa"))
-        Assert.Equal(#12/15/2026#, lLinha("Data"))
-        Assert.Equal(New TimeSpan(10, 30, 0), CDate(lLinha("Hora")).TimeOfDay)
+        Assert.Equal(10, CInt(lLinha("Operacao")))
+        Assert.Equal("Codigo:3", lLinha("Observacao"))
+        Assert.Equal(Today, lLinha("Data"))
+        Assert.InRange(CDate(lLinha("Hora")).TimeOfDay, lAntes.TimeOfDay, Now.TimeOfDay)
+        Assert.StartsWith(Mid(Net.Dns.GetHostName, 1, 14), CStr(lLinha("Computador")))
     End Sub
 
     <Fact>
