@@ -324,7 +324,7 @@ Partial Public Class EmissaoAbastecimentoAutomacao
         sFormat.LineAlignment = StringAlignment.Center
 
         ' Draw the string in the rectangle.
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, RectF, sFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, RectF, sFormat)
 
     End Sub
 

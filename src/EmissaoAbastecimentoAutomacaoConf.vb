@@ -343,7 +343,7 @@ Public Class EmissaoAbastecimentoAutomacaoConf
         lFormato.LineAlignment = StringAlignment.Center
         ' Drawing goes through lE, so this works only inside a PrintPage call after LoopRelatorio
         ' has set lE.
-        lE.Graphics.DrawString(pString, pFont, System.Drawing.Brushes.Black, lRect, lFormato)
+        DesenhaTexto(lE.Graphics, pString, pFont, System.Drawing.Brushes.Black, lRect, lFormato)
 
     End Sub
 

@@ -286,7 +286,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                 stringFormat.Alignment = StringAlignment.Far
         End Select
         stringFormat.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, _
+        DesenhaTexto(lE.Graphics, pString, pFont, _
              Brushes.Black, pRect, stringFormat)
     End Sub
     ''' <summary>

@@ -223,7 +223,7 @@ Public Class EmissaoCartaAniversariante
         End Select
         StringPrint.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, EstruturaTexto, StringPrint)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, EstruturaTexto, StringPrint)
     End Sub
 
 

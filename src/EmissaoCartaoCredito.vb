@@ -352,7 +352,7 @@ Public Class EmissaoCartaoCredito
         End Select
         Sf.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, Rect, Sf)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, Rect, Sf)
     End Sub
 
     Private Sub ImprimeTotal(ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)

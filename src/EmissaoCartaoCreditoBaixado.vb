@@ -287,7 +287,7 @@ Public Class EmissaoCartaoCreditoBaixado
 		End Select
 		
 		lTexto.LineAlignment = StringAlignment.Center
-		lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRect, lTexto)
+		DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRect, lTexto)
 	End Sub
 	
 	Private Sub ImprimeTotal(ByVal Rel As PrintPageEventArgs)

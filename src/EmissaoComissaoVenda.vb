@@ -449,7 +449,7 @@ Public Class EmissaoComissaoVenda
 
         Formato.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, Rectangulo, Formato)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, Rectangulo, Formato)
 
     End Sub
     Private Sub ImprimeTotal(ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)

@@ -145,7 +145,7 @@ Partial Public Class EmissaoConciliaEstoqueComb
         End Select
         lEsp.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRectangle, lEsp)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRectangle, lEsp)
 
     End Sub
     Private Sub ImprimeCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)

@@ -161,7 +161,7 @@ Public Class EmissaoConciliaEstoqueCombEmp
         End Select
         oStringFormat.LineAlignment = StringAlignment.Center
         ' Impressão...
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, wRetangulo, oStringFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, wRetangulo, oStringFormat)
     End Sub
 
     Private Sub ImprimeCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)

@@ -111,7 +111,7 @@ Public Class EmissaoCustodiaCheque
         End Select
 
         lFormat.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRect, lFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRect, lFormat)
     End Sub
     Private Sub ImprimeCabecalho(ByVal e As Printing.PrintPageEventArgs)
 

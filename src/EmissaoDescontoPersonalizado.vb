@@ -70,7 +70,7 @@ Public Class EmissaoDescontoPersonalizado
                 lSF.Alignment = StringAlignment.Far
         End Select
         lSF.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lLayoutRectangle, lSF)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lLayoutRectangle, lSF)
     End Sub
     Private Sub ImprimeCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)
         With e.Graphics

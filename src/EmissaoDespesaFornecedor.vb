@@ -245,7 +245,7 @@ Public Class EmissaoDespesaFornecedor
 
         drawFormat.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, drawRect, drawFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, drawRect, drawFormat)
     End Sub
 
     ''' <summary>

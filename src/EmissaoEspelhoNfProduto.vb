@@ -571,7 +571,7 @@ Public Class EmissaoEspelhoNfProduto
                 lStringFormat.Alignment = StringAlignment.Far
         End Select
         lStringFormat.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lLayout, lStringFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lLayout, lStringFormat)
     End Sub
 
     ''' <summary>

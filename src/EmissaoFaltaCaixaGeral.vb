@@ -213,7 +213,7 @@ Public Class EmissaoFaltaCaixaGeral
 
         lFormato.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRetangulo, lFormato)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRetangulo, lFormato)
 
     End Sub
 

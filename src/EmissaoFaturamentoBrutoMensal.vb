@@ -295,7 +295,7 @@ Public Class EmissaoFaturamentoBrutoMensal
         StrFmt.LineAlignment = StringAlignment.Center
 
         '// desenho com texto no dispositivo
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, rect, StrFmt)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, rect, StrFmt)
 
     End Sub
 

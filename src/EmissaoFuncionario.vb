@@ -126,7 +126,7 @@ Public Class EmissaoFuncionario
         End Select
         lStringFormat.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRectangle, lStringFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRectangle, lStringFormat)
 
     End Sub
 

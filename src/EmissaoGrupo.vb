@@ -148,7 +148,7 @@ Public Class EmissaoGrupo
         'Alinhamento Horizontal
         ProxLinha.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, NumTxt, ProxLinha)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, NumTxt, ProxLinha)
 
     End Sub
 

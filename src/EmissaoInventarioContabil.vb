@@ -169,7 +169,7 @@ Public Class EmissaoInventarioContabil
         End Select
 
         rStringFmt.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, rDrawRect, rStringFmt)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, rDrawRect, rStringFmt)
 
     End Sub
 

@@ -155,7 +155,7 @@ Public Class EmissaoLivroPreco
         End Select
         pDrawSF.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, pDrawRect, pDrawSF)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, pDrawRect, pDrawSF)
     End Sub
 
     Private Sub ImprimeCabecalho(ByVal e As PrintPageEventArgs)

@@ -128,7 +128,7 @@ Public Class EmissaoLucroBrutoVenda
                 Formato.Alignment = StringAlignment.Far
         End Select
         Formato.LineAlignment = StringAlignment.Center
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, RetanguloS, Formato)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, RetanguloS, Formato)
     End Sub
 
     Private Sub ImprimeCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)

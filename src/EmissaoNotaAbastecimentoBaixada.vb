@@ -219,7 +219,7 @@ Public Class EmissaoNotaAbastecimentoBaixada
 
         lFormato.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lRetangulo, lFormato)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRetangulo, lFormato)
     End Sub
     Private Sub ImprimeTotal(ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
 

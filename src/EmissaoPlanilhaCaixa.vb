@@ -193,7 +193,7 @@ Public Class EmissaoPlanilhaCaixa
         pFormato.LineAlignment = StringAlignment.Center
 
         ' Gera o texto propriamente dito
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, pRect, pFormato)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, pRect, pFormato)
 
     End Sub
 

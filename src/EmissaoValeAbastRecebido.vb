@@ -202,7 +202,7 @@ Public Class EmissaoValeAbastRecebido
 
         lStringFormat.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lTextArea, lStringFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lTextArea, lStringFormat)
 
     End Sub
 

@@ -224,7 +224,7 @@ Public Class EmissaoValeAbastecimento
                 lStringFormat.Alignment = StringAlignment.Far
         End Select
         lStringFormat.LineAlignment = StringAlignment.Center
-        Me.lE.Graphics.DrawString(pString, pFont, Brushes.Black, RetLayout, lStringFormat)
+        DesenhaTexto(Me.lE.Graphics, pString, pFont, Brushes.Black, RetLayout, lStringFormat)
     End Sub
 
     ''' <summary>

@@ -453,7 +453,7 @@ Partial Public Class MovimentoOrdemCompra
         strFormat.LineAlignment = StringAlignment.Center
 
 
-        lE.Graphics.DrawString(pString, pFont, System.Drawing.Brushes.Black, lTR, strFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, System.Drawing.Brushes.Black, lTR, strFormat)
 
     End Sub
 

@@ -247,7 +247,7 @@ Public Class TefEmissaoExtratoCliente
 
         ' Text is drawn through the shared lE, not through a parameter, so lE must already hold
         ' the current page's event args before any call here.
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lFRect, lStringFormat)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lFRect, lStringFormat)
 
     End Sub
 

@@ -247,7 +247,7 @@ Public Class EmissaoCartaoCreditoRecebido
 
 		newFormat.LineAlignment = StringAlignment.Center
 
-		lE.Graphics.DrawString(pString, pFont, System.Drawing.Brushes.Black, lRect, newFormat)
+		DesenhaTexto(lE.Graphics, pString, pFont, System.Drawing.Brushes.Black, lRect, newFormat)
 
 	End Sub
 

@@ -129,7 +129,7 @@ Public Class EmissaoDiferencaInventario
 
         lFS.LineAlignment = StringAlignment.Center
 
-        lE.Graphics.DrawString(pString, pFont, Brushes.Black, lR, lFS)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lR, lFS)
     End Sub
 
     Private Sub ImprimeCabecalho(ByVal e As System.Drawing.Printing.PrintPageEventArgs)

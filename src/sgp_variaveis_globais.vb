@@ -1278,6 +1278,21 @@ valor_X:
         If f_local = 0 Then Exit Sub
     End Sub
 
+    ''' <summary>
+    ''' The reports' DrawString. libgdiplus places text in pixels whatever the page unit, so text on a
+    ''' page in millimetres is drawn in pixels, at the same place and size.
+    ''' </summary>
+    Public Sub DesenhaTexto(ByVal pGrafico As Graphics, ByVal pTexto As String, ByVal pFonte As Font, ByVal pPincel As Brush, ByVal pRetangulo As RectangleF, ByVal pFormato As StringFormat)
+        If pGrafico.PageUnit = GraphicsUnit.Millimeter AndAlso pGrafico.PageScale = 1 Then
+            Dim mX As Single = pGrafico.DpiX / 25.4F, mY As Single = pGrafico.DpiY / 25.4F
+            pGrafico.PageUnit = GraphicsUnit.Pixel
+            pGrafico.DrawString(pTexto, pFonte, pPincel, New RectangleF(pRetangulo.X * mX, pRetangulo.Y * mY, pRetangulo.Width * mX, pRetangulo.Height * mY), pFormato)
+            pGrafico.PageUnit = GraphicsUnit.Millimeter
+        Else
+            pGrafico.DrawString(pTexto, pFonte, pPincel, pRetangulo, pFormato)
+        End If
+    End Sub
+
     Sub centerform(ByRef AnyForm As System.Windows.Forms.Form)
         ' Skipped for minimized or maximized forms. Converting to twips and back leaves pixels,
         ' centred on the primary screen.
