@@ -18,10 +18,6 @@ Namespace CadastroDLL
             MyBase.New("AcertoVendaECF", "Empresa", "Data", "Tipo de Combustivel")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Data DESC, [Tipo de Combustivel] DESC", pEmpresa)
-        End Function
-
     End Class
 
 End Namespace

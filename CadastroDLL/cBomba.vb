@@ -25,11 +25,6 @@ Namespace CadastroDLL
             MyBase.New("Bomba", "Empresa", "Codigo")
         End Sub
 
-        ''' <summary>The company's nozzle of the highest code.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
         ''' <summary>The first nozzle (by code) selling the fuel.</summary>
         Function LocalizarTipoCombustivel(ByVal pEmpresa As Short, ByVal pTipoCombustivel As String) As Boolean
             Return Localizar("Empresa = ? AND [Tipo de Combustivel] = ?", "Codigo", pEmpresa, pTipoCombustivel)

@@ -15,10 +15,6 @@ Namespace CadastroDLL
             MyBase.New("CartaoAbastecimento", "Empresa", "Numero do Cartao")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Numero do Cartao] DESC", pEmpresa)
-        End Function
-
         Function LocalizarNumeroCartao(ByVal pEmpresa As Short, ByVal pNumeroCartao As String) As Boolean
             Return LocalizarCodigo(pEmpresa, pNumeroCartao)
         End Function

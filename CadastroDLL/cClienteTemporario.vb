@@ -24,10 +24,6 @@ Namespace CadastroDLL
             MyBase.New("ClienteTemporario", "Empresa", "Codigo")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
         Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
             Return Localizar("Empresa = ? AND [Razao Social] = ?", "", pEmpresa, pNome)
         End Function

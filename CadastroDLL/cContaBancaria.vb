@@ -15,15 +15,6 @@ Namespace CadastroDLL
             MyBase.New("Conta_Bancaria", "Empresa", "Codigo")
         End Sub
 
-        ''' <summary>The company's account of the highest number.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "Codigo", pEmpresa, pNome)
-        End Function
-
     End Class
 
 End Namespace

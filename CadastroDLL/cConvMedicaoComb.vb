@@ -17,11 +17,6 @@ Namespace CadastroDLL
             MyBase.New("Conversao_Medicao_Combustivel", "Empresa", "Medida")
         End Sub
 
-        ''' <summary>The company's line of the highest measure.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Medida DESC", pEmpresa)
-        End Function
-
     End Class
 
 End Namespace

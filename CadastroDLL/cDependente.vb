@@ -16,10 +16,6 @@ Namespace CadastroDLL
             MyBase.New("Dependente", "Empresa", "Codigo do Funcionario", "Codigo do Dependente")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Codigo do Funcionario] DESC, [Codigo do Dependente] DESC", pEmpresa)
-        End Function
-
         ''' <summary>The employee's dependant of the highest code.</summary>
         Function LocalizarUltimoDependente(ByVal pEmpresa As Short, ByVal pCodigoFuncionario As Short) As Boolean
             Return Localizar("Empresa = ? AND [Codigo do Funcionario] = ?", "[Codigo do Dependente] DESC", pEmpresa, pCodigoFuncionario)

@@ -36,11 +36,6 @@ Namespace CadastroDLL
             Return MyBase.Excluir(pEmpresa, pDataEntrada, pNumeroDocumento)
         End Function
 
-        ''' <summary>The company's latest note.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Data da Entrada] DESC, [Numero do Documento] DESC", pEmpresa)
-        End Function
-
         ''' <summary>How many notes of the supplier the company has.</summary>
         Function ExisteNfFornecedor(ByVal pEmpresa As Short, ByVal pCodigoFornecedor As Integer) As Integer
             Return CInt(Total("SELECT COUNT(1) FROM EntradaProdutoCabecalho WHERE Empresa = ? AND [Codigo do Fornecedor] = ?", pEmpresa, pCodigoFornecedor))

@@ -28,14 +28,6 @@ Namespace CadastroDLL
             MyBase.New("Fornecedor", "Empresa", "Codigo")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "", pEmpresa, pNome)
-        End Function
-
         Function LocalizarCNPJ(ByVal pEmpresa As Short, ByVal pCNPJ As String) As Boolean
             Return Localizar("Empresa = ? AND CGC = ?", "", pEmpresa, pCNPJ)
         End Function

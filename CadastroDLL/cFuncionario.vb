@@ -17,10 +17,6 @@ Namespace CadastroDLL
             MyBase.New("Funcionario", "Empresa", "Codigo")
         End Sub
 
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "", pEmpresa, pNome)
-        End Function
-
     End Class
 
 End Namespace

@@ -13,15 +13,6 @@ Namespace CadastroDLL
             MyBase.New("Historico", "Empresa", "Codigo")
         End Sub
 
-        ''' <summary>The company's history of the highest code.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "Codigo", pEmpresa, pNome)
-        End Function
-
     End Class
 
 End Namespace

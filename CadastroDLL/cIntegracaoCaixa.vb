@@ -20,10 +20,6 @@ Namespace CadastroDLL
             Return LocalizarCodigo(pEmpresa, pNomeIntegracao)
         End Function
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Nome da Integracao] DESC", pEmpresa)
-        End Function
-
         ''' <summary>Copies every integration of company pOrigem to company pDestino.</summary>
         Function IncluiDeOutraEmpresa(ByVal pOrigem As Short, ByVal pDestino As Short) As Boolean
             Return Executa("IncluiDeOutraEmpresa", "INSERT INTO Integracao_Caixa (Empresa, [Nome da Integracao], [Conta de Debito], [Conta de Credito], [Historico Padrao])" &

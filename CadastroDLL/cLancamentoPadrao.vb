@@ -23,10 +23,6 @@ Namespace CadastroDLL
             MyBase.New("LancamentoPadrao", "Empresa", "Codigo")
         End Sub
 
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "Codigo", pEmpresa, pNome)
-        End Function
-
     End Class
 
 End Namespace

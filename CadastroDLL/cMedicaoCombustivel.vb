@@ -15,11 +15,6 @@ Namespace CadastroDLL
             MyBase.New("MedicaoCombustivel", "Empresa", "Data", "Numero do Tanque")
         End Sub
 
-        ''' <summary>The company's latest measurement.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Data DESC, [Numero do Tanque] DESC", pEmpresa)
-        End Function
-
         ''' <summary>Litres of the fuel in all its tanks as measured on pData.</summary>
         Function TotalCombustivel(ByVal pEmpresa As Short, ByVal pTipoCombustivel As String, ByVal pData As Date) As Decimal
             Return Total("SELECT SUM(Quantidade) FROM " & NomeTabela & " WHERE Empresa = ? AND [Tipo de Combustivel] = ? AND Data = ?", pEmpresa, pTipoCombustivel, pData)

@@ -39,11 +39,6 @@ Namespace CadastroDLL
             Return MyBase.Excluir(pEmpresa, pBico, pData, pHora)
         End Function
 
-        ''' <summary>The company's fill last in key order.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Bico DESC, Data DESC, Hora DESC", pEmpresa)
-        End Function
-
     End Class
 
 End Namespace

@@ -29,10 +29,6 @@ Namespace CadastroDLL
             MyBase.New("MovimentoCartaFrete", "Empresa", "Data", "Periodo", "Tipo do Movimento", "Numero")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Data DESC, Periodo DESC, [Tipo do Movimento] DESC, Numero DESC", pEmpresa)
-        End Function
-
     End Class
 
 End Namespace

@@ -25,10 +25,6 @@ Namespace CadastroDLL
             MyBase.New("MovimentoCreditoAntecipado", "Empresa", "Data", "Codigo do Cliente", "Numero do Documento")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Data DESC, [Codigo do Cliente] DESC, [Numero do Documento] DESC", pEmpresa)
-        End Function
-
         ''' <summary>The company's credit of the document number, whatever its date and customer.</summary>
         Function LocalizarNumeroDocumento(ByVal pEmpresa As Short, ByVal pNumeroDocumento As Integer) As Boolean
             Return Localizar("Empresa = ? AND [Numero do Documento] = ?", "Data", pEmpresa, pNumeroDocumento)

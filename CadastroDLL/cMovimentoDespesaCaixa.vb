@@ -28,10 +28,6 @@ Namespace CadastroDLL
             MyBase.New("Movimento_Despesa_Caixa", "Empresa", "Registro")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Registro DESC", pEmpresa)
-        End Function
-
         ''' <summary>The supplier's latest expense, by movement date.</summary>
         Function LocalizarUltimoFornecedor(ByVal pEmpresa As Short, ByVal pCodigoFornecedor As Integer) As Boolean
             Return Localizar("Empresa = ? AND [Codigo do Fornecedor] = ?", "[Data do Movimento] DESC, Registro DESC", pEmpresa, pCodigoFornecedor)

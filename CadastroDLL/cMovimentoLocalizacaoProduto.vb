@@ -13,11 +13,6 @@ Namespace CadastroDLL
             MyBase.New("MovimentoLocalizacaoProduto", "Empresa", "Codigo da Localizacao", "Codigo do Produto")
         End Sub
 
-        ''' <summary>The last product of the company's last place.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Codigo da Localizacao] DESC, [Codigo do Produto] DESC", pEmpresa)
-        End Function
-
         Function ExcluirLocalizacao(ByVal pEmpresa As Short, ByVal pCodigoLocalizacao As Short) As Boolean
             Return Executa("ExcluirLocalizacao", "DELETE FROM MovimentoLocalizacaoProduto WHERE Empresa = ? AND [Codigo da Localizacao] = ?", pEmpresa, pCodigoLocalizacao)
         End Function

@@ -48,11 +48,6 @@ Namespace CadastroDLL
             MyBase.New("OrdemCompra", "Empresa", "Numero")
         End Sub
 
-        ''' <summary>The company's last order.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Numero DESC", pEmpresa)
-        End Function
-
         ''' <summary>The number a new order takes: one past the highest of any company.</summary>
         Function ProximoNumero() As Integer
             Return CInt(Total("SELECT MAX(Numero) FROM OrdemCompra")) + 1

@@ -20,15 +20,6 @@ Namespace CadastroDLL
             MyBase.New("Plano_Conta", "Empresa", "Codigo")
         End Sub
 
-        ''' <summary>The company's account of the highest code.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Codigo DESC", pEmpresa)
-        End Function
-
-        Overloads Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
-            Return Localizar("Empresa = ? AND Nome = ?", "Codigo", pEmpresa, pNome)
-        End Function
-
         Function LocalizarContaReduzida(ByVal pEmpresa As Short, ByVal pContaReduzida As Short) As Boolean
             Return Localizar("Empresa = ? AND [Conta Reduzida] = ?", "Codigo", pEmpresa, pContaReduzida)
         End Function

@@ -19,10 +19,6 @@ Namespace CadastroDLL
             MyBase.New("Tabela_Premiacao", "Empresa", "Mes Ano")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Mes Ano] DESC", pEmpresa)
-        End Function
-
     End Class
 
 End Namespace

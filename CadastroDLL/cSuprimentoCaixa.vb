@@ -16,10 +16,6 @@ Namespace CadastroDLL
             MyBase.New("SuprimentoCaixa", "Empresa", "Data", "Periodo", "Numero da Ilha", "Codigo da Composicao")
         End Sub
 
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "Data DESC, Periodo DESC, [Numero da Ilha] DESC, [Codigo da Composicao] DESC", pEmpresa)
-        End Function
-
         ''' <summary>The first row of the company's next date and period.</summary>
         Function LocalizarProximoPerData() As Boolean
             Return Localizar("Empresa = ? AND (Data, Periodo) > (?, ?)", "Data, Periodo, [Numero da Ilha], [Codigo da Composicao]", Empresa, Data, Periodo)

@@ -172,6 +172,17 @@ Namespace CadastroDLL
             Return Localizar("Nome = ?", "", pNome)
         End Function
 
+        ''' <summary>For tables whose key begins with Empresa: the company's row of the highest
+        ''' key.</summary>
+        Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
+            Return Localizar("Empresa = ?", Lista(mChave, " DESC"), pEmpresa)
+        End Function
+
+        ''' <summary>For tables whose key begins with Empresa: the company's row of that name.</summary>
+        Function LocalizarNome(ByVal pEmpresa As Short, ByVal pNome As String) As Boolean
+            Return Localizar("Empresa = ? AND Nome = ?", Lista(mChave), pEmpresa, pNome)
+        End Function
+
         ''' <summary>The row after the current one in key order.</summary>
         Function LocalizarProximo() As Boolean
             Return Localizar("(" & Lista(mChave) & ") > (" & String.Join(", ", mChave.Select(Function(c) "?")) & ")", Lista(mChave), ValoresChave())

@@ -13,11 +13,6 @@ Namespace CadastroDLL
             MyBase.New("Tanque_Combustivel", "Empresa", "Numero do Tanque")
         End Sub
 
-        ''' <summary>The company's tank of the highest number.</summary>
-        Overloads Function LocalizarUltimo(ByVal pEmpresa As Short) As Boolean
-            Return Localizar("Empresa = ?", "[Numero do Tanque] DESC", pEmpresa)
-        End Function
-
         ''' <summary>The lowest-numbered tank of the fuel.</summary>
         Function LocalizarPrimeiroTanqueComb(ByVal pEmpresa As Short, ByVal pTipoCombustivel As String) As Boolean
             Return Localizar("Empresa = ? AND [Tipo de Combustivel] = ?", "[Numero do Tanque]", pEmpresa, pTipoCombustivel)
