@@ -11,14 +11,7 @@ Public Class CaixaTelasTests
     ''' <summary>Opens a screen as the start does, after its Load has read Sgp.ini (ChamaDrive) and
     ''' set SQL Server and the connection, for company 7 and user 1 of the highest access level.</summary>
     Private Shared Function Abre(Of T As Form)(Optional ByVal pEmpresa As Short = 7) As T
-        sgp_variaveis_globais.ChamaDrive()
-        sgp_variaveis_globais.bdSqlServer = True
-        sgp_variaveis_globais.Conectar = New CadastroDLL.CConexao
-        sgp_variaveis_globais.gEmpresa = pEmpresa
-        sgp_variaveis_globais.gNomeEmpresa = "POSTO"
-        sgp_variaveis_globais.gUsuario = 1
-        sgp_variaveis_globais.gNivelAcesso = 1
-        Return Telas.Abre(Of T)()
+        Return Telas.Inicia(Of T)(pEmpresa)
     End Function
 
     <Fact>

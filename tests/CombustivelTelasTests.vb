@@ -11,14 +11,7 @@ Public Class CombustivelTelasTests
     ''' <summary>Opens a screen as the start does once the menu's request is read: company 771,
     ''' a user of the highest access level, SQL Server, the settings file of the run.</summary>
     Private Shared Function Abre(Of T As Form)() As T
-        gSgpIni = "c:\Bradeza.Net\sgp.ini"
-        bdSqlServer = True
-        gEmpresa = Empresa
-        gNomeEmpresa = "POSTO"
-        gUsuario = 1
-        gNomeUsuario = "TESTE"
-        gNivelAcesso = 1
-        Return Telas.Abre(Of T)()
+        Return Telas.Inicia(Of T)(Empresa)
     End Function
 
     Private Shared Sub Executa(ByVal pSQL As String)

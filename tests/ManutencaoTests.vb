@@ -25,17 +25,7 @@ Public Class ManutencaoTests
     ''' set SQL Server, the connection string and the connections, for a company and a user of the
     ''' highest access level.</summary>
     Private Shared Function Abre(Of T As Form)(Optional ByVal pEmpresa As Short = 1, Optional ByVal pUsuario As Short = 1) As T
-        ChamaDrive()
-        bdSqlServer = True
-        gConnectionString = "PROVIDER=SQLOLEDB.1;DATA SOURCE=localhost;INITIAL CATALOG=sgp_data;USER ID=sa;PASSWORD=;"
-        connSGP = New OleDb.OleDbConnection(gConnectionString)
-        Conectar = New CadastroDLL.CConexao
-        gEmpresa = pEmpresa
-        gNomeEmpresa = "POSTO"
-        gUsuario = pUsuario
-        gNivelAcesso = 1
-        gSgpIni = "C:" & Ambiente.Pasta & "sgp_cadastro.ini"
-        Return Telas.Abre(Of T)()
+        Return Telas.Inicia(Of T)(pEmpresa, pUsuario, "C:" & Ambiente.Pasta & "sgp_cadastro.ini")
     End Function
 
     ''' <summary>The window manager's activation of a screen (Xvfb has none to raise Activated).</summary>

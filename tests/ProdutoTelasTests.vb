@@ -12,17 +12,8 @@ Public Class ProdutoTelasTests
 
     ''' <summary>Opens a screen as the start does, for company 77 and a user of the highest level.</summary>
     Private Shared Function Abre(Of T As Form)() As T
-        ChamaDrive()
-        bdSqlServer = True
-        gConnectionString = "PROVIDER=SQLOLEDB.1;DATA SOURCE=localhost;INITIAL CATALOG=sgp_data;USER ID=sa;PASSWORD=;"
-        connSGP = New OleDb.OleDbConnection(gConnectionString)
-        Conectar = New CadastroDLL.CConexao
-        gEmpresa = Empresa
-        gNomeEmpresa = "POSTO"
-        gUsuario = 1
-        gNivelAcesso = 1
         gString = ""
-        Return Telas.Abre(Of T)()
+        Return Telas.Inicia(Of T)(Empresa)
     End Function
 
     Private Shared Sub Executa(ByVal pSQL As String)

@@ -24,6 +24,25 @@ Public Module Telas
         Dialogo = Nothing
     End Sub
 
+    ''' <summary>Opens a screen as the start leaves the program for one: Sgp.ini read (ChamaDrive),
+    ''' SQL Server, the connection string and connections, company pEmpresa, user pUsuario of the
+    ''' highest access level, the request file pSgpIni.</summary>
+    Public Function Inicia(Of T As Form)(ByVal pEmpresa As Short, Optional ByVal pUsuario As Short = 1, Optional ByVal pSgpIni As String = "c:\Bradeza.Net\sgp.ini") As T
+        Ambiente.Prepara()
+        ChamaDrive()
+        bdSqlServer = True
+        gConnectionString = "PROVIDER=SQLOLEDB.1;DATA SOURCE=localhost;INITIAL CATALOG=sgp_data;USER ID=sa;PASSWORD=;"
+        connSGP = New OleDb.OleDbConnection(gConnectionString)
+        Conectar = New CadastroDLL.CConexao
+        gEmpresa = pEmpresa
+        gNomeEmpresa = "POSTO"
+        gUsuario = pUsuario
+        gNomeUsuario = "TESTE"
+        gNivelAcesso = 1
+        gSgpIni = pSgpIni
+        Return Abre(Of T)()
+    End Function
+
     Public Function Abre(Of T As Form)() As T
         Atende()
         Dim lTela As T = Activator.CreateInstance(Of T)()

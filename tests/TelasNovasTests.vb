@@ -9,11 +9,8 @@ Public Class TelasNovasTests
 
     ''' <summary>Opens a screen as its caller does: the company, the user and the caller's gString.</summary>
     Private Shared Function Abre(Of T As Form)(ByVal pEmpresa As Short, Optional ByVal pString As String = "") As T
-        sgp_variaveis_globais.bdSqlServer = True
-        sgp_variaveis_globais.gEmpresa = pEmpresa
-        sgp_variaveis_globais.gUsuario = 1
         sgp_variaveis_globais.gString = pString
-        Return Telas.Abre(Of T)()
+        Return Telas.Inicia(Of T)(pEmpresa)
     End Function
 
     Private Shared Sub Bomba(ByVal pEmpresa As Short)
