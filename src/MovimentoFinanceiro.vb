@@ -427,8 +427,7 @@ Partial Friend Class MovimentoFinanceiro
 				.TableStyles.Clear()
 				.TableStyles.Add(tsDados)
 				
-				.DataSource = lDSDestino
-				.DataMember = "Table1"
+				.SetDataBinding(lDSDestino, "Table1")
 				
 			End With
 			

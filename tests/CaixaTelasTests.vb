@@ -234,6 +234,7 @@ Public Class CaixaTelasTests
         Call New CadastroDLL.cMovimentoDespesaCaixa With {.Empresa = 7, .Registro = 703, .DataMovimento = #1/10/2031#, .Periodo = 1, .NumeroIlha = 1, .TipoMovimento = 2, .Valor = 20D, .NumeroDocumento = "D703", .Complemento = "GELO"}.Incluir()
         ' As the financial screen asks, for entry 703.
         sgp_variaveis_globais.gString = "Financeiro|@|Incluir|@|10/01/2031|@|1|@|2|@|1|@|1|@|703|@|0|@|"
+        sgp_variaveis_globais.gPortadorFinanceiro = 0
         Dim lTela As Form = Abre(Of RecebimentoCaixa)()
         Telas.Clica(lTela, "btnOk")
         Assert.True(lTela.IsDisposed, String.Join(vbLf, Telas.Mensagens))

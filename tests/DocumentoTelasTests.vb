@@ -243,9 +243,11 @@ Public Class DocumentoTelasTests
         Call New CadastroDLL.cEstoque With {.Empresa = 75, .CodigoProduto = 775, .PrecoVenda = 12.5D}.Incluir()
         Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 75, .NomeIntegracao = "NOTA ABASTECIMENTO", .ContaDebito = "112040001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
         Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
-        ' Novo proposes the day before the working date, period 1, the first movement type and island;
+        ' Novo proposes the day before the working date, period 1 and the first island; the movement
+        ' type is chosen;
         ' the customer gives the next note number, the product its price in the company's stock.
         Aperta(lTela.btnNovo)
+        lTela.cbo_tipo_movimento.SelectedIndex = lTela.cbo_tipo_movimento.FindStringExact("PISTA")
         Escreve(lTela.txt_cliente, "775")
         Escreve(lTela.txt_produto, "775")
         Escreve(lTela.txt_quantidade, "10")
