@@ -58,6 +58,10 @@ bitmap() {
 }
 [ -f 'C:\Bradeza.Net\Sgp\skin3.bmp' ] || bitmap 'C:\Bradeza.Net\Sgp\skin3.bmp' 300 150 96
 [ -f 'C:\Bradeza.Net\Sgp\close.bmp' ] || bitmap 'C:\Bradeza.Net\Sgp\close.bmp' 16 16 192
+# and of the calendar's day marks (bradeza_calendario), read from the data folder.
+for dia in vermelho azul inicial final; do
+  [ -f "\vb5\sgp\icons\dia_$dia.bmp" ] || bitmap "\vb5\sgp\icons\dia_$dia.bmp" 16 16 255
+done
 
 # The names of the servers the code names, pointed at the stand-ins (stubs/hosts).
 cat /etc/hosts "$raiz/stubs/hosts" > hosts

@@ -764,10 +764,10 @@ Friend Class MovimentoDespesa
 
     End Sub
     Private Sub cmd_data_e_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_data_e.Click
-        Dim Calendario As Object
+        Dim Calendario As New bradeza_calendario
         gString = txtData.Text
         Cursor.Current = System.Windows.Forms.Cursors.WaitCursor
-        Calendario.Show(1)
+        Calendario.ShowDialog()
         If IsDate(RetiraGString(2)) Then
             txtData.Text = RetiraGString(1)
             cbo_periodo.Focus()

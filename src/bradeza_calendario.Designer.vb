@@ -242,6 +242,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_42.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_42.Image = CType(resources.GetObject("_cmd_dia_42.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_42.Location = New System.Drawing.Point(224, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_42, CType(42, Short))
         Me._cmd_dia_42.Name = "_cmd_dia_42"
         Me._cmd_dia_42.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_42.Size = New System.Drawing.Size(25, 21)
@@ -256,6 +257,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_41.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_41.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_41.Location = New System.Drawing.Point(188, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_41, CType(41, Short))
         Me._cmd_dia_41.Name = "_cmd_dia_41"
         Me._cmd_dia_41.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_41.Size = New System.Drawing.Size(25, 21)
@@ -269,6 +271,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_40.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_40.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_40.Location = New System.Drawing.Point(152, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_40, CType(40, Short))
         Me._cmd_dia_40.Name = "_cmd_dia_40"
         Me._cmd_dia_40.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_40.Size = New System.Drawing.Size(25, 21)
@@ -282,6 +285,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_39.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_39.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_39.Location = New System.Drawing.Point(116, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_39, CType(39, Short))
         Me._cmd_dia_39.Name = "_cmd_dia_39"
         Me._cmd_dia_39.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_39.Size = New System.Drawing.Size(25, 21)
@@ -295,6 +299,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_38.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_38.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_38.Location = New System.Drawing.Point(80, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_38, CType(38, Short))
         Me._cmd_dia_38.Name = "_cmd_dia_38"
         Me._cmd_dia_38.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_38.Size = New System.Drawing.Size(25, 21)
@@ -308,6 +313,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_37.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_37.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_37.Location = New System.Drawing.Point(44, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_37, CType(37, Short))
         Me._cmd_dia_37.Name = "_cmd_dia_37"
         Me._cmd_dia_37.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_37.Size = New System.Drawing.Size(25, 21)
@@ -322,6 +328,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_36.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_36.Image = CType(resources.GetObject("_cmd_dia_36.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_36.Location = New System.Drawing.Point(8, 148)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_36, CType(36, Short))
         Me._cmd_dia_36.Name = "_cmd_dia_36"
         Me._cmd_dia_36.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_36.Size = New System.Drawing.Size(25, 21)
@@ -337,6 +344,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_35.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_35.Image = CType(resources.GetObject("_cmd_dia_35.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_35.Location = New System.Drawing.Point(224, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_35, CType(35, Short))
         Me._cmd_dia_35.Name = "_cmd_dia_35"
         Me._cmd_dia_35.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_35.Size = New System.Drawing.Size(25, 21)
@@ -351,6 +359,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_34.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_34.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_34.Location = New System.Drawing.Point(188, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_34, CType(34, Short))
         Me._cmd_dia_34.Name = "_cmd_dia_34"
         Me._cmd_dia_34.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_34.Size = New System.Drawing.Size(25, 21)
@@ -364,6 +373,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_33.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_33.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_33.Location = New System.Drawing.Point(152, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_33, CType(33, Short))
         Me._cmd_dia_33.Name = "_cmd_dia_33"
         Me._cmd_dia_33.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_33.Size = New System.Drawing.Size(25, 21)
@@ -377,6 +387,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_32.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_32.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_32.Location = New System.Drawing.Point(116, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_32, CType(32, Short))
         Me._cmd_dia_32.Name = "_cmd_dia_32"
         Me._cmd_dia_32.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_32.Size = New System.Drawing.Size(25, 21)
@@ -390,6 +401,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_31.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_31.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_31.Location = New System.Drawing.Point(80, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_31, CType(31, Short))
         Me._cmd_dia_31.Name = "_cmd_dia_31"
         Me._cmd_dia_31.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_31.Size = New System.Drawing.Size(25, 21)
@@ -403,6 +415,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_30.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_30.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_30.Location = New System.Drawing.Point(44, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_30, CType(30, Short))
         Me._cmd_dia_30.Name = "_cmd_dia_30"
         Me._cmd_dia_30.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_30.Size = New System.Drawing.Size(25, 21)
@@ -417,6 +430,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_29.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_29.Image = CType(resources.GetObject("_cmd_dia_29.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_29.Location = New System.Drawing.Point(8, 124)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_29, CType(29, Short))
         Me._cmd_dia_29.Name = "_cmd_dia_29"
         Me._cmd_dia_29.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_29.Size = New System.Drawing.Size(25, 21)
@@ -432,6 +446,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_28.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_28.Image = CType(resources.GetObject("_cmd_dia_28.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_28.Location = New System.Drawing.Point(224, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_28, CType(28, Short))
         Me._cmd_dia_28.Name = "_cmd_dia_28"
         Me._cmd_dia_28.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_28.Size = New System.Drawing.Size(25, 21)
@@ -446,6 +461,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_27.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_27.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_27.Location = New System.Drawing.Point(188, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_27, CType(27, Short))
         Me._cmd_dia_27.Name = "_cmd_dia_27"
         Me._cmd_dia_27.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_27.Size = New System.Drawing.Size(25, 21)
@@ -459,6 +475,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_26.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_26.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_26.Location = New System.Drawing.Point(152, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_26, CType(26, Short))
         Me._cmd_dia_26.Name = "_cmd_dia_26"
         Me._cmd_dia_26.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_26.Size = New System.Drawing.Size(25, 21)
@@ -472,6 +489,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_25.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_25.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_25.Location = New System.Drawing.Point(116, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_25, CType(25, Short))
         Me._cmd_dia_25.Name = "_cmd_dia_25"
         Me._cmd_dia_25.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_25.Size = New System.Drawing.Size(25, 21)
@@ -485,6 +503,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_24.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_24.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_24.Location = New System.Drawing.Point(80, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_24, CType(24, Short))
         Me._cmd_dia_24.Name = "_cmd_dia_24"
         Me._cmd_dia_24.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_24.Size = New System.Drawing.Size(25, 21)
@@ -498,6 +517,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_23.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_23.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_23.Location = New System.Drawing.Point(44, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_23, CType(23, Short))
         Me._cmd_dia_23.Name = "_cmd_dia_23"
         Me._cmd_dia_23.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_23.Size = New System.Drawing.Size(25, 21)
@@ -512,6 +532,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_22.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_22.Image = CType(resources.GetObject("_cmd_dia_22.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_22.Location = New System.Drawing.Point(8, 100)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_22, CType(22, Short))
         Me._cmd_dia_22.Name = "_cmd_dia_22"
         Me._cmd_dia_22.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_22.Size = New System.Drawing.Size(25, 21)
@@ -527,6 +548,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_21.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_21.Image = CType(resources.GetObject("_cmd_dia_21.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_21.Location = New System.Drawing.Point(224, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_21, CType(21, Short))
         Me._cmd_dia_21.Name = "_cmd_dia_21"
         Me._cmd_dia_21.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_21.Size = New System.Drawing.Size(25, 21)
@@ -541,6 +563,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_20.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_20.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_20.Location = New System.Drawing.Point(188, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_20, CType(20, Short))
         Me._cmd_dia_20.Name = "_cmd_dia_20"
         Me._cmd_dia_20.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_20.Size = New System.Drawing.Size(25, 21)
@@ -554,6 +577,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_19.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_19.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_19.Location = New System.Drawing.Point(152, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_19, CType(19, Short))
         Me._cmd_dia_19.Name = "_cmd_dia_19"
         Me._cmd_dia_19.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_19.Size = New System.Drawing.Size(25, 21)
@@ -567,6 +591,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_18.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_18.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_18.Location = New System.Drawing.Point(116, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_18, CType(18, Short))
         Me._cmd_dia_18.Name = "_cmd_dia_18"
         Me._cmd_dia_18.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_18.Size = New System.Drawing.Size(25, 21)
@@ -580,6 +605,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_17.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_17.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_17.Location = New System.Drawing.Point(80, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_17, CType(17, Short))
         Me._cmd_dia_17.Name = "_cmd_dia_17"
         Me._cmd_dia_17.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_17.Size = New System.Drawing.Size(25, 21)
@@ -593,6 +619,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_16.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_16.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_16.Location = New System.Drawing.Point(44, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_16, CType(16, Short))
         Me._cmd_dia_16.Name = "_cmd_dia_16"
         Me._cmd_dia_16.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_16.Size = New System.Drawing.Size(25, 21)
@@ -607,6 +634,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_15.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_15.Image = CType(resources.GetObject("_cmd_dia_15.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_15.Location = New System.Drawing.Point(8, 76)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_15, CType(15, Short))
         Me._cmd_dia_15.Name = "_cmd_dia_15"
         Me._cmd_dia_15.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_15.Size = New System.Drawing.Size(25, 21)
@@ -622,6 +650,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_14.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_14.Image = CType(resources.GetObject("_cmd_dia_14.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_14.Location = New System.Drawing.Point(224, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_14, CType(14, Short))
         Me._cmd_dia_14.Name = "_cmd_dia_14"
         Me._cmd_dia_14.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_14.Size = New System.Drawing.Size(25, 21)
@@ -636,6 +665,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_13.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_13.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_13.Location = New System.Drawing.Point(188, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_13, CType(13, Short))
         Me._cmd_dia_13.Name = "_cmd_dia_13"
         Me._cmd_dia_13.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_13.Size = New System.Drawing.Size(25, 21)
@@ -649,6 +679,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_12.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_12.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_12.Location = New System.Drawing.Point(152, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_12, CType(12, Short))
         Me._cmd_dia_12.Name = "_cmd_dia_12"
         Me._cmd_dia_12.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_12.Size = New System.Drawing.Size(25, 21)
@@ -662,6 +693,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_11.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_11.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_11.Location = New System.Drawing.Point(116, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_11, CType(11, Short))
         Me._cmd_dia_11.Name = "_cmd_dia_11"
         Me._cmd_dia_11.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_11.Size = New System.Drawing.Size(25, 21)
@@ -675,6 +707,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_10.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_10.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_10.Location = New System.Drawing.Point(80, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_10, CType(10, Short))
         Me._cmd_dia_10.Name = "_cmd_dia_10"
         Me._cmd_dia_10.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_10.Size = New System.Drawing.Size(25, 21)
@@ -688,6 +721,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_9.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_9.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_9.Location = New System.Drawing.Point(44, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_9, CType(9, Short))
         Me._cmd_dia_9.Name = "_cmd_dia_9"
         Me._cmd_dia_9.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_9.Size = New System.Drawing.Size(25, 21)
@@ -702,6 +736,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_8.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_8.Image = CType(resources.GetObject("_cmd_dia_8.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_8.Location = New System.Drawing.Point(8, 52)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_8, CType(8, Short))
         Me._cmd_dia_8.Name = "_cmd_dia_8"
         Me._cmd_dia_8.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_8.Size = New System.Drawing.Size(25, 21)
@@ -717,6 +752,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_7.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_7.Image = CType(resources.GetObject("_cmd_dia_7.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_7.Location = New System.Drawing.Point(224, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_7, CType(7, Short))
         Me._cmd_dia_7.Name = "_cmd_dia_7"
         Me._cmd_dia_7.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_7.Size = New System.Drawing.Size(25, 21)
@@ -731,6 +767,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_6.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_6.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_6.Location = New System.Drawing.Point(188, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_6, CType(6, Short))
         Me._cmd_dia_6.Name = "_cmd_dia_6"
         Me._cmd_dia_6.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_6.Size = New System.Drawing.Size(25, 21)
@@ -744,6 +781,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_5.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_5.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_5.Location = New System.Drawing.Point(152, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_5, CType(5, Short))
         Me._cmd_dia_5.Name = "_cmd_dia_5"
         Me._cmd_dia_5.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_5.Size = New System.Drawing.Size(25, 21)
@@ -757,6 +795,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_4.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_4.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_4.Location = New System.Drawing.Point(116, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_4, CType(4, Short))
         Me._cmd_dia_4.Name = "_cmd_dia_4"
         Me._cmd_dia_4.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_4.Size = New System.Drawing.Size(25, 21)
@@ -770,6 +809,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_3.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_3.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_3.Location = New System.Drawing.Point(80, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_3, CType(3, Short))
         Me._cmd_dia_3.Name = "_cmd_dia_3"
         Me._cmd_dia_3.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_3.Size = New System.Drawing.Size(25, 21)
@@ -783,6 +823,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_2.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me._cmd_dia_2.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_2.Location = New System.Drawing.Point(44, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_2, CType(2, Short))
         Me._cmd_dia_2.Name = "_cmd_dia_2"
         Me._cmd_dia_2.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_2.Size = New System.Drawing.Size(25, 21)
@@ -797,6 +838,7 @@ Partial Friend Class bradeza_calendario
         Me._cmd_dia_1.ForeColor = System.Drawing.SystemColors.ControlText
         Me._cmd_dia_1.Image = CType(resources.GetObject("_cmd_dia_1.Image"), System.Drawing.Bitmap)
         Me._cmd_dia_1.Location = New System.Drawing.Point(8, 28)
+        Me.cmd_dia.SetIndex(Me._cmd_dia_1, CType(1, Short))
         Me._cmd_dia_1.Name = "_cmd_dia_1"
         Me._cmd_dia_1.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me._cmd_dia_1.Size = New System.Drawing.Size(25, 21)

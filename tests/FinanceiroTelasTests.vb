@@ -349,4 +349,14 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub CalendarioDevolveODiaEscolhido()
+        sgp_variaveis_globais.gString = ""
+        Dim lTela As bradeza_calendario = Telas.Abre(Of bradeza_calendario)()
+        Dim lDia As Button = Enumerable.Range(1, 42).Select(Function(i) lTela.cmd_dia(CShort(i))).First(Function(b) b.Text = "20")
+        lDia.PerformClick()
+        Assert.Equal(New Date(Today.Year, Today.Month, 20).ToString("dd/MM/yyyy") & "|@|", sgp_variaveis_globais.gString)
+        lTela.Close()
+    End Sub
+
 End Class
