@@ -62,7 +62,7 @@ Public Class MovimentoBaixaFaltaCaixa
                 btnNovo.Focus()
             Else
                 btnNovo.Enabled = True
-                btnNovo.Enabled = True
+                btnSair.Enabled = True
             End If
         Else
             lFlagMovimento = 0

@@ -286,6 +286,7 @@ Trata_Erro:
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 46 Then
             KeyAscii = 44
+            eventArgs.KeyChar = Chr(KeyAscii)
         End If
         ' Enter moves to the next field instead of being typed. A key code of 0 after these steps
         ' is swallowed.
@@ -316,6 +317,7 @@ Trata_Erro:
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		End If
 		If (KeyAscii = 13) Then
 			KeyAscii = 0
@@ -342,6 +344,7 @@ Trata_Erro:
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		End If
 		If (KeyAscii = 13) Then
 			KeyAscii = 0
@@ -368,6 +371,7 @@ Trata_Erro:
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		End If
 		If (KeyAscii = 13) Then
 			KeyAscii = 0

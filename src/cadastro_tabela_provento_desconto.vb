@@ -19,6 +19,8 @@ Friend Class cadastro_tabela_provento_desconto
     Dim lCodigo As Short
     Private TabelaProventoDesconto As New CadastroDLL.cTabelaProventoDesconto
     Private ADOBind_adodcProventoDesconto As VB6.MBindingCollection
+    ''' <summary>The entries of the calculation base the grid lists: code and name.</summary>
+    Private dtBaseCalculo As DataTable
     Private Shared m_vb6FormDefInstance As cadastro_tabela_provento_desconto
     Private Shared m_InitializingDefInstance As Boolean
 
@@ -66,6 +68,7 @@ Friend Class cadastro_tabela_provento_desconto
     Private Sub AdcionaDadosGridBaseCalculo(ByRef x_codigo As Short, ByRef x_nome As String)
         Dim X_Linha As Short
 
+        dtBaseCalculo.Rows.Add(x_codigo, x_nome)
     End Sub
 
     Private Sub AtivaBotoes()
@@ -125,6 +128,10 @@ Friend Class cadastro_tabela_provento_desconto
 
         Dim x_linha As Short
         TabelaProventoDesconto.BaseparaCalculo = ""
+        ' Each entry of the grid as its four-digit code and "@", e.g. "0001@0002@".
+        For x_linha = 0 To dtBaseCalculo.Rows.Count - 1
+            TabelaProventoDesconto.BaseparaCalculo &= VB6.Format(dtBaseCalculo.Rows(x_linha)("Codigo"), "0000") & "@"
+        Next x_linha
 
     End Sub
 
@@ -261,6 +268,11 @@ Friend Class cadastro_tabela_provento_desconto
     End Sub
 
     Private Sub LimpaMSFlexGrid()
+
+        dtBaseCalculo = New DataTable("BaseCalculo")
+        dtBaseCalculo.Columns.Add("Codigo", GetType(Short))
+        dtBaseCalculo.Columns.Add("Nome", GetType(String))
+        dgDados.SetDataBinding(dtBaseCalculo, "")
 
     End Sub
 
@@ -502,6 +514,8 @@ erro:
     End Sub
 
     Public Function ExisteItemGridBaseCalculo(ByRef x_codigo As Short) As Boolean
+
+        ExisteItemGridBaseCalculo = dtBaseCalculo.Select("Codigo = " & x_codigo).Length > 0
 
     End Function
 
