@@ -2028,8 +2028,27 @@ Erro:
 
     Public Function EnviaMensagemEmail(ByVal pEmpresa As String, ByVal pNomeEmpresa As String, ByVal pAssunto As String, ByVal pMensagem As String, _
                                        ByVal pConcluido As Boolean, ByVal pNumeroEmailInicial As Integer) As Boolean
+        ' Queues the message as the company's next EmailEnviado row, from and to the addresses of
+        ' Sgp.ini's [Email]; the start's Timer1 sends it (LoopVerificaEnviaEmail).
+        Dim EmailEnviado As New CadastroDLL.cEmailEnviado
+        Dim mNumero As Integer = 1
 
-        Return False
+        If EmailEnviado.LocalizarUltimo(CShort(pEmpresa)) Then
+            mNumero = EmailEnviado.Numero + 1
+        End If
+
+        EmailEnviado = New CadastroDLL.cEmailEnviado
+        EmailEnviado.Empresa = CShort(pEmpresa)
+        EmailEnviado.Numero = mNumero
+        EmailEnviado.EmailRemetente = ReadINI("Email", "Email do Remetente", gNomeArquivoINI)
+        EmailEnviado.EmailDestinatario = ReadINI("Email", "Email do Destinatario", gNomeArquivoINI)
+        EmailEnviado.Assunto = pAssunto
+        EmailEnviado.Mensagem = pMensagem
+        EmailEnviado.CriadoEm = Now
+        EmailEnviado.EmailConcluido = pConcluido
+        EmailEnviado.EmailEnviado = False
+
+        Return EmailEnviado.Incluir()
 
     End Function
 
