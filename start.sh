@@ -12,12 +12,15 @@ mkdir -p "${1:-$raiz/run}"
 pasta=$(cd "${1:-$raiz/run}" && pwd)/
 cd "$pasta"
 
-# The settings, under the name the program reads in its working folder, and a link C: to /, so
-# that "C:" & a folder of the settings is that folder.
+# The settings, under the name the program reads in its working folder, and a folder C: of links
+# to the folders of /, so that "C:" & a folder of the settings is that folder (a link C: to / in
+# a folder of before is replaced).
 ini='c:\Bradeza.Net\Sgp.ini'
 [ -f "$ini" ] || sed "s|{PASTA}|$pasta|g" "$raiz/db/Sgp.ini" > "$ini"
 [ -f 'c:\CheqPosto.ini' ] || printf '[LOCAL]\r\nNome do Banco de Dados=localhost\r\n' > 'c:\CheqPosto.ini'
-ln -sfn / C:
+[ ! -L C: ] || rm C:
+mkdir -p C:
+for topo in /*; do ln -sfn "$topo" "C:$topo"; done
 valor() { sed -n "/^\[$1\]/I,/^\[/s/^$2=//p" "$ini" | tr -d '\r'; }
 dados=$(valor LOCAL 'Diretorio BD')
 ln -sfn . "$dados"
@@ -62,6 +65,18 @@ bitmap() {
 for dia in vermelho azul inicial final; do
   [ -f "\vb5\sgp\icons\dia_$dia.bmp" ] || bitmap "\vb5\sgp\icons\dia_$dia.bmp" 16 16 255
 done
+
+# The programs the code runs by their Windows names, stand-ins of stubs/: Mono looks for the name
+# in the working folder, then runs it as C:/<its folders>/<name> (backslashes turned to slashes
+# but a last one); and the data folder so under C:, where Mono starts RecebeDadosEmail's WinRar.
+for programa in 'Arquivos de programas\WinRar\WinRar.exe=winrar.sh' 'Bradeza\cEmail\cEmail.exe=cemail.sh'; do
+  nome=${programa%=*}
+  mkdir -p "C:/$(dirname "${nome//\\//}")"
+  ln -sfn "$raiz/stubs/${programa#*=}" "C:/${nome//\\//}"
+  ln -sfn "$raiz/stubs/${programa#*=}" "C:\\$nome"
+done
+dadosC=${dados%\\}
+mkdir -p "C:${dadosC//\\//}\\"
 
 # The names of the servers the code names, pointed at the stand-ins (stubs/hosts).
 cat /etc/hosts "$raiz/stubs/hosts" > hosts

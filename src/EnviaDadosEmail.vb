@@ -217,7 +217,7 @@ Public Class EnviaDadosEmail
         Dim QtdArquivos As Integer = -1
         Dim Arquivo As System.IO.FileInfo
 
-        ArquivosXml = System.IO.Directory.GetFiles(Conectar.Drive & Conectar.Diretorio, "*.x*")
+        ArquivosXml = System.IO.Directory.GetFiles(Conectar.Drive & Conectar.Diretorio, "*.X*")
 
         Arquivo = New System.IO.FileInfo("TESTE.TXT")
         'Primeiramente, verifica se há arquivos no diretório de dados
@@ -233,7 +233,7 @@ Public Class EnviaDadosEmail
         MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) _
         = DialogResult.Yes Then
             For IndiceI = 0 To ArquivosXml.Length - 1
-                ' The "*.x*" pattern also matches other extensions that start with x. Only files
+                ' The "*.X*" pattern also matches other extensions that start with X. Only files
                 ' ending in XML or XSD are deleted, though the count shown in the question
                 ' includes every match.
                 If (ArquivosXml(IndiceI).Substring(ArquivosXml(IndiceI).Length - 3, 3).ToUpper = "XML") Or _
@@ -609,7 +609,7 @@ Public Class EnviaDadosEmail
         Dim IndiceI As Integer
         Dim QtdArquivos As Integer = -1
 
-        ArquivosXml = System.IO.Directory.GetFiles(Conectar.Drive & Conectar.Diretorio, "*.xml")
+        ArquivosXml = System.IO.Directory.GetFiles(Conectar.Drive & Conectar.Diretorio, "*.XML")
 
         For IndiceI = 0 To ArquivosXml.Length - 1
             QtdArquivos = QtdArquivos + 1

@@ -264,7 +264,7 @@ Public Class RecebeDadosEmail
 
         'se tem arquivo antigo dentro do diretório para o qual estou copiando os arquivo vindos por email, apago-os
         'isso por que se não existirem novos arquivos vindos por email, ja que outros podem ja estar sendo processados
-        lListaArquivos = Directory.GetFiles("C:" & Conectar.Diretorio, "*.x*")
+        lListaArquivos = Directory.GetFiles("C:" & Conectar.Diretorio, "*.X*")
         lArq = New FileInfo("TESTE.TXT")
 
         If lListaArquivos.Length = 0 Then
@@ -285,6 +285,8 @@ Public Class RecebeDadosEmail
         If gArqTxt.FileExists(pNomeArquivo) Then
             Dim lInfo As New System.Diagnostics.ProcessStartInfo("C:\Arquivos de programas\WinRar\WinRar.exe", "E -Y " & Chr(34) & pNomeArquivo.Replace(Chr(34), "") & Chr(34))
             lInfo.WorkingDirectory = "C:" & Conectar.Diretorio
+            ' Started as a program of its own: Mono's shell drops the drive from the program's name.
+            lInfo.UseShellExecute = False
             lInfo.WindowStyle = System.Diagnostics.ProcessWindowStyle.Normal
             Dim lProcesso As System.Diagnostics.Process = System.Diagnostics.Process.Start(lInfo)
             lProcesso.WaitForExit()
@@ -423,7 +425,7 @@ Public Class RecebeDadosEmail
                 vSbSqlComplemento.Append(vSbSqlSelect.ToString)
 
                 For vLinha = 0 To vDtTabela.Rows.Count - 1
-                    If CDate(preparaData(CDate(vDtTabela.Rows(vLinha)(pNomeCampoData)))) < CDate(pDataInicial) Or CDate(preparaData(CDate(vDtTabela.Rows(vLinha)(pNomeCampoData)))) > CDate(pDataFinal) Then
+                    If CDate(vDtTabela.Rows(vLinha)(pNomeCampoData)).Date < CDate(pDataInicial) Or CDate(vDtTabela.Rows(vLinha)(pNomeCampoData)).Date > CDate(pDataFinal) Then
                         lMensagem = "Na empresa de código: " & pEmpresa & Chr(13) & Chr(10)
                         lMensagem &= "A tabela " & pNomeTabela & " não será processada!" & Chr(13) & Chr(10)
                         Me.lMensagem = lMensagem & "Os dados deveriam estar entre: " & pDataInicial & " a " & pDataFinal & Chr(13) & Chr(10)
@@ -568,7 +570,7 @@ Public Class RecebeDadosEmail
             For lCont = 0 To lDtEmail.Rows.Count() - 1
                 lNumeroEmail = Trim(lDtEmail.Rows(lCont).Item("Identificador"))
                 'altera o diretório onde o arquivo será gavado
-                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\BelmeNo")
+                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\Bradeza.Net")
                 If RecebeEmail.GravaArquivoEmAnexo(lNumeroEmail, lNomeArquivoCompactado) Then
                     DescompactaArquivosNoHD(lNomeArquivoCompactado)
                     Me.btnProcessaEmail.Enabled = True
@@ -597,7 +599,7 @@ Public Class RecebeDadosEmail
             For lCont = 0 To lDtEmail.Rows.Count - 1
                 lNumeroEmail = Trim(lDtEmail.Rows(lCont).Item("Identificador"))
                 'altera o diretório onde o arquivo será gavado
-                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\BelmeNo")
+                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\Bradeza.Net")
                 If RecebeEmail.GravaArquivoEmAnexo(lNumeroEmail, lNomeArquivoCompactado) Then
                     DescompactaArquivosNoHD(lNomeArquivoCompactado)
                 End If
@@ -606,7 +608,7 @@ Public Class RecebeDadosEmail
             For lCont = 0 To lDtEmail.Rows.Count - 1
                 lNumeroEmail = Trim(lDtEmail.Rows(lCont).Item("Identificador"))
                 'aqui ja sei que o arquivo foi gravado
-                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\BelmeNo")
+                lNomeArquivoCompactado = Trim(lDtEmail.Rows(lCont).Item("Nome do Arquivo")).Replace("c:", "C:\Bradeza.Net")
 
                 If EmailRecebido.LocalizarCodigo(lNumeroEmail) Then
                     EmailRecebido.EmailProcessado = True
@@ -661,10 +663,11 @@ Public Class RecebeDadosEmail
         Dim j As Integer = -1
 
         Array.Clear(lNomeArquivo, 0, lNomeArquivo.Length)
-        lListaArquivos = Directory.GetFiles("C:" & Conectar.Diretorio, "*.xml")
+        lListaArquivos = Directory.GetFiles("C:" & Conectar.Diretorio, "*.XML")
         For i = 0 To lListaArquivos.Length - 1
             j += 1
-            lNomeArquivo(j) = lListaArquivos(i).Replace("C:" & Conectar.Diretorio, "")
+            ' Mono lists the folder's files as <folder>/<name>: the name alone is kept.
+            lNomeArquivo(j) = Path.GetFileName(lListaArquivos(i).Replace("C:" & Conectar.Diretorio, ""))
         Next
     End Sub
     Private Sub ProcessamentoRecebe()

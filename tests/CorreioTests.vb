@@ -28,4 +28,31 @@ Public Class CorreioTests
         Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 891")
     End Sub
 
+    <Fact>
+    Public Sub DadosDoDiaEnviadosPorEmailSaoRecebidosEImportados()
+        Dim lOntem As Date = Today.AddDays(-1)
+        Assert.True(New CadastroDLL.cMovimentoFaltaCaixa With {.Empresa = 89, .CodigoFuncionario = 3, .Data = lOntem, .Periodo = 1, .TipoMovimento = "F", .Ordem = 1, .Valor = 7.25D, .Observacao = "FALTA 89"}.Incluir())
+        ' Yesterday's cash shortages, packed and mailed to the address of Sgp.ini.
+        Dim lTela As Form = Telas.Inicia(Of EnviaDadosEmail)(89)
+        Telas.Clica(lTela, "btnDescmarcaTudo")
+        Dim lLinhas As DataTable = CType(CType(Telas.Controle(lTela, "dtgDados"), DataGrid).DataSource, DataSet).Tables(0)
+        lLinhas.Select("NomeTabela = 'Movimento_Falta_Caixa'")(0)("Envia") = True
+        InicioTests.ComCorreio(Sub() Telas.Clica(lTela, "btnOk"))
+        lTela.Close()
+        Assert.Contains("Dados Enviado: Dados enviado com sucesso!", Telas.Mensagens)
+        Dim lArquivo As String = "Movimento_Falta_Caixa_89_" & Format(lOntem, "dd_MM_yyyy") & "_a_" & Format(lOntem, "dd_MM_yyyy")
+        Assert.False(IO.File.Exists(lArquivo & ".XML"))
+        ' Received as another station's data: fetched, unpacked and imported.
+        Ambiente.Executa("DELETE FROM Movimento_Falta_Caixa WHERE Empresa = 89")
+        Dim lRecebe As Form = Telas.Abre(Of RecebeDadosEmail)()
+        InicioTests.ComCorreio(Sub() Telas.Clica(lRecebe, "btnRecebeEmail"))
+        Telas.Digita(lRecebe, "txtDataInicial", Format(lOntem, "dd/MM/yyyy"))
+        Telas.Digita(lRecebe, "txtDataFinal", Format(lOntem, "dd/MM/yyyy"))
+        Telas.Clica(lRecebe, "btnProcessaEmail")
+        lRecebe.Close()
+        Assert.Equal({"3|F|7,25|FALTA 89"}, Ambiente.Consulta("SELECT * FROM Movimento_Falta_Caixa WHERE Empresa = 89").Rows.Cast(Of DataRow)().
+                     Select(Function(r) String.Join("|", r("Codigo do Funcionario"), r("Tipo de Movimento"), r("Valor"), r("Observacao"))).ToArray())
+        Assert.False(IO.File.Exists("C:\VB5\Sgp\Data\" & lArquivo & ".XML"))
+    End Sub
+
 End Class
