@@ -81,6 +81,8 @@ Public Class MensagemTelasTests
         Assert.Equal("GERENTE 782|78|SUPORTE 7|7|781|781|GERENTE 782|SUPORTE 7|Favor enviar o tecnico.",
                      String.Join("|", lMensagem("Nome do Remetente"), lMensagem("Empresa Geral"), lMensagem("Nome do Destinatario"), lMensagem("Empresa Geral do Destinatario"),
                                  lMensagem("Enviar Como"), lMensagem("Tipo de Mensagem"), lMensagem("Email do Remetente"), lMensagem("Email do Destinatario"), lMensagem("Mensagem")))
+        ' Ok also queued it by e-mail: out of the way of the e-mail queue's tests.
+        Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 782")
     End Sub
 
     <Fact>
@@ -147,15 +149,14 @@ Public Class MensagemTelasTests
                                    lTela = Telas.Abre(Of RecebeDadosEmail)()
                                    Telas.Clica(lTela, "btnRecebeEmail")
                                End Sub)
-        ' The file written where the program keeps it, for WinRar (not here) to unpack.
-        Assert.Equal(New Byte() {&H52, &H61, &H72, &H21}, IO.File.ReadAllBytes("C:\Bradeza.Net\Dados_SGP.Rar"))
+        ' The file written where the program keeps it, unpacked by WinRar and deleted.
+        Assert.False(IO.File.Exists("C:\Bradeza.Net\Dados_SGP.Rar"))
         Assert.Contains("Recebimento de Email: Não tem email novo a receber!", Telas.Mensagens)
         Telas.Digita(lTela, "txtDataInicial", "14/12/2026")
         Telas.Digita(lTela, "txtDataFinal", "14/12/2026")
         Telas.Clica(lTela, "btnProcessaEmail")
         lTela.Close()
         Assert.True(CBool(Ambiente.Consulta("SELECT [Email Processado] FROM EmailRecebido WHERE Identificador = 'telas-86'").Rows(0)(0)), String.Join(vbLf, Telas.Mensagens))
-        IO.File.Delete("C:\Bradeza.Net\Dados_SGP.Rar")
     End Sub
 
 End Class
