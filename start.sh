@@ -69,12 +69,15 @@ cat /etc/hosts "$raiz/stubs/hosts" > hosts
 export SGP_DADOS=$pasta LANG=pt_BR.UTF-8 ODBCSYSINI=$pasta
 [ -z "$prepara" ] || exit 0
 
-# The stand-ins for the mail servers and the VB6 programs, ended with the program.
+# The stand-ins for the mail servers, the VB6 programs and the pump automation, ended with the
+# program.
 mono "$raiz/bin/correio.exe" correio > correio.log 2>&1 &
 correio=$!
 "$raiz/stubs/vb6.sh" "$pasta" &
 vb6=$!
-trap 'kill $correio $vb6 2>/dev/null' EXIT
+"$raiz/stubs/automacao.sh" "$pasta" "$principal.db" &
+automacao=$!
+trap 'kill $correio $vb6 $automacao 2>/dev/null' EXIT
 until grep -q pronto correio.log; do
   kill -0 $correio 2>/dev/null || { cat correio.log >&2; exit 1; }
   sleep 0.2

@@ -1,0 +1,52 @@
+''' <summary>What a station's jobs need beside the program from the start: the pump automation
+''' (stubs/automacao.sh, with the brand the run's settings name) approving a price change.</summary>
+Public Class AutomacaoTests
+
+    Private Const Empresa As Short = 823
+
+    Public Sub New()
+        Ambiente.Prepara()
+    End Sub
+
+    Private Shared Sub Executa(ByVal pSQL As String)
+        Assert.True(New CadastroDLL.CConexao().ExecutaComandoSQLSemRetorno(pSQL, 30), pSQL)
+    End Sub
+
+    <Fact>
+    Public Sub PrecoMudaPelaAutomacaoQueARodadaTraz()
+        Executa("DELETE FROM Configuracao WHERE Empresa = 823")
+        Executa("INSERT INTO Configuracao (Empresa, [Quantidade de Bico]) VALUES (823, 1)")
+        Executa("INSERT INTO LiberacaoDigitacao (Empresa, Tipo, [Data Inicial], [Data Final], [Periodo Inicial], [Periodo Final]) VALUES (823, 2, '03/08/2026', '03/08/2026', 1, 1)")
+        Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome) VALUES (823, 'E8', 'ETANOL AUTOMACAO')")
+        Executa("INSERT INTO Estoque VALUES (823, 8231, 0, 4)")
+        Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Preco de Custo], [Preco de Venda], [Tipo de Preco], [Codigo do Produto]) VALUES (823, 1, 'E8', 3, 4, 'V', 8231)")
+        ' The brand as the run ships it (another test leaves its own in the settings).
+        WriteINI("CUPOM FISCAL", "Marca da Automacao", ReadINI("CUPOM FISCAL", "Marca da Automacao", IO.Path.Combine(Ambiente.Raiz(), "db", "Sgp.ini")), gNomeArquivoINI)
+        Dim lAutomacao As Process = Process.Start(New ProcessStartInfo("bash", """" & IO.Path.Combine(Ambiente.Raiz(), "stubs", "automacao.sh") & """ """ & Ambiente.Pasta & """") With {.UseShellExecute = False, .RedirectStandardOutput = True})
+        Try
+            Dim lTela As Form = Telas.Inicia(Of MovAlteraPrecoAutomacao)(Empresa)
+            Dim lCombustivel As ComboBox = CType(Telas.Controle(lTela, "cboCombustivel"), ComboBox)
+            lCombustivel.Focus()
+            lCombustivel.SelectedIndex = lCombustivel.FindStringExact("ETANOL AUTOMACAO - A VISTA")
+            Telas.Controle(lTela, "txtPrecoNovo").Focus()
+            Telas.Digita(lTela, "txtPrecoNovo", "4,19")
+            Telas.Controle(lTela, "cmd_ok").Focus()
+            Application.DoEvents()
+            Assert.Equal("4,0000 4,1900", Telas.Controle(lTela, "txtPrecoAtual").Text & " " & Telas.Controle(lTela, "txtPrecoNovo").Text)
+            Telas.Clica(lTela, "cmd_ok")
+            Assert.True(Telas.Mensagens.Contains("Preço de Combustível Alterado!: Alteração de Preço de Combustível Concluído em sua plenitude."), String.Join(vbLf, Telas.Mensagens))
+            lTela.Close()
+        Finally
+            lAutomacao.Kill()
+        End Try
+        Dim lBomba As New CadastroDLL.cBomba
+        Assert.True(lBomba.LocalizarCodigo(Empresa, 1S))
+        Assert.Equal(4.19D, lBomba.PrecoVenda)
+        ' Each request approved by the automation, as read back and confirmed by the screen.
+        Dim lPedidos As DataRow() = Ambiente.Consulta("SELECT [Tipo de Operacao], Texto, Mensagem, [Hora da Confirmacao AC] FROM SolicitacaoFuncaoAutomacao WHERE [Codigo da Empresa] = 823 ORDER BY NSU").Select()
+        Assert.Equal({"AUTOMACAO LEITURA ENCERRANTE", "AUTOMACAO ALTERA PRECO 1|@|4190|@|"}, {CStr(lPedidos(0)(0)), lPedidos(1)(0) & " " & lPedidos(1)(1)})
+        Assert.All(lPedidos, Sub(r) Assert.Equal("Solicitação aprovada.", r(2)))
+        Assert.All(lPedidos, Sub(r) Assert.Equal(Today, CDate(r(3)).Date))
+    End Sub
+
+End Class
