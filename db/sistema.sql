@@ -40,6 +40,8 @@ CREATE TABLE ConfiguracaoDiversa (
   [Quantidade de Casa Decimal] SMALLINT, [Quantidade de Caracter] SMALLINT, Data DATETIME, Hora DATETIME,
   Codigo INT, Valor DECIMAL(15,4), Verdadeiro BIT, Texto VARCHAR(255), PRIMARY KEY (Empresa, Nome));
 CREATE TABLE Setup (Codigo SMALLINT PRIMARY KEY, [Tipo de Formulario] SMALLINT);
+-- The installation's one row (cadastro_configuracao reads and saves code 1): A4 forms.
+INSERT INTO Setup (Codigo, [Tipo de Formulario]) VALUES (1, 2);
 CREATE TABLE LiberacaoDigitacao (
   Empresa SMALLINT NOT NULL, Tipo SMALLINT NOT NULL, [Data Inicial] DATETIME, [Data Final] DATETIME,
   [Periodo Inicial] SMALLINT, [Periodo Final] SMALLINT, PRIMARY KEY (Empresa, Tipo));

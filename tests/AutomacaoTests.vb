@@ -1,5 +1,6 @@
 ''' <summary>What a station's jobs need beside the program from the start: the pump automation
-''' (stubs/automacao.sh, with the brand the run's settings name) approving a price change.</summary>
+''' (stubs/automacao.sh, with the brand the run's settings name) approving a price change; the
+''' installation's Setup row.</summary>
 Public Class AutomacaoTests
 
     Private Const Empresa As Short = 823
@@ -47,6 +48,18 @@ Public Class AutomacaoTests
         Assert.Equal({"AUTOMACAO LEITURA ENCERRANTE", "AUTOMACAO ALTERA PRECO 1|@|4190|@|"}, {CStr(lPedidos(0)(0)), lPedidos(1)(0) & " " & lPedidos(1)(1)})
         Assert.All(lPedidos, Sub(r) Assert.Equal("Solicitação aprovada.", r(2)))
         Assert.All(lPedidos, Sub(r) Assert.Equal(Today, CDate(r(3)).Date))
+    End Sub
+
+    <Fact>
+    Public Sub ConfiguracaoGravaOFormularioNoSetupDaInstalacao()
+        Dim lTela As Form = Telas.Inicia(Of cadastro_configuracao)(Empresa)
+        CType(Telas.Controle(lTela, "cbo_formulario"), ComboBox).SelectedIndex = 0
+        Telas.Digita(lTela, "msk_custo_duplicata", "1,50")
+        Telas.Digita(lTela, "txtNomeclaturaCaixa", "TURNO")
+        Telas.Clica(lTela, "cmd_ok")
+        lTela.Close()
+        Assert.Empty(Telas.Mensagens)
+        Assert.Equal(1, CInt(Ambiente.Consulta("SELECT [Tipo de Formulario] FROM Setup WHERE Codigo = 1").Rows(0)(0)))
     End Sub
 
 End Class
