@@ -22,6 +22,8 @@ valor() { sed -n "/^\[$1\]/I,/^\[/s/^$2=//p" "$ini" | tr -d '\r'; }
 dados=$(valor LOCAL 'Diretorio BD')
 ln -sfn . "$dados"
 ln -sfn . "C:$dados"
+# The settings also under the name the backup copies them by.
+ln -sfn "$ini" 'C:\Bradeza.Net\sgp.ini'
 
 # The databases, as the OLE DB stand-in opens them: catalog <name> is the file <name>.db here.
 banco() {

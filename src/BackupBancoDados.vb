@@ -144,7 +144,9 @@ Public Class BackupBancoDados
 
         Try
 
-            arquivos_backup = Directory.GetFiles(pPastaBackup, "sgp_data*.bak")
+            ' The copies are named pPastaBackup & a name: under Mono, where a backslash is a plain
+            ' character, these are names in the working folder, listed as such.
+            arquivos_backup = Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(pPastaBackup & "x")), Path.GetFileName(pPastaBackup & "sgp_data*.bak"))
             File = New System.IO.FileInfo("TESTE.TXT")
             n = -1
 
@@ -178,7 +180,7 @@ Public Class BackupBancoDados
 
         Try
 
-            arquivos_backup = Directory.GetFiles(pPastaBackup, "CheqPosto_data*.bak")
+            arquivos_backup = Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(pPastaBackup & "x")), Path.GetFileName(pPastaBackup & "CheqPosto_data*.bak"))
             File = New System.IO.FileInfo("TESTE.TXT")
             n = -1
 
@@ -207,7 +209,7 @@ Public Class BackupBancoDados
 
         Try
 
-            arquivos_backup = Directory.GetFiles(pPastaBackup, "sgp_nuvem*.bak")
+            arquivos_backup = Directory.GetFiles(Path.GetDirectoryName(Path.GetFullPath(pPastaBackup & "x")), Path.GetFileName(pPastaBackup & "sgp_nuvem*.bak"))
             File = New System.IO.FileInfo("TESTE.TXT")
             n = -1
 

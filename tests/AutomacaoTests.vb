@@ -1,6 +1,6 @@
 ''' <summary>What a station's jobs need beside the program from the start: the pump automation
 ''' (stubs/automacao.sh, with the brand the run's settings name) approving a price change; the
-''' installation's Setup row.</summary>
+''' installation's Setup row; the backup pruning its old copies and keeping the settings.</summary>
 Public Class AutomacaoTests
 
     Private Const Empresa As Short = 823
@@ -60,6 +60,35 @@ Public Class AutomacaoTests
         lTela.Close()
         Assert.Empty(Telas.Mensagens)
         Assert.Equal(1, CInt(Ambiente.Consulta("SELECT [Tipo de Formulario] FROM Setup WHERE Codigo = 1").Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub BackupApagaAsCopiasAlemDaQuantidadeEGuardaAsConfiguracoes()
+        Dim lCopias As String = Ambiente.Pasta & "C:\Bradeza.Net\Backup\"
+        Dim lBancos As String() = {"sgp_data", "CheqPosto_data", "sgp_nuvem"}
+        ' No copy of today yet; eleven of earlier days (every other day), one more than the 10 kept.
+        Array.ForEach(lBancos, Sub(b) IO.File.Delete(lCopias & b & ".bak"))
+        For lDia As Integer = 2 To 22 Step 2
+            IO.File.WriteAllText(lCopias & "sgp_data_" & lDia & ".bak", "")
+            IO.File.SetLastWriteTime(lCopias & "sgp_data_" & lDia & ".bak", Today.AddDays(-lDia))
+        Next
+        Try
+            Dim lTela As Form = Telas.Inicia(Of BackupBancoDados)(Empresa)
+            GetType(Form).GetMethod("OnActivated", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lTela, New Object() {EventArgs.Empty})
+            Dim lLimite As Date = Now.AddSeconds(60)
+            Do Until lTela.IsDisposed OrElse Now > lLimite
+                Application.DoEvents()
+            Loop
+            Assert.Contains("Cópia Concluída!: Cópia de segurança efetuada com sucesso!", Telas.Mensagens)
+            Assert.Equal({2, 4, 6, 8, 10}, Enumerable.Range(1, 22).Where(Function(d) IO.File.Exists(lCopias & "sgp_data_" & d & ".bak")))
+            Assert.Equal(IO.File.ReadAllText(Ambiente.Pasta & "c:\Bradeza.Net\Sgp.ini"), IO.File.ReadAllText(lCopias & "sgp.ini"))
+        Finally
+            ' As found: no copy of today (the backup tests make theirs).
+            Array.ForEach(lBancos, Sub(b) IO.File.Delete(lCopias & b & ".bak"))
+            For lDia As Integer = 2 To 22 Step 2
+                IO.File.Delete(lCopias & "sgp_data_" & lDia & ".bak")
+            Next
+        End Try
     End Sub
 
 End Class
