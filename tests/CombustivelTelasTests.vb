@@ -256,6 +256,10 @@ Public Class CombustivelTelasTests
         Executa("DELETE FROM Movimento_Bomba WHERE Empresa = " & Empresa)
         Executa("DELETE FROM MovimentoCaixaPista WHERE Empresa = " & Empresa)
         Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
+        SemEcf(Sub() LeituraDasBombasPorCombustivel())
+    End Sub
+
+    Private Shared Sub LeituraDasBombasPorCombustivel()
         Dim lTela As Form = Abre(Of MovimentoBombaPorComb)()
         Assert.Equal("09/05/2024", Telas.Controle(lTela, "txtData").Text)
         Telas.Clica(lTela, "btnNovo")
@@ -377,17 +381,25 @@ Public Class CombustivelTelasTests
         Executa("DELETE FROM Movimento_Cupom_Fiscal WHERE Empresa = " & Empresa)
         Executa("DELETE FROM Movimento_Cupom_Fiscal_Item WHERE Empresa = " & Empresa)
         Dim lSerie As String = ReadINI("CUPOM FISCAL", "Serie ECF", gNomeArquivoINI)
-        Dim lInstalada As String = ReadINI("CUPOM FISCAL", "ECF Instalada", gNomeArquivoINI)
         WriteINI("CUPOM FISCAL", "Serie ECF", "TESTE771", gNomeArquivoINI)
-        WriteINI("CUPOM FISCAL", "ECF Instalada", "SIM", gNomeArquivoINI)
         Try
             pAcao()
         Finally
             WriteINI("CUPOM FISCAL", "Serie ECF", lSerie, gNomeArquivoINI)
-            WriteINI("CUPOM FISCAL", "ECF Instalada", lInstalada, gNomeArquivoINI)
         End Try
         Return IO.File.ReadAllLines("ImpressoraFiscal.txt").Skip(lImpresso).ToArray()
     End Function
+
+    ''' <summary>Runs pAcao at a station without a fiscal printer, whose pump readings are kept in
+    ''' Movimento_Bomba.</summary>
+    Private Shared Sub SemEcf(ByVal pAcao As Action)
+        WriteINI("CUPOM FISCAL", "ECF Instalada", "NAO", gNomeArquivoINI)
+        Try
+            pAcao()
+        Finally
+            WriteINI("CUPOM FISCAL", "ECF Instalada", "SIM", gNomeArquivoINI)
+        End Try
+    End Sub
 
     ''' <summary>Lubricant 772 (group 2, rate 1), R$ 20,00, 10 in stock, 10 in the ECF sub-stock (2).</summary>
     Private Shared Sub Lubrificante()
@@ -462,6 +474,10 @@ Public Class CombustivelTelasTests
         Executa("DELETE FROM Movimento_Bomba WHERE Empresa = " & Empresa)
         Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
         Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 2, 1, 999, 1, 'G ', 1, 5, 5.9, 1000, 1150, 150)")
+        SemEcf(Sub() DiarioMostraAsLeiturasDasBombas())
+    End Sub
+
+    Private Shared Sub DiarioMostraAsLeiturasDasBombas()
         Dim lTela As Form = Diario(0)
         Dim lGrade As DataGrid = CType(Telas.Controle(lTela, "dtgBomba"), DataGrid)
         Assert.Equal("09/05/2024 2 GASOLINA 1000 1150 150 885", String.Join(" ", Telas.Controle(lTela, "txtBombaData").Text, Telas.Controle(lTela, "cboBombaPeriodo").Text,
