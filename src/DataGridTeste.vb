@@ -26,6 +26,49 @@ Public Class DataGridTeste
         End Set
     End Property
 
+    Private mNoEvento As Boolean
+
+    ''' <summary>Mono's DataGrid ignores a cell set while it raises CurrentCellChanged, where the
+    ''' forms move the cursor on, and edits the cell after it, taking back the focus a form gave
+    ''' elsewhere: such a cell is set, and such a focus given back, as soon as the event is over.</summary>
+    Public Shadows Property CurrentCell() As DataGridCell
+        Get
+            Return MyBase.CurrentCell
+        End Get
+        Set(ByVal Value As DataGridCell)
+            If mNoEvento Then
+                BeginInvoke(New Action(Sub() CurrentCell = Value))
+            Else
+                MyBase.CurrentCell = Value
+            End If
+        End Set
+    End Property
+
+    Protected Overrides Sub OnCurrentCellChanged(ByVal e As System.EventArgs)
+        Dim lComFoco As Boolean = ContainsFocus
+        mNoEvento = True
+        MyBase.OnCurrentCellChanged(e)
+        mNoEvento = False
+        Dim lFoco As Control = FindForm()?.ActiveControl
+        If lComFoco And Not ContainsFocus And lFoco IsNot Nothing Then BeginInvoke(New Action(Sub() lFoco.Focus()))
+    End Sub
+
+    ''' <summary>Mono's DataGrid begins the new row when the cursor moves onto it, not when the grid
+    ''' is entered there (an empty list, a new row left untouched): the cursor is set on it again,
+    ''' so that what is typed first has its row.</summary>
+    Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
+        If Not Me.ReadOnly AndAlso DataSource IsNot Nothing AndAlso CurrentRowIndex = BindingContext(DataSource, DataMember).Count Then MyBase.CurrentCell = CurrentCell
+        MyBase.OnEnter(e)
+    End Sub
+
+    ''' <summary>Mono's DataGrid keeps a new row the cursor has only moved across: leaving the grid on a
+    ''' new row with nothing typed in it drops the row, as .NET's does.</summary>
+    Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
+        Dim lGerente As BindingManagerBase = If(DataSource Is Nothing, Nothing, BindingContext(DataSource, DataMember))
+        If lGerente IsNot Nothing AndAlso lGerente.Position >= 0 AndAlso TypeOf lGerente.Current Is DataRowView AndAlso CType(lGerente.Current, DataRowView).IsNew AndAlso CType(lGerente.Current, DataRowView).Row.ItemArray.All(AddressOf IsDBNull) Then lGerente.CancelCurrentEdit()
+        MyBase.OnLeave(e)
+    End Sub
+
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
         If keyData = Keys.Enter And Not Me.DataSource Is Nothing Then
             Dim lGerente As CurrencyManager = CType(Me.BindingContext(Me.DataSource, Me.DataMember), CurrencyManager)

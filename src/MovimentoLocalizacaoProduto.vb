@@ -354,10 +354,10 @@ Public Class MovimentoLocalizacaoProduto
 
                 End If
             End If
-            ' Arriving at column 0 straight from column 3 counts as finishing the row. If it is
-            ' the last row and has no product in column 1, focus leaves the grid; otherwise the
-            ' cursor moves to column 0 of the next row.
-            If lColuna = 0 And lUltimaColuna = 3 Then
+            ' Arriving at column 0 straight from column 1, the last, counts as finishing the row. If
+            ' it is the last row and has no product in column 1, focus leaves the grid; otherwise
+            ' the cursor moves to column 0 of the next row.
+            If lColuna = 0 And lUltimaColuna = 1 Then
                 'Enter na última coluna desloca para próxima Célula
                 If lLinha = lQuantidade - 1 And IsDBNull(dtgDados.Item(CInt(lLinha), 1)) Then
                     lPerdeFocoGrid = True

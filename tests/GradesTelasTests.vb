@@ -1,0 +1,137 @@
+''' <summary>The entry grids typed on the keyboard as a person does: the daily movement's cash
+''' top-up, pumps and stock transfer, and the items of an entry note and of a shelf; read back from
+''' the database.</summary>
+Public Class GradesTelasTests
+
+    Private Const Empresa As Short = 2020
+    Private Shared ReadOnly WndProc As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+
+    Public Sub New()
+        Ambiente.Prepara()
+    End Sub
+
+    Private Shared Sub Executa(ByVal pSQL As String)
+        Assert.True(New CadastroDLL.CConexao().ExecutaComandoSQLSemRetorno(pSQL, 30), pSQL)
+    End Sub
+
+    ''' <summary>The control that has the focus.</summary>
+    Private Shared Function Focado(ByVal pPai As Control) As Control
+        For Each lFilho As Control In pPai.Controls
+            If lFilho.Focused Then Return lFilho
+            Focado = Focado(lFilho)
+            If Focado IsNot Nothing Then Return Focado
+        Next
+        Return Nothing
+    End Function
+
+    ''' <summary>A key pressed where the focus is, as the message loop hands it over: the control's
+    ''' and its parents' ProcessCmdKey and ProcessDialogKey first, then the control, with the
+    ''' character pLetra when the key makes one.</summary>
+    Private Shared Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys, Optional ByVal pLetra As String = "")
+        Dim lControle As Control = Focado(pTela)
+        Dim lMensagem As Message = Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)
+        If Not lControle.PreProcessMessage(lMensagem) Then
+            WndProc.Invoke(lControle, New Object() {lMensagem})
+            If pLetra <> "" Then WndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(pLetra)), IntPtr.Zero)})
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>Characters typed where the focus is, then Enter.</summary>
+    Private Shared Sub Digita(ByVal pTela As Form, ByVal pTexto As String)
+        For Each lLetra As Char In pTexto
+            Dim lControle As Control = Focado(pTela)
+            WndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(lLetra)), IntPtr.Zero)})
+        Next
+        Tecla(pTela, Keys.Enter, vbCr)
+    End Sub
+
+    Private Shared Sub Produto(ByVal pCodigo As Integer, ByVal pNome As String, ByVal pCusto As Decimal)
+        Executa("DELETE FROM Produto WHERE Codigo = " & pCodigo)
+        Executa("INSERT INTO Produto (Codigo, Nome, Unidade, [Codigo do Grupo], Inativo, [Preco de Custo], [Preco de Venda]) VALUES (" & pCodigo & ", '" & pNome & "', 'UN', 1, 0, " & pCusto & ", 9)")
+    End Sub
+
+    <Fact>
+    Public Sub SuprimentoDeCaixaTomaAComposicaoDigitadaNaLinhaNova()
+        Executa("DELETE FROM Composicao_Caixa WHERE Codigo = 2001")
+        Executa("INSERT INTO Composicao_Caixa (Codigo, Nome, Ordem, Ativo) VALUES (2001, 'DINHEIRO 2020', 1, 1)")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoDiario)(Empresa)
+        CType(Telas.Controle(lTela, "TabControl"), TabControl).SelectedIndex = 11
+        Application.DoEvents()
+        Telas.Clica(lTela, "btnNovo")
+        Telas.Digita(lTela, "txtSuprimentoCaixaData", "10/05/2024")
+        CType(Telas.Controle(lTela, "cboSuprimentoCaixaPeriodo"), ComboBox).SelectedIndex = 0
+        ' Enter on the island goes to the grid's new row, whose first column is the composition's combo.
+        Telas.Controle(lTela, "txtSuprimentoCaixaNumeroIlha").Focus()
+        Digita(lTela, "1")
+        Dim lCombo As Control = Focado(lTela)
+        lCombo.Text = "DINHEIRO 2020"
+        Tecla(lTela, Keys.Tab)
+        Digita(lTela, "150")
+        Telas.Controle(lTela, "btnOk").Focus()
+        Telas.Clica(lTela, "btnOk")
+        Dim lSuprimento As DataTable = Ambiente.Consulta("SELECT [Codigo da Composicao], Valor FROM SuprimentoCaixa WHERE Empresa = " & Empresa)
+        Assert.Equal("2001 150", String.Join(" | ", lSuprimento.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)))))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub EntradaDeProdutoDigitadaComEnterDesceParaALinhaNova()
+        Produto(2011, "ITEM NOTA 2011", 2)
+        Produto(2012, "ITEM NOTA 2012", 3)
+        Executa("DELETE FROM Fornecedor WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Fornecedor (Empresa, Codigo, Nome) VALUES (" & Empresa & ", 2001, 'FORNECEDOR 2020')")
+        Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (1, 'LOJA')")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoEntradaProduto)(Empresa)
+        Telas.Clica(lTela, "btnNovo")
+        Telas.Digita(lTela, "txtDataEntrada", "10/05/2024")
+        Telas.Digita(lTela, "txtNumeroDocumento", "2020")
+        CType(Telas.Controle(lTela, "cboTipoEntrada"), ComboBox).SelectedIndex = 0
+        CType(Telas.Controle(lTela, "cboSubEstoque"), ComboBox).SelectedValue = 1S
+        CType(Telas.Controle(lTela, "cboFornecedor"), ComboBox).SelectedValue = 2001
+        ' Enter on the supplier goes to the grid; each item: its code, Enter to the cost (the
+        ' product's), Enter, the quantity, Enter to the next row. Enter through an empty row leaves.
+        Telas.Controle(lTela, "cboFornecedor").Focus()
+        Digita(lTela, "")
+        Digita(lTela, "2011")
+        Digita(lTela, "")
+        Digita(lTela, "4")
+        Digita(lTela, "2012")
+        Digita(lTela, "")
+        Digita(lTela, "5")
+        For lColuna As Integer = 0 To 3
+            Tecla(lTela, Keys.Enter, vbCr)
+        Next
+        Assert.Equal("23,00", Telas.Controle(lTela, "txtTotalProduto").Text)
+        Telas.Digita(lTela, "txtDesconto", "0")
+        Telas.Digita(lTela, "txtTotalNota", "23")
+        Telas.Controle(lTela, "btnOk").Focus()
+        Telas.Clica(lTela, "btnOk")
+        Dim lItens As DataTable = Ambiente.Consulta("SELECT [Codigo do Produto], Quantidade FROM Entrada_Produto WHERE Empresa = " & Empresa & " ORDER BY [Codigo do Produto]")
+        Assert.Equal("2011 4 | 2012 5", String.Join(" | ", lItens.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)))))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LocalizacaoDeProdutoDigitadaComEnterDesceParaALinhaNova()
+        Produto(2021, "ITEM PRATELEIRA 2021", 1)
+        Produto(2022, "ITEM PRATELEIRA 2022", 1)
+        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo = 2020")
+        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (2020, 'PRATELEIRA 2020')")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoLocalizacaoProduto)(Empresa)
+        Telas.Clica(lTela, "btnNovo")
+        CType(Telas.Controle(lTela, "cboLocalizacao"), ComboBox).SelectedValue = 2020S
+        ' Enter on the shelf goes to the grid: a code, Enter to its name, Enter to the next row.
+        ' Enter through an empty row goes to Ok.
+        Telas.Controle(lTela, "cboLocalizacao").Focus()
+        For Each lTexto As String In {"", "2021", "", "2022", "", "", ""}
+            Digita(lTela, lTexto)
+        Next
+        Assert.True(Telas.Controle(lTela, "btnOk").Focused)
+        Telas.Clica(lTela, "btnOk")
+        Dim lItens As DataTable = Ambiente.Consulta("SELECT [Codigo do Produto] FROM MovimentoLocalizacaoProduto WHERE Empresa = " & Empresa & " ORDER BY [Codigo do Produto]")
+        Assert.Equal("2021 2022", String.Join(" ", lItens.Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        lTela.Close()
+    End Sub
+
+End Class
