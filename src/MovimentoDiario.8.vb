@@ -167,7 +167,7 @@ Partial Public Class MovimentoDiario
                 grbTransferenciaEstoque.Controls.Item(iControles).Text = ""
             ElseIf grbTransferenciaEstoque.Controls.Item(iControles).GetType.Name = "ComboBox" Then
                 grbTransferenciaEstoque.Controls.Item(iControles).Text = ""
-                grbTransferenciaEstoque.Controls.Item(iControles).Text = ""
+                CType(grbTransferenciaEstoque.Controls.Item(iControles), ComboBox).SelectedIndex = -1
             End If
         Next
         chkTransferenciaTransferido.Checked = False
@@ -482,7 +482,7 @@ Partial Public Class MovimentoDiario
                 grbSuprimentoCaixa.Controls.Item(iControles).Text = ""
             ElseIf grbSuprimentoCaixa.Controls.Item(iControles).GetType.Name = "ComboBox" Then
                 grbSuprimentoCaixa.Controls.Item(iControles).Text = ""
-                grbSuprimentoCaixa.Controls.Item(iControles).Text = ""
+                CType(grbSuprimentoCaixa.Controls.Item(iControles), ComboBox).SelectedIndex = -1
             End If
         Next
     End Sub

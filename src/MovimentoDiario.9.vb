@@ -161,6 +161,7 @@ Partial Public Class MovimentoDiario
         ' entry sub-stock acts only when lOpcao = 1.
         lOpcao = 1
         If lTipoMovimento = lNomeGuiaBomba Then
+            BombaInclui()
         ElseIf lTipoMovimento = lNomeGuiaTransferencia Then
             TransferenciaInclui()
         ElseIf lTipoMovimento = lNomeGuiaSuprimentoCaixa Then
@@ -328,7 +329,6 @@ Partial Public Class MovimentoDiario
     Private Sub dtgBomba_Preco_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim keyAscii As Short = Asc(e.KeyChar)
 
-        MsgBox("Preco Tecla Pressionada =" & e.KeyChar)
 
         If keyAscii = 13 Then
             keyAscii = 0
@@ -400,7 +400,6 @@ Partial Public Class MovimentoDiario
     Private Sub dtgBomba_Encerrante_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs)
         Dim keyAscii As Short = Asc(e.KeyChar)
 
-        MsgBox("Encerrante Tecla Pressionada =" & e.KeyChar)
 
         If keyAscii = 13 Then
             keyAscii = 0

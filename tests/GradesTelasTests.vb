@@ -37,14 +37,21 @@ Public Class GradesTelasTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>Characters typed where the focus is, then Enter.</summary>
-    Private Shared Sub Digita(ByVal pTela As Form, ByVal pTexto As String)
+    ''' <summary>Characters typed where the focus is, then Enter (unless pEnter is False).</summary>
+    Private Shared Sub Digita(ByVal pTela As Form, ByVal pTexto As String, Optional ByVal pEnter As Boolean = True)
         For Each lLetra As Char In pTexto
             Dim lControle As Control = Focado(pTela)
             WndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(lLetra)), IntPtr.Zero)})
         Next
-        Tecla(pTela, Keys.Enter, vbCr)
+        If pEnter Then Tecla(pTela, Keys.Enter, vbCr)
     End Sub
+
+    ''' <summary>The daily movement screen of company 2020 on tab pGuia.</summary>
+    Private Shared Function Diario(ByVal pGuia As Integer) As Form
+        Diario = Telas.Inicia(Of MovimentoDiario)(Empresa)
+        CType(Telas.Controle(Diario, "TabControl"), TabControl).SelectedIndex = pGuia
+        Application.DoEvents()
+    End Function
 
     Private Shared Sub Produto(ByVal pCodigo As Integer, ByVal pNome As String, ByVal pCusto As Decimal)
         Executa("DELETE FROM Produto WHERE Codigo = " & pCodigo)
@@ -55,9 +62,8 @@ Public Class GradesTelasTests
     Public Sub SuprimentoDeCaixaTomaAComposicaoDigitadaNaLinhaNova()
         Executa("DELETE FROM Composicao_Caixa WHERE Codigo = 2001")
         Executa("INSERT INTO Composicao_Caixa (Codigo, Nome, Ordem, Ativo) VALUES (2001, 'DINHEIRO 2020', 1, 1)")
-        Dim lTela As Form = Telas.Inicia(Of MovimentoDiario)(Empresa)
-        CType(Telas.Controle(lTela, "TabControl"), TabControl).SelectedIndex = 11
-        Application.DoEvents()
+        Executa("DELETE FROM SuprimentoCaixa WHERE Empresa = " & Empresa)
+        Dim lTela As Form = Diario(11)
         Telas.Clica(lTela, "btnNovo")
         Telas.Digita(lTela, "txtSuprimentoCaixaData", "10/05/2024")
         CType(Telas.Controle(lTela, "cboSuprimentoCaixaPeriodo"), ComboBox).SelectedIndex = 0
@@ -116,11 +122,11 @@ Public Class GradesTelasTests
     Public Sub LocalizacaoDeProdutoDigitadaComEnterDesceParaALinhaNova()
         Produto(2021, "ITEM PRATELEIRA 2021", 1)
         Produto(2022, "ITEM PRATELEIRA 2022", 1)
-        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo = 2020")
-        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (2020, 'PRATELEIRA 2020')")
+        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo = 202")
+        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (202, 'PRATELEIRA 2020')")
         Dim lTela As Form = Telas.Inicia(Of MovimentoLocalizacaoProduto)(Empresa)
         Telas.Clica(lTela, "btnNovo")
-        CType(Telas.Controle(lTela, "cboLocalizacao"), ComboBox).SelectedValue = 2020S
+        CType(Telas.Controle(lTela, "cboLocalizacao"), ComboBox).SelectedValue = 202S
         ' Enter on the shelf goes to the grid: a code, Enter to its name, Enter to the next row.
         ' Enter through an empty row goes to Ok.
         Telas.Controle(lTela, "cboLocalizacao").Focus()
@@ -131,6 +137,63 @@ Public Class GradesTelasTests
         Telas.Clica(lTela, "btnOk")
         Dim lItens As DataTable = Ambiente.Consulta("SELECT [Codigo do Produto] FROM MovimentoLocalizacaoProduto WHERE Empresa = " & Empresa & " ORDER BY [Codigo do Produto]")
         Assert.Equal("2021 2022", String.Join(" ", lItens.Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BombasGravaAsLeiturasDoTurnoNovo()
+        Executa("DELETE FROM Combustivel WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, Ordem) VALUES (" & Empresa & ", 'G ', 'GASOLINA', 1)")
+        Executa("DELETE FROM Bomba WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Preco de Custo], [Preco de Venda], [Numero do Tanque], [Numero da Ilha]) VALUES (" & Empresa & ", 1, 'G ', 5, 5.9, 1, 1)")
+        Executa("DELETE FROM Movimento_Bomba WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
+        ' The tab opens on the last shift; Novo proposes the next one, each nozzle opening at its last closing.
+        Dim lTela As Form = Diario(0)
+        Telas.Clica(lTela, "btnNovo")
+        Dim lGrade As DataGrid = CType(Telas.Controle(lTela, "dtgBomba"), DataGrid)
+        lGrade.Focus()
+        lGrade.CurrentCell = New DataGridCell(0, 4)
+        Application.DoEvents()
+        Digita(lTela, "1150", False)
+        Telas.Controle(lTela, "btnOk").Focus()
+        Telas.Clica(lTela, "btnOk")
+        Dim lLeituras As DataTable = Ambiente.Consulta("SELECT Periodo, Abertura, Encerrante FROM Movimento_Bomba WHERE Empresa = " & Empresa & " AND Data = '2024-05-10 00:00:00'")
+        Assert.Equal("1 1000 1150", String.Join(" | ", lLeituras.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)) & " " & CDec(r(2)))))
+        Assert.Empty(Telas.Mensagens)
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TransferenciaSeguinteTomaOPeriodoProposto()
+        Produto(2041, "ITEM PISTA 2041", 1)
+        Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (1, 'DEPOSITO')")
+        Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (2, 'PISTA')")
+        Executa("DELETE FROM SubEstoque WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO SubEstoque VALUES (" & Empresa & ", 2041, 1, 50), (" & Empresa & ", 2041, 2, 0)")
+        Executa("DELETE FROM EstoquePadrao WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO EstoquePadrao VALUES (" & Empresa & ", 2041, 2, 10, '')")
+        Executa("DELETE FROM Funcionario WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao) VALUES (" & Empresa & ", 7, 'FRENTISTA 2020', 'A')")
+        Executa("DELETE FROM TransferenciaInternaEstoque WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO TransferenciaInternaEstoque VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 2, 2041, 7, 1, 4, 0)")
+        ' The tab opens on the last transfer (period 1); Novo proposes period 1 of the next day.
+        Dim lTela As Form = Diario(10)
+        Telas.Clica(lTela, "btnNovo")
+        Assert.Equal("1", Telas.Controle(lTela, "cboTransferenciaPeriodo").Text)
+        Telas.Digita(lTela, "txtTransferenciaNumeroIlha", "1")
+        Telas.Digita(lTela, "txtTransferenciaCodigoFuncionario", "7")
+        CType(Telas.Controle(lTela, "cboTransferenciaFuncionario"), ComboBox).SelectedValue = 7S
+        CType(Telas.Controle(lTela, "cboTransferenciaSubEstoqueSaida"), ComboBox).SelectedValue = 1S
+        Dim lEntrada As ComboBox = CType(Telas.Controle(lTela, "cboTransferenciaSubEstoqueEntrada"), ComboBox)
+        lEntrada.SelectedValue = 2S
+        ' Leaving the entry sub-stock lists what it lacks of its standard.
+        lEntrada.Focus()
+        Telas.Controle(lTela, "btnOk").Focus()
+        Application.DoEvents()
+        Telas.Clica(lTela, "btnOk")
+        Dim lTransferencia As DataTable = Ambiente.Consulta("SELECT Periodo, Quantidade FROM TransferenciaInternaEstoque WHERE Empresa = " & Empresa & " AND Data = '2024-05-10 00:00:00'")
+        Assert.Equal("1 10", String.Join(" | ", lTransferencia.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)))))
         lTela.Close()
     End Sub
 
