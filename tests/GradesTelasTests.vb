@@ -146,8 +146,9 @@ Public Class GradesTelasTests
         Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, Ordem) VALUES (" & Empresa & ", 'G ', 'GASOLINA', 1)")
         Executa("DELETE FROM Bomba WHERE Empresa = " & Empresa)
         Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Preco de Custo], [Preco de Venda], [Numero do Tanque], [Numero da Ilha]) VALUES (" & Empresa & ", 1, 'G ', 5, 5.9, 1, 1)")
-        Executa("DELETE FROM Movimento_Bomba WHERE Empresa = " & Empresa)
-        Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
+        Executa("DELETE FROM Movimento_Bomba_Cupom WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Movimento_Bomba_Cupom VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
+        ' The station's fiscal printer (the run's settings) keeps the readings in Movimento_Bomba_Cupom.
         ' The tab opens on the last shift; Novo proposes the next one, each nozzle opening at its last closing.
         Dim lTela As Form = Diario(0)
         Telas.Clica(lTela, "btnNovo")
@@ -158,7 +159,7 @@ Public Class GradesTelasTests
         Digita(lTela, "1150", False)
         Telas.Controle(lTela, "btnOk").Focus()
         Telas.Clica(lTela, "btnOk")
-        Dim lLeituras As DataTable = Ambiente.Consulta("SELECT Periodo, Abertura, Encerrante FROM Movimento_Bomba WHERE Empresa = " & Empresa & " AND Data = '2024-05-10 00:00:00'")
+        Dim lLeituras As DataTable = Ambiente.Consulta("SELECT Periodo, Abertura, Encerrante FROM Movimento_Bomba_Cupom WHERE Empresa = " & Empresa & " AND Data = '2024-05-10 00:00:00'")
         Assert.Equal("1 1000 1150", String.Join(" | ", lLeituras.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & CDec(r(1)) & " " & CDec(r(2)))))
         Assert.Empty(Telas.Mensagens)
         lTela.Close()
