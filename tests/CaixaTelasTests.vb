@@ -128,17 +128,6 @@ Public Class CaixaTelasTests
         Assert.Equal("22|1|31101021|111010001|50,00", String.Join("|", lRecebido.CodigoLancamentoPadrao, lRecebido.Periodo, lRecebido.NumeroContaDebito, lRecebido.NumeroContaCredito, lRecebido.Valor.ToString("0.00")))
     End Sub
 
-    ''' <summary>Waits until the window manager has activated the screen (its Activated ran).</summary>
-    Private Shared Function Ativa(ByVal pTela As Form) As Form
-        Dim lLimite As Date = Now.AddSeconds(5)
-        Do Until Form.ActiveForm Is pTela OrElse Now > lLimite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Application.DoEvents()
-        Return pTela
-    End Function
-
     ''' <summary>A double click on the grid, as the window system delivers it.</summary>
     Private Shared Sub CliqueDuplo(ByVal pGrade As DataGrid)
         GetType(DataGrid).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pGrade, {EventArgs.Empty})

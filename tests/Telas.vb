@@ -51,6 +51,17 @@ Public Module Telas
         Return lTela
     End Function
 
+    ''' <summary>Waits until the window manager has activated the screen (its Activated has run).</summary>
+    Public Function Ativa(Of T As Form)(ByVal pTela As T) As T
+        Dim lLimite As Date = Now.AddSeconds(5)
+        Do Until Form.ActiveForm Is pTela OrElse Now > lLimite
+            Application.DoEvents()
+            Threading.Thread.Sleep(10)
+        Loop
+        Application.DoEvents()
+        Return pTela
+    End Function
+
     Private Sub Responde(ByVal sender As Object, ByVal e As EventArgs)
         For Each lJanela As Form In Application.OpenForms
             If lJanela.Modal AndAlso lJanela.Visible Then

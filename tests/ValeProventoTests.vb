@@ -7,17 +7,6 @@ Public Class ValeProventoTests
         sgp_variaveis_globais.gString = ""
     End Sub
 
-    ''' <summary>Waits until the window manager has activated the screen (its Activated has run).</summary>
-    Private Shared Function Ativa(Of T As Form)(ByVal pTela As T) As T
-        Dim lLimite As Date = Now.AddSeconds(5)
-        Do Until Form.ActiveForm Is pTela OrElse Now > lLimite
-            Application.DoEvents()
-            Threading.Thread.Sleep(10)
-        Loop
-        Application.DoEvents()
-        Return pTela
-    End Function
-
     ''' <summary>Focus leaves the control (its Leave handler runs).</summary>
     Private Shared Sub Sai(ByVal pControle As Control)
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControle, {EventArgs.Empty})
