@@ -30,7 +30,47 @@ Partial Friend Class MenuPersonalizado
   ''' </summary>
   <System.STAThread()> _
   Public Shared Sub Main()
+    PreparaGrades()
     System.Windows.Forms.Application.Run(New MenuPersonalizado())
+  End Sub
+  ''' <summary>
+  ''' Mono's DataGrid, entered, edits its current cell; on an empty list that takes new rows it reads
+  ''' the new row, which a read-only grid does not keep (IndexOutOfRange in GetCellBounds). So a
+  ''' Focus, key or click that entered an empty grid threw, and in a screen's Load or showing, or from
+  ''' a key, ended the screen or the program. Mono tells of each form as it loads, before the form's
+  ''' own Load (Application.FormAdded, its own): the form's grids, entered empty and read-only, then
+  ''' take no new rows, as MovimentoBomba's grid does. Under .NET there is no such event, nor need.
+  ''' </summary>
+  Friend Shared Sub PreparaGrades()
+    GetType(System.Windows.Forms.Application).GetEvent("FormAdded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.GetAddMethod(True).Invoke(Nothing, New Object() {New EventHandler(AddressOf PreparaGradesDaTela)})
+    AddHandler System.Windows.Forms.Application.ThreadException, AddressOf ErroDaGrade
+  End Sub
+  Private Shared Sub PreparaGradesDaTela(ByVal sender As Object, ByVal e As EventArgs)
+    For Each lControle As Control In CType(sender, Control).Controls
+      If TypeOf lControle Is DataGrid Then
+        RemoveHandler lControle.Enter, AddressOf EntraNaGrade
+        AddHandler lControle.Enter, AddressOf EntraNaGrade
+      End If
+      PreparaGradesDaTela(lControle, e)
+    Next
+  End Sub
+  Private Shared Sub EntraNaGrade(ByVal sender As Object, ByVal e As EventArgs)
+    Dim lGrade As DataGrid = CType(sender, DataGrid)
+    If lGrade.ReadOnly AndAlso lGrade.DataSource IsNot Nothing Then
+      Dim lLista As DataView = TryCast(CType(lGrade.BindingContext(lGrade.DataSource, lGrade.DataMember), CurrencyManager).List, DataView)
+      If lLista IsNot Nothing AndAlso lLista.Count = 0 Then lLista.AllowNew = False
+    End If
+  End Sub
+  ''' <summary>
+  ''' A grid with no source throws on losing the focus under Mono (NullReference in OnLeave), and
+  ''' Mono, with no user session to ask, ends the windows on an error in a window's event: the start
+  ''' was left with none and took no more requests. The focus has moved by then, so the screen goes
+  ''' on; any other error ends the windows as Mono does.
+  ''' </summary>
+  Private Shared Sub ErroDaGrade(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+    If e.Exception.TargetSite?.DeclaringType Is GetType(DataGrid) AndAlso e.Exception.TargetSite.Name = "OnLeave" Then Exit Sub
+    Console.WriteLine(e.Exception)
+    System.Windows.Forms.Application.Exit()
   End Sub
   Private Sub MenuPersonalizado_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
     ' Finaliza ends the process with End, so nothing runs after this handler.
