@@ -50,6 +50,10 @@ Public Class EmissaoAbastecimentoAutomacaoConf
     Dim lEncerranteAnterior As Decimal
     Dim lBicoAnterior As Int16
     Dim lTotalDiferenca As Decimal
+    ''' <summary>
+    ''' True while the check's message is up, at the end of a print run.
+    ''' </summary>
+    Dim lAvisando As Boolean
 
 
     Dim dsTabela As DataSet = New DataSet
@@ -531,15 +535,20 @@ Public Class EmissaoAbastecimentoAutomacaoConf
         If lMaisPagina = False Then
 
             ' The message depends only on whether the summed differences reach 0.01 in either
-            ' direction.
-            If lTotalDiferenca <> 0 And (lTotalDiferenca >= 0.01 Or lTotalDiferenca <= -0.01) Then
+            ' direction. A run that ends while it is up (Mono's preview runs the document again on
+            ' a paint meanwhile) shows it no more.
+            If Not lAvisando Then
+                lAvisando = True
+                If lTotalDiferenca <> 0 And (lTotalDiferenca >= 0.01 Or lTotalDiferenca <= -0.01) Then
 
-                MessageBox.Show("Erro de consistência dos abastecimentos.", "Erro de Consistência!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    MessageBox.Show("Erro de consistência dos abastecimentos.", "Erro de Consistência!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
 
-            Else
+                Else
 
-                MessageBox.Show("Relatório está correto.", "Relatório OK!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                    MessageBox.Show("Relatório está correto.", "Relatório OK!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
+                End If
+                lAvisando = False
             End If
 
             ' Resets all paging state, so the next run of the same document starts again from the
@@ -624,6 +633,9 @@ Public Class EmissaoAbastecimentoAutomacaoConf
         ' The handler is attached to a fresh PrintDocument on every call, so repeated prints never
         ' stack handlers.
         AddHandler Doc.PrintPage, AddressOf Me.LoopRelatorio
+        ' Each run starts from the first row, as Mono's preview runs the document again when it
+        ' paints while the check's message is up, and keeps the pages of that run.
+        AddHandler Doc.BeginPrint, AddressOf Me.ZeraVariaveis
 
         PreviewDialog = New PrintPreviewDialog
 

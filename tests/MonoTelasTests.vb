@@ -45,4 +45,49 @@ Public Class MonoTelasTests
         Assert.Equal("19,19 1919", lCaixa.Valor.ToString("0.00") & " " & lCaixa.CodigoLancamentoPadrao)
     End Sub
 
+    <Fact>
+    Public Sub ConferenciaDaAutomacaoMostraAsLinhasNaPreviaEAvisaUmaVez()
+        Ambiente.Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, [Quantidade em Estoque], [Capacidade de Armazenamento], [Preco Medio], Ordem) VALUES (1919, 'G ', 'GASOLINA', 0, 15000, 5.5, 1)")
+        Ambiente.Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Numero de Serie], [Preco de Custo], [Preco de Venda], [Numero do Tanque], [Numero da Ilha], [Tipo de Preco]) VALUES (1919, 1, 'G ', 'S1', 5, 5.9, 1, 1, 'V')")
+        Ambiente.Executa("INSERT INTO Movimento_Abastecimento (Empresa, Bico, Data, Hora, Periodo, [Tempo de Abastecimento], [Tipo de Combustivel], Quantidade, [Valor Unitario], [Valor Total], [Valor do Desconto], Encerrante, Acerto, [Numero do Cupom]) " &
+                         "VALUES (1919, 1, '2031-01-19 00:00:00', '1900-01-01 08:30:00', 1, '00100', 'G ', 10, 5.9, 59, 0, 1010, 0, 0)")
+        Dim lTela As Form = Telas.Inicia(Of EmissaoAbastecimentoAutomacaoConf)(Empresa)
+        Telas.Digita(lTela, "txtDataInicial", "19/01/2031")
+        Telas.Digita(lTela, "txtDataFinal", "19/01/2031")
+        ' Mono's preview draws the page as it paints, and the check's message comes up meanwhile:
+        ' each message answered here, the preview's first page kept once drawn.
+        Dim lAvisos As New List(Of String)
+        Dim lPagina As Bitmap = Nothing
+        Dim lLimite As Date = Now.AddSeconds(20)
+        Telas.Dialogo = Function(pJanela As Form) As DialogResult
+                            Dim lAtendeu As Boolean = False
+                            For Each lCaixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                Dim lTexto As Reflection.FieldInfo = lCaixa.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                If lTexto IsNot Nothing AndAlso lCaixa.Visible AndAlso lCaixa.DialogResult = DialogResult.None Then
+                                    lAvisos.Add(CStr(lTexto.GetValue(lCaixa)))
+                                    lCaixa.DialogResult = DialogResult.OK
+                                    lAtendeu = True
+                                End If
+                            Next
+                            ' The page kept once drawn, after the last message; the preview closed as its
+                            ' button closes it.
+                            Dim lPaginas As Printing.PreviewPageInfo() = CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(CType(pJanela, PrintPreviewDialog).PrintPreviewControl), Printing.PreviewPageInfo())
+                            If (lAtendeu OrElse lPaginas Is Nothing OrElse lAvisos.Count = 0) AndAlso Now < lLimite Then Return DialogResult.None
+                            lPagina = New Bitmap(lPaginas(0).Image)
+                            pJanela.Close()
+                            Return DialogResult.Cancel
+                        End Function
+        Telas.Clica(lTela, "btnImprimir")
+        lTela.Close()
+        Assert.Equal({"Relatório está correto."}, lAvisos.Concat(Telas.Mensagens.Where(Function(m) m Like "Relat*")))
+        ' The rows' table lies under the page's heading (which ends at 35 mm of 297).
+        Dim lTinta As Boolean = False
+        For y As Integer = CInt(lPagina.Height * 0.13) To CInt(lPagina.Height * 0.22) Step 2
+            For x As Integer = 0 To lPagina.Width - 1 Step 3
+                lTinta = lTinta OrElse lPagina.GetPixel(x, y).R < 128
+            Next
+        Next
+        Assert.True(lTinta)
+    End Sub
+
 End Class
