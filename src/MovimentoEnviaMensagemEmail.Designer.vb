@@ -96,7 +96,7 @@ Partial Class MovimentoEnviaMensagemEmail
         '
         Me.cboDestinatario.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboDestinatario.Location = New System.Drawing.Point(216, 88)
-        Me.cboDestinatario.MaxLength = 1
+        Me.cboDestinatario.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboDestinatario.Name = "cboDestinatario"
         Me.cboDestinatario.Size = New System.Drawing.Size(276, 21)
         Me.cboDestinatario.TabIndex = 15
@@ -105,7 +105,7 @@ Partial Class MovimentoEnviaMensagemEmail
         '
         Me.cboRemetente.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboRemetente.Location = New System.Drawing.Point(216, 64)
-        Me.cboRemetente.MaxLength = 1
+        Me.cboRemetente.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboRemetente.Name = "cboRemetente"
         Me.cboRemetente.Size = New System.Drawing.Size(276, 21)
         Me.cboRemetente.TabIndex = 14

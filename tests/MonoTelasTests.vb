@@ -14,6 +14,13 @@ Public Class MonoTelasTests
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A letter typed in the control that has the focus.</summary>
+    Private Shared Sub Letra(ByVal pTela As Form, ByVal pLetra As Char)
+        Dim lControle As Control = pTela.ActiveControl
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(pLetra)), IntPtr.Zero)})
+        Application.DoEvents()
+    End Sub
+
     <Fact>
     Public Sub CaixaSemLancamentosRecebeOPrimeiro()
         Ambiente.Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao) VALUES (1919, 1919, 'FRENTISTA 1919', 'A')")
@@ -88,6 +95,30 @@ Public Class MonoTelasTests
             Next
         Next
         Assert.True(lTinta)
+    End Sub
+
+    <Fact>
+    Public Sub MensagemGravaOsUsuariosEscolhidosPelaLetra()
+        Assert.True(New CadastroDLL.cEmpresa With {.Codigo = Empresa, .Nome = "POSTO 1919", .EmpresaGlobal = 19}.Incluir())
+        Ambiente.Executa("INSERT INTO UsuarioComunicacao ([Codigo Global], Nome, [Empresa Global]) VALUES (1919, 'WALTER 1919', 19), (1920, 'XENIA 1920', 19)", "sgp_comunica")
+        ' The screen opens on the second of each list: lists of two at least.
+        Ambiente.Executa("INSERT INTO TipoEnviarMensagem VALUES (1919, 'E-MAIL 1919'), (1920, 'SMS 1920')")
+        Ambiente.Executa("INSERT INTO TipoMensagem VALUES (1919, 'AVISO 1919'), (1920, 'PEDIDO 1920')")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoEnviaMensagemEmail)(Empresa)
+        ' The screen opens in the sender's list, the recipient's box brings up its own: the users
+        ' chosen there by the letter they begin with.
+        Letra(lTela, "W"c)
+        Foca(lTela, "txtDestinatario")
+        Letra(lTela, "X"c)
+        Foca(lTela, "txtAssunto")
+        Telas.Digita(lTela, "txtAssunto", "Assunto 1919")
+        Telas.Digita(lTela, "txtMensagem", "Mensagem 1919")
+        Telas.Clica(lTela, "btnOk")
+        lTela.Close()
+        Dim lMensagem As DataRow = Ambiente.Consulta("SELECT * FROM MovimentoMensagem WHERE Assunto = 'Assunto 1919'").Rows(0)
+        Assert.Equal("1919 WALTER 1919 1920 XENIA 1920 WALTER 1919 XENIA 1920",
+                     String.Join(" ", lMensagem("Codigo do Remetente"), lMensagem("Nome do Remetente"), lMensagem("Codigo do Destinatario"), lMensagem("Nome do Destinatario"),
+                                 lMensagem("Email do Remetente"), lMensagem("Email do Destinatario")))
     End Sub
 
 End Class
