@@ -247,7 +247,7 @@ Friend Class cadastro_menu
         txt_codigo_usuario.Text = CStr(lUsuario)
 
         If Usuario.LocalizarCodigo(lUsuario) Then
-            cboUsuario.SelectedValue = CStr(lUsuario)
+            cboUsuario.SelectedValue = lUsuario
         Else
             MsgBox("Usuário não cadastrado.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, "Atenção!")
             ' A SelectedIndex of -1 leaves the combo blank when the global user code is not found.
@@ -283,7 +283,7 @@ Friend Class cadastro_menu
                 If Usuario.Situacao = "I" Then
                     MsgBox("O usuário " & Usuario.Nome & ", está inativo.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, "Usuário não aceito!")
                 Else
-                    cboUsuario.SelectedValue = CStr(Usuario.Codigo)
+                    cboUsuario.SelectedValue = Usuario.Codigo
                     lUsuario = Usuario.Codigo
                     ' Calling the combo's Leave handler directly keeps the code box and lUsuario
                     ' in step and reloads the menu tree for the new user.

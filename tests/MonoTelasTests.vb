@@ -121,4 +121,18 @@ Public Class MonoTelasTests
                                  lMensagem("Email do Remetente"), lMensagem("Email do Destinatario")))
     End Sub
 
+    <Fact>
+    Public Sub MenuMostraOUsuarioEOQueSeDigita()
+        Ambiente.Executa("INSERT INTO Usuario (Codigo, Nome, Situacao, [Tipo de Acesso]) VALUES (1919, 'USUARIO 1919', 'A', 4), (1920, 'USUARIO 1920', 'A', 4)")
+        Dim lTela As Form = Telas.Inicia(Of cadastro_menu)(Empresa, 1919, "C:" & Ambiente.Pasta & "sgp_cadastro.ini")
+        Dim lUsuario As ComboBox = CType(Telas.Controle(lTela, "cboUsuario"), ComboBox)
+        Assert.Equal("USUARIO 1919", lUsuario.Text)
+        ' Another user's code typed and left: the list shows the user, the box keeps the code.
+        Foca(lTela, "txt_codigo_usuario")
+        Telas.Digita(lTela, "txt_codigo_usuario", "1920")
+        Foca(lTela, "TreeViewPrograma")
+        Assert.Equal("USUARIO 1920 1920", lUsuario.Text & " " & Telas.Controle(lTela, "txt_codigo_usuario").Text)
+        lTela.Close()
+    End Sub
+
 End Class
