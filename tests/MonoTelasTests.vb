@@ -1,0 +1,138 @@
+''' <summary>What Mono's Windows Forms does apart from Windows', met where the screens meet it: an empty
+''' grid entered, a message opened while the preview draws, a list that takes a letter, a list
+''' given a value of its own type. Company 1919.</summary>
+Public Class MonoTelasTests
+
+    Private Const Empresa As Short = 1919
+
+    Public Sub New()
+        Ambiente.Prepara()
+    End Sub
+
+    Private Shared Sub Foca(ByVal pTela As Form, ByVal pNome As String)
+        Telas.Controle(pTela, pNome).Focus()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A letter typed in the control that has the focus.</summary>
+    Private Shared Sub Letra(ByVal pTela As Form, ByVal pLetra As Char)
+        Dim lControle As Control = pTela.ActiveControl
+        GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(pLetra)), IntPtr.Zero)})
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub CaixaSemLancamentosRecebeOPrimeiro()
+        Ambiente.Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao) VALUES (1919, 1919, 'FRENTISTA 1919', 'A')")
+        Ambiente.Executa("INSERT INTO AberturaCaixa (Empresa, [Data da Abertura], Periodo, [Tipo do Movimento], [Numero da Ilha], [Codigo do Funcionario], [Tipo de Caixa]) VALUES (1919, '2031-01-19 00:00:00', 1, 2, 1, 1919, 'NF')")
+        Call New CadastroDLL.cPrograma With {.Codigo = 1919, .NomenoDisco = "zz_mono_1919", .NomeparaMenu = "Diversos 1919", .NomeInterno = "MovimentoCaixaPistaDiverso", .Tipo = "MO", .Configuravel = "N", .Observacao = ""}.Incluir()
+        Call New CadastroDLL.cLancamentoPadrao With {.Empresa = Empresa, .Codigo = 1919, .Nome = "DIVERSO 1919", .CodigoPrograma = 1919}.Incluir()
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = Empresa, .NomeIntegracao = "DIVERSO 1919", .ContaDebito = "111010001", .ContaCredito = "311011919", .HistoricoPadrao = 5}.Incluir()
+        ' The start prepares the screens' grids for Mono; the till opens on the cash the menu names.
+        MenuPersonalizado.PreparaGrades()
+        sgp_variaveis_globais.gStringChamada = "19/01/2031|@|1|@|2|@|1|@|NF|@|"
+        Dim lTela As Form = Telas.Inicia(Of MovimentoCaixaPista)(Empresa)
+        ' The standard entry chosen in its list, its value typed in the entry screen.
+        Telas.Dialogo = Function(pJanela As Form) As DialogResult
+                            If pJanela.Name = "InformaLancamentoPadrao" Then
+                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Telas.Controle(pJanela, "dgDados"), New Object() {EventArgs.Empty})
+                            Else
+                                Telas.Digita(pJanela, "txtValor", "19,19")
+                                Telas.Clica(pJanela, "btnOk")
+                            End If
+                            Return DialogResult.Cancel
+                        End Function
+        ' Novo clicked from the employee's box, whose leaving focuses the empty grid.
+        Foca(lTela, "cboFuncionario")
+        Telas.Controle(lTela, "btnNovo").Select()
+        Telas.Clica(lTela, "btnNovo")
+        lTela.Close()
+        Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
+        Assert.True(lCaixa.LocalizarPrimeiro(Empresa, #1/19/2031#), String.Join(vbLf, Telas.Mensagens))
+        Assert.Equal("19,19 1919", lCaixa.Valor.ToString("0.00") & " " & lCaixa.CodigoLancamentoPadrao)
+    End Sub
+
+    <Fact>
+    Public Sub ConferenciaDaAutomacaoMostraAsLinhasNaPreviaEAvisaUmaVez()
+        Ambiente.Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, [Quantidade em Estoque], [Capacidade de Armazenamento], [Preco Medio], Ordem) VALUES (1919, 'G ', 'GASOLINA', 0, 15000, 5.5, 1)")
+        Ambiente.Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Numero de Serie], [Preco de Custo], [Preco de Venda], [Numero do Tanque], [Numero da Ilha], [Tipo de Preco]) VALUES (1919, 1, 'G ', 'S1', 5, 5.9, 1, 1, 'V')")
+        Ambiente.Executa("INSERT INTO Movimento_Abastecimento (Empresa, Bico, Data, Hora, Periodo, [Tempo de Abastecimento], [Tipo de Combustivel], Quantidade, [Valor Unitario], [Valor Total], [Valor do Desconto], Encerrante, Acerto, [Numero do Cupom]) " &
+                         "VALUES (1919, 1, '2031-01-19 00:00:00', '1900-01-01 08:30:00', 1, '00100', 'G ', 10, 5.9, 59, 0, 1010, 0, 0)")
+        Dim lTela As Form = Telas.Inicia(Of EmissaoAbastecimentoAutomacaoConf)(Empresa)
+        Telas.Digita(lTela, "txtDataInicial", "19/01/2031")
+        Telas.Digita(lTela, "txtDataFinal", "19/01/2031")
+        ' Mono's preview draws the page as it paints, and the check's message comes up meanwhile:
+        ' each message answered here, the preview's first page kept once drawn.
+        Dim lAvisos As New List(Of String)
+        Dim lPagina As Bitmap = Nothing
+        Dim lLimite As Date = Now.AddSeconds(20)
+        Telas.Dialogo = Function(pJanela As Form) As DialogResult
+                            Dim lAtendeu As Boolean = False
+                            For Each lCaixa As Form In Application.OpenForms.Cast(Of Form)().ToList()
+                                Dim lTexto As Reflection.FieldInfo = lCaixa.GetType.GetField("msgbox_text", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+                                If lTexto IsNot Nothing AndAlso lCaixa.Visible AndAlso lCaixa.DialogResult = DialogResult.None Then
+                                    lAvisos.Add(CStr(lTexto.GetValue(lCaixa)))
+                                    lCaixa.DialogResult = DialogResult.OK
+                                    lAtendeu = True
+                                End If
+                            Next
+                            ' The page kept once drawn, after the last message; the preview closed as its
+                            ' button closes it.
+                            Dim lPaginas As Printing.PreviewPageInfo() = CType(GetType(PrintPreviewControl).GetField("page_infos", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(CType(pJanela, PrintPreviewDialog).PrintPreviewControl), Printing.PreviewPageInfo())
+                            If (lAtendeu OrElse lPaginas Is Nothing OrElse lAvisos.Count = 0) AndAlso Now < lLimite Then Return DialogResult.None
+                            lPagina = New Bitmap(lPaginas(0).Image)
+                            pJanela.Close()
+                            Return DialogResult.Cancel
+                        End Function
+        Telas.Clica(lTela, "btnImprimir")
+        lTela.Close()
+        Assert.Equal({"Relatório está correto."}, lAvisos.Concat(Telas.Mensagens.Where(Function(m) m Like "Relat*")))
+        ' The rows' table lies under the page's heading (which ends at 35 mm of 297).
+        Dim lTinta As Boolean = False
+        For y As Integer = CInt(lPagina.Height * 0.13) To CInt(lPagina.Height * 0.22) Step 2
+            For x As Integer = 0 To lPagina.Width - 1 Step 3
+                lTinta = lTinta OrElse lPagina.GetPixel(x, y).R < 128
+            Next
+        Next
+        Assert.True(lTinta)
+    End Sub
+
+    <Fact>
+    Public Sub MensagemGravaOsUsuariosEscolhidosPelaLetra()
+        Assert.True(New CadastroDLL.cEmpresa With {.Codigo = Empresa, .Nome = "POSTO 1919", .EmpresaGlobal = 19}.Incluir())
+        Ambiente.Executa("INSERT INTO UsuarioComunicacao ([Codigo Global], Nome, [Empresa Global]) VALUES (1919, 'WALTER 1919', 19), (1920, 'XENIA 1920', 19)", "sgp_comunica")
+        ' The screen opens on the second of each list: lists of two at least.
+        Ambiente.Executa("INSERT INTO TipoEnviarMensagem VALUES (1919, 'E-MAIL 1919'), (1920, 'SMS 1920')")
+        Ambiente.Executa("INSERT INTO TipoMensagem VALUES (1919, 'AVISO 1919'), (1920, 'PEDIDO 1920')")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoEnviaMensagemEmail)(Empresa)
+        ' The screen opens in the sender's list, the recipient's box brings up its own: the users
+        ' chosen there by the letter they begin with.
+        Letra(lTela, "W"c)
+        Foca(lTela, "txtDestinatario")
+        Letra(lTela, "X"c)
+        Foca(lTela, "txtAssunto")
+        Telas.Digita(lTela, "txtAssunto", "Assunto 1919")
+        Telas.Digita(lTela, "txtMensagem", "Mensagem 1919")
+        Telas.Clica(lTela, "btnOk")
+        lTela.Close()
+        Dim lMensagem As DataRow = Ambiente.Consulta("SELECT * FROM MovimentoMensagem WHERE Assunto = 'Assunto 1919'").Rows(0)
+        Assert.Equal("1919 WALTER 1919 1920 XENIA 1920 WALTER 1919 XENIA 1920",
+                     String.Join(" ", lMensagem("Codigo do Remetente"), lMensagem("Nome do Remetente"), lMensagem("Codigo do Destinatario"), lMensagem("Nome do Destinatario"),
+                                 lMensagem("Email do Remetente"), lMensagem("Email do Destinatario")))
+    End Sub
+
+    <Fact>
+    Public Sub MenuMostraOUsuarioEOQueSeDigita()
+        Ambiente.Executa("INSERT INTO Usuario (Codigo, Nome, Situacao, [Tipo de Acesso]) VALUES (1919, 'USUARIO 1919', 'A', 4), (1920, 'USUARIO 1920', 'A', 4)")
+        Dim lTela As Form = Telas.Inicia(Of cadastro_menu)(Empresa, 1919, "C:" & Ambiente.Pasta & "sgp_cadastro.ini")
+        Dim lUsuario As ComboBox = CType(Telas.Controle(lTela, "cboUsuario"), ComboBox)
+        Assert.Equal("USUARIO 1919", lUsuario.Text)
+        ' Another user's code typed and left: the list shows the user, the box keeps the code.
+        Foca(lTela, "txt_codigo_usuario")
+        Telas.Digita(lTela, "txt_codigo_usuario", "1920")
+        Foca(lTela, "TreeViewPrograma")
+        Assert.Equal("USUARIO 1920 1920", lUsuario.Text & " " & Telas.Controle(lTela, "txt_codigo_usuario").Text)
+        lTela.Close()
+    End Sub
+
+End Class
