@@ -39,7 +39,8 @@ Partial Friend Class MenuPersonalizado
   ''' Focus, key or click that entered an empty grid threw, and in a screen's Load or showing, or from
   ''' a key, ended the screen or the program. Mono tells of each form as it loads, before the form's
   ''' own Load (Application.FormAdded, its own): the form's grids, entered empty and read-only, then
-  ''' take no new rows, as MovimentoBomba's grid does. Under .NET there is no such event, nor need.
+  ''' take no new rows, as MovimentoBomba's grid does, and entered read-only, take the rows their list
+  ''' holds. Under .NET there is no such event, nor need.
   ''' </summary>
   Friend Shared Sub PreparaGrades()
     GetType(System.Windows.Forms.Application).GetEvent("FormAdded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.GetAddMethod(True).Invoke(Nothing, New Object() {New EventHandler(AddressOf PreparaGradesDaTela)})
@@ -57,8 +58,11 @@ Partial Friend Class MenuPersonalizado
   Private Shared Sub EntraNaGrade(ByVal sender As Object, ByVal e As EventArgs)
     Dim lGrade As DataGrid = CType(sender, DataGrid)
     If lGrade.ReadOnly AndAlso lGrade.DataSource IsNot Nothing Then
-      Dim lLista As DataView = TryCast(CType(lGrade.BindingContext(lGrade.DataSource, lGrade.DataMember), CurrencyManager).List, DataView)
+      Dim lGerente As CurrencyManager = CType(lGrade.BindingContext(lGrade.DataSource, lGrade.DataMember), CurrencyManager)
+      Dim lLista As DataView = TryCast(lGerente.List, DataView)
       If lLista IsNot Nothing AndAlso lLista.Count = 0 Then lLista.AllowNew = False
+      ' Rows added to the list while the grid was left are not its rows yet (Edit read past them).
+      lGerente.Refresh()
     End If
   End Sub
   ''' <summary>

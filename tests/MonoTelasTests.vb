@@ -122,6 +122,29 @@ Public Class MonoTelasTests
     End Sub
 
     <Fact>
+    Public Sub ProventoTomaComEnterABaseEscolhida()
+        Ambiente.Executa("DELETE FROM Tabela_Provento_Desconto WHERE Codigo IN (1919, 1920)")
+        Call New CadastroDLL.cTabelaProventoDesconto With {.Codigo = 1919, .Nome = "SALARIO 1919", .Valor = 1000, .ProventoouDesconto = "P"}.Incluir()
+        MenuPersonalizado.PreparaGrades()
+        Dim lTela As cadastro_tabela_provento_desconto = Telas.Inicia(Of cadastro_tabela_provento_desconto)(Empresa)
+        Telas.Clica(lTela, "cmd_novo")
+        lTela.txt_codigo.Text = "1920"
+        lTela.txt_nome.Text = "INSS 1920"
+        lTela.txt_percentual.Text = "8,00"
+        ' The base chosen in its list and taken with Enter, which goes on to the grid; then Ok.
+        Telas.Clica(lTela, "cmd_mais")
+        Foca(lTela, "cboProventoDesconto")
+        lTela.cboProventoDesconto.SelectedIndex = lTela.cboProventoDesconto.FindStringExact("SALARIO 1919")
+        Letra(lTela, ChrW(13))
+        Foca(lTela, "cmd_ok")
+        Telas.Clica(lTela, "cmd_ok")
+        lTela.Close()
+        Dim lProvento As New CadastroDLL.cTabelaProventoDesconto
+        Assert.True(lProvento.LocalizarCodigo(1920S), String.Join(vbLf, Telas.Mensagens))
+        Assert.Equal("1919@", lProvento.BaseparaCalculo)
+    End Sub
+
+    <Fact>
     Public Sub MenuMostraOUsuarioEOQueSeDigita()
         Ambiente.Executa("INSERT INTO Usuario (Codigo, Nome, Situacao, [Tipo de Acesso]) VALUES (1919, 'USUARIO 1919', 'A', 4), (1920, 'USUARIO 1920', 'A', 4)")
         Dim lTela As Form = Telas.Inicia(Of cadastro_menu)(Empresa, 1919, "C:" & Ambiente.Pasta & "sgp_cadastro.ini")
