@@ -119,6 +119,8 @@ Public Class MonoTelasTests
         Assert.Equal("1919 WALTER 1919 1920 XENIA 1920 WALTER 1919 XENIA 1920",
                      String.Join(" ", lMensagem("Codigo do Remetente"), lMensagem("Nome do Remetente"), lMensagem("Codigo do Destinatario"), lMensagem("Nome do Destinatario"),
                                  lMensagem("Email do Remetente"), lMensagem("Email do Destinatario")))
+        ' Ok also queued it by e-mail: out of the way of the e-mail queue's tests.
+        Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 1919")
     End Sub
 
     <Fact>
