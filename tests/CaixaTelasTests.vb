@@ -128,12 +128,6 @@ Public Class CaixaTelasTests
         Assert.Equal("22|1|31101021|111010001|50,00", String.Join("|", lRecebido.CodigoLancamentoPadrao, lRecebido.Periodo, lRecebido.NumeroContaDebito, lRecebido.NumeroContaCredito, lRecebido.Valor.ToString("0.00")))
     End Sub
 
-    ''' <summary>A double click on the grid, as the window system delivers it.</summary>
-    Private Shared Sub CliqueDuplo(ByVal pGrade As DataGrid)
-        GetType(DataGrid).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pGrade, {EventArgs.Empty})
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub BaixaFaltaCaixaBaixaOsValesMarcadosEEstorna()
         Call New CadastroDLL.cFuncionario With {.Empresa = 7, .Codigo = 701, .Nome = "FRENTISTA 701"}.Incluir()

@@ -37,7 +37,7 @@ Public Class CombustivelTelasTests
     ''' <summary>A double click on row pLinha of a consulta's grid: the consulta returns it in gString and closes.</summary>
     Private Shared Function Escolhe(ByVal pTela As Form, ByVal pLinha As Integer) As DialogResult
         Grade(pTela).CurrentRowIndex = pLinha
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Grade(pTela), New Object() {EventArgs.Empty})
+        CliqueDuplo(Grade(pTela))
         Return DialogResult.OK
     End Function
 

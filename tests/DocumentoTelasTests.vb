@@ -45,7 +45,7 @@ Public Class DocumentoTelasTests
                    CType(lAcha({"cbo_operador", "cboOperador"}), ComboBox).SelectedItem = pOperador
                    lAcha({"txt_condicao", "txtCondicao"}).Text = pCondicao
                    CType(lAcha({"cmd_ok", "btnOk"}), Button).PerformClick()
-                   GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lAcha({"dgDados", "dtgDados"}), {EventArgs.Empty})
+                   CliqueDuplo(lAcha({"dgDados", "dtgDados"}))
                    Return DialogResult.OK
                End Function
     End Function

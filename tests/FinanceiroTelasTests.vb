@@ -37,7 +37,7 @@ Public Class FinanceiroTelasTests
         For lLinha As Integer = 0 To lGrade.BindingContext(lGrade.DataSource, lGrade.DataMember).Count - 1
             If Val(lGrade(lLinha, 0)) = pCodigo Then lGrade.CurrentCell = New DataGridCell(lLinha, 0)
         Next
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lGrade, New Object() {EventArgs.Empty})
+        CliqueDuplo(lGrade)
         Application.DoEvents()
     End Sub
 

@@ -14,12 +14,6 @@ Public Class MensagemTelasTests
         sgp_variaveis_globais.gUsuario = 1
     End Sub
 
-    ''' <summary>Moves the focus to the control, as a click or Tab does (the one left gets its Leave).</summary>
-    Private Shared Sub Foca(ByVal pTela As Form, ByVal pNome As String)
-        Telas.Controle(pTela, pNome).Focus()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>One of the screen's own routines that no button reaches here (see each test).</summary>
     Private Shared Sub Executa(ByVal pTela As Form, ByVal pRotina As String)
         pTela.GetType.GetMethod(pRotina, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pTela, Nothing)
@@ -106,7 +100,7 @@ Public Class MensagemTelasTests
         Assert.True(lOcorrencia.ExisteCodigo(100, 785))
         Assert.False(lOcorrencia.ExisteCodigo(100, 787))
         ' A double click on the row shows it in full.
-        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lGrade, New Object() {EventArgs.Empty})
+        CliqueDuplo(lGrade)
         Assert.Equal("ANA DA MATRIZ|Preco novo|Diesel a 6,19 amanha.|Alta|Por E-Mail e por SMS|1",
                      String.Join("|", Telas.Controle(lTela, "lblRemetente").Text, Telas.Controle(lTela, "lblAssunto").Text, Telas.Controle(lTela, "txtMensagem").Text,
                                  Telas.Controle(lTela, "lblPrioridade").Text, Telas.Controle(lTela, "lblAcompanhamento").Text, CType(Telas.Controle(lTela, "TabControl1"), TabControl).SelectedIndex))

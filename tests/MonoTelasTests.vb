@@ -9,11 +9,6 @@ Public Class MonoTelasTests
         Ambiente.Prepara()
     End Sub
 
-    Private Shared Sub Foca(ByVal pTela As Form, ByVal pNome As String)
-        Telas.Controle(pTela, pNome).Focus()
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>A letter typed in the control that has the focus.</summary>
     Private Shared Sub Letra(ByVal pTela As Form, ByVal pLetra As Char)
         Dim lControle As Control = pTela.ActiveControl
@@ -35,7 +30,7 @@ Public Class MonoTelasTests
         ' The standard entry chosen in its list, its value typed in the entry screen.
         Telas.Dialogo = Function(pJanela As Form) As DialogResult
                             If pJanela.Name = "InformaLancamentoPadrao" Then
-                                GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Telas.Controle(pJanela, "dgDados"), New Object() {EventArgs.Empty})
+                                CliqueDuplo(Telas.Controle(pJanela, "dgDados"))
                             Else
                                 Telas.Digita(pJanela, "txtValor", "19,19")
                                 Telas.Clica(pJanela, "btnOk")

@@ -369,7 +369,7 @@ Public Class ProdutoTelasTests
                             CType(Telas.Controle(pConsulta, "cbo_operador"), ComboBox).SelectedItem = "Semelhante"
                             Telas.Controle(pConsulta, "txt_condicao").Text = "DA CONSULTA"
                             Telas.Clica(pConsulta, "cmd_ok")
-                            GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Telas.Controle(pConsulta, "dgDados"), {EventArgs.Empty})
+                            CliqueDuplo(Telas.Controle(pConsulta, "dgDados"))
                             Return DialogResult.OK
                         End Function
         Telas.Clica(lTela, "btnPesquisa")

@@ -62,6 +62,18 @@ Public Module Telas
         Return pTela
     End Function
 
+    ''' <summary>Moves the focus to the control, as a click or Tab does (the one left gets its Leave).</summary>
+    Public Sub Foca(ByVal pTela As Form, ByVal pNome As String)
+        Controle(pTela, pNome).Focus()
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A double click on the control, as the window system delivers it.</summary>
+    Public Sub CliqueDuplo(ByVal pControle As Control)
+        GetType(Control).GetMethod("OnDoubleClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControle, {EventArgs.Empty})
+        Application.DoEvents()
+    End Sub
+
     Private Sub Responde(ByVal sender As Object, ByVal e As EventArgs)
         For Each lJanela As Form In Application.OpenForms
             If lJanela.Modal AndAlso lJanela.Visible Then
