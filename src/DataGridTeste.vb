@@ -62,10 +62,11 @@ Public Class DataGridTeste
     End Sub
 
     ''' <summary>Mono's DataGrid keeps a new row the cursor has only moved across: leaving the grid on a
-    ''' new row with nothing typed in it drops the row, as .NET's does.</summary>
+    ''' new row with nothing typed in it drops the row, as .NET's does. What is typed in the cell being
+    ''' edited reaches the row only as the grid ends the edit, after this: a text box typed in counts.</summary>
     Protected Overrides Sub OnLeave(ByVal e As System.EventArgs)
         Dim lGerente As BindingManagerBase = If(DataSource Is Nothing, Nothing, BindingContext(DataSource, DataMember))
-        If lGerente IsNot Nothing AndAlso lGerente.Position >= 0 AndAlso TypeOf lGerente.Current Is DataRowView AndAlso CType(lGerente.Current, DataRowView).IsNew AndAlso CType(lGerente.Current, DataRowView).Row.ItemArray.All(AddressOf IsDBNull) Then lGerente.CancelCurrentEdit()
+        If lGerente IsNot Nothing AndAlso lGerente.Position >= 0 AndAlso TypeOf lGerente.Current Is DataRowView AndAlso CType(lGerente.Current, DataRowView).IsNew AndAlso CType(lGerente.Current, DataRowView).Row.ItemArray.All(AddressOf IsDBNull) AndAlso Controls.OfType(Of DataGridTextBox).All(Function(c) c.IsInEditOrNavigateMode) Then lGerente.CancelCurrentEdit()
         MyBase.OnLeave(e)
     End Sub
 

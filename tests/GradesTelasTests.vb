@@ -141,6 +141,29 @@ Public Class GradesTelasTests
     End Sub
 
     <Fact>
+    Public Sub LocalizacaoDeProdutoDigitadaNaLinhaNovaGravaAoClicarOk()
+        Produto(2031, "ITEM PRATELEIRA 2031", 1)
+        Produto(2032, "ITEM PRATELEIRA 2032", 1)
+        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo = 203")
+        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (203, 'PRATELEIRA 2023')")
+        Executa("DELETE FROM MovimentoLocalizacaoProduto WHERE Empresa = 2023")
+        Executa("INSERT INTO MovimentoLocalizacaoProduto VALUES (2023, 203, 2031)")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoLocalizacaoProduto)(2023)
+        Telas.Clica(lTela, "btnAlterar")
+        ' A click on the new row's code, the code typed, then a click on Ok (no Enter, no Tab).
+        Dim lGrade As DataGrid = CType(Telas.Controle(lTela, "dtgDados"), DataGrid)
+        lGrade.Focus()
+        lGrade.CurrentCell = New DataGridCell(1, 0)
+        Application.DoEvents()
+        Digita(lTela, "2032", False)
+        Telas.Foca(lTela, "btnOk")
+        Telas.Clica(lTela, "btnOk")
+        Dim lItens As DataTable = Ambiente.Consulta("SELECT [Codigo do Produto] FROM MovimentoLocalizacaoProduto WHERE Empresa = 2023 ORDER BY [Codigo do Produto]")
+        Assert.Equal("2031 2032", String.Join(" ", lItens.Rows.Cast(Of DataRow).Select(Function(r) r(0))))
+        lTela.Close()
+    End Sub
+
+    <Fact>
     Public Sub BombasGravaAsLeiturasDoTurnoNovo()
         Executa("DELETE FROM Combustivel WHERE Empresa = " & Empresa)
         Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, Ordem) VALUES (" & Empresa & ", 'G ', 'GASOLINA', 1)")
