@@ -665,11 +665,7 @@ Partial Public Class MovimentoDiario
 
         Dim lData As Date
 
-        lData = "01/01/1900"
-
-        Dim lSTx_tmp As String = Space(6)
-        Dim lSTd_tmp As String = Space(6)
-
+        lData = Bematech.Fiscal.ECF.ImpressoraFiscal.Construir.Informacao.DataHoraAtual.Date
 
         Return lData
 

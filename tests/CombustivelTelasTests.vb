@@ -488,6 +488,27 @@ Public Class CombustivelTelasTests
     End Sub
 
     <Fact>
+    Public Sub DiarioComEcfGravaAsLeiturasSoNaDataDaImpressora()
+        Gasolina()
+        Configura()
+        Executa("DELETE FROM Movimento_Bomba_Cupom WHERE Empresa = " & Empresa)
+        Dim lTela As Form = Diario(0)
+        gNivelAcesso = 2
+        Telas.Clica(lTela, "btnNovo")
+        Telas.Digita(lTela, "txtBombaData", fMascaraData(CStr(Today.AddDays(-1))))
+        CType(Telas.Controle(lTela, "cboBombaPeriodo"), ComboBox).SelectedIndex = 0
+        CType(Telas.Controle(lTela, "dtgBomba"), DataGrid).Item(0, 4) = 100D
+        Telas.Clica(lTela, "btnOk")
+        Assert.Equal({"Atenção!: A data do movimento não pode ser diferente que " & fMascaraData(CStr(Today)) & "."}, Telas.Mensagens)
+        Telas.Digita(lTela, "txtBombaData", fMascaraData(CStr(Today)))
+        Telas.Clica(lTela, "btnOk")
+        Dim lLeitura As DataTable = Ambiente.Consulta("SELECT Data, Encerrante FROM Movimento_Bomba_Cupom WHERE Empresa = " & Empresa)
+        Assert.True(lLeitura.Rows.Count = 1, String.Join(vbLf, Telas.Mensagens))
+        Assert.Equal(Today & " 100", CDate(lLeitura.Rows(0)(0)) & " " & CDec(lLeitura.Rows(0)(1)))
+        lTela.Close()
+    End Sub
+
+    <Fact>
     Public Sub DiarioTransfereOsProdutosAbaixoDoPadraoEntreSubEstoques()
         Lubrificante()
         Executa("INSERT INTO SubEstoque VALUES (" & Empresa & ", 772, 1, 50)")
