@@ -1079,7 +1079,7 @@ Partial Friend Class MovimentoFinanceiro
 				' key.
 				If AberturaCaixa.LocalizarCodigo(gEmpresa, lDataAbertura, lTipoCaixa, CShort(lPeriodo), 1, CShort(lFuncionario), lTipoMovimento) Then
 					AberturaCaixa.CodigoFuncionario = Funcionario.Codigo
-					If AberturaCaixa.Alterar(gEmpresa, lDataAbertura, lTipoCaixa, CShort(lPeriodo), 0, CShort(lFuncionario), lTipoMovimento) Then
+					If AberturaCaixa.Alterar(gEmpresa, lDataAbertura, lTipoCaixa, CShort(lPeriodo), 1, CShort(lFuncionario), lTipoMovimento) Then
 						lFuncionario = Funcionario.Codigo
 					End If
 				End If

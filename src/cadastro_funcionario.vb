@@ -74,7 +74,7 @@ Friend Class cadastro_funcionario
         txt_nome.Text = Funcionario.Nome
         txt_cargo.Text = Funcionario.Cargo
         chk_inativo.Checked = (Funcionario.Situacao = "I")
-        txt_senha.Text = Funcionario.Senha
+        txt_senha.Text = DesKriptografa(Funcionario.Senha)
         txt_usuario.Text = Funcionario.CodigoUsuario
     End Sub
 
@@ -84,7 +84,7 @@ Friend Class cadastro_funcionario
         Funcionario.Nome = txt_nome.Text
         Funcionario.Cargo = txt_cargo.Text
         Funcionario.Situacao = If(chk_inativo.Checked, "I", "A")
-        Funcionario.Senha = txt_senha.Text
+        Funcionario.Senha = Kriptografa(txt_senha.Text)
         Funcionario.CodigoUsuario = Val(txt_usuario.Text)
     End Sub
 

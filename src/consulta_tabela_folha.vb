@@ -247,7 +247,7 @@ Trata_erro:
 		Dim i As Short
 		Dim lPos As String
 		Dim lOper As String
-		lPos = "Mes Ano"
+		lPos = "[Mes Ano]"
 		lOper = "Maior Igual"
 		
 		txt_condicao.Text = VB6.Format(gDataDef, "yyyymm")

@@ -349,6 +349,25 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>Changing the holder's employee saves it on the shift's opening (island 1).</summary>
+    <Fact>
+    Public Sub MovimentoFinanceiroGravaOFuncionarioTrocado()
+        Call New CadastroDLL.cFuncionario With {.Empresa = 617, .Codigo = 1, .Nome = "CAIXA 617", .Situacao = "A"}.Incluir()
+        Call New CadastroDLL.cFuncionario With {.Empresa = 617, .Codigo = 2, .Nome = "OUTRO 617", .Situacao = "A"}.Incluir()
+        Call New CadastroDLL.cAberturaCaixa With {.Empresa = 617, .DataAbertura = Today, .TipoCaixa = "NF", .Periodo = 1, .NumeroIlha = 1, .CodigoFuncionario = 1, .TipoMovimento = 4}.Incluir()
+        Call New CadastroDLL.cPortadorFinanceiro With {.Codigo = 617, .Nome = "CAIXA GERAL 617", .Empresa = 617}.Incluir()
+        ' The start prepares the grids for Mono (the focus goes to the empty grid); the shift as
+        ' ConsultaAberturaCaixa hands it back, the holder dialog closed.
+        MenuPersonalizado.PreparaGrades()
+        gString = Format(Today, "dd/MM/yyyy") & "|@|1|@|4|@|1|@|1|@|NF|@|"
+        Dim lTela As MovimentoFinanceiro = Abre(Of MovimentoFinanceiro)(617)
+        CType(Telas.Controle(lTela, "cboFuncionario"), ComboBox).SelectedValue = 2S
+        Telas.Foca(lTela, "cboFuncionario")
+        Telas.Foca(lTela, "btnSair")
+        Assert.Equal(2, CInt(Ambiente.Consulta("SELECT [Codigo do Funcionario] FROM AberturaCaixa WHERE Empresa = 617").Rows(0)(0)))
+        lTela.Close()
+    End Sub
+
     <Fact>
     Public Sub CalendarioDevolveODiaEscolhido()
         sgp_variaveis_globais.gString = ""

@@ -58,8 +58,22 @@ Public Class TelasNovasTests
         Assert.True(lFuncionario.LocalizarCodigo(975S, 1S), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("MARIA DO CAIXA", lFuncionario.Nome)
         Assert.Equal("I", lFuncionario.Situacao)
-        Assert.Equal("1234", lFuncionario.Senha)
+        ' Read as the fill authorisation reads it.
+        Assert.Equal("1234", DesKriptografa(lFuncionario.Senha))
         Assert.Equal(3S, lFuncionario.CodigoUsuario)
+    End Sub
+
+    ''' <summary>cadastro_tabela_folha's search opens on the month: from this month on.</summary>
+    <Fact>
+    Public Sub ConsultaTabelaFolhaAbreListandoDoMes()
+        ' No search saved (another test's Ok saves one), so it opens on its own field.
+        Ambiente.Executa("DELETE FROM ConfiguracaoPesquisa WHERE Programa = 'consulta_tabela_folha'")
+        Assert.True(New CadastroDLL.CTabelaFolha With {.MesAno = "239911", .SalarioMinimo = 1600}.Incluir())
+        gDataDef = #11/1/2399#
+        Dim lTela As Form = Abre(Of consulta_tabela_folha)(1)
+        Assert.Equal("[Mes Ano]", Telas.Controle(lTela, "cbo_campo").Text)
+        Assert.Equal("239911", CType(Telas.Controle(lTela, "dgDados"), DataGrid)(0, 0))
+        lTela.Close()
     End Sub
 
     <Fact>
