@@ -52,6 +52,7 @@ Partial Friend Class MenuPersonalizado
         RemoveHandler lControle.Enter, AddressOf EntraNaGrade
         AddHandler lControle.Enter, AddressOf EntraNaGrade
       End If
+      If TypeOf lControle Is ComboBox Then PreparaLista(CType(lControle, ComboBox))
       PreparaGradesDaTela(lControle, e)
     Next
   End Sub
@@ -63,6 +64,23 @@ Partial Friend Class MenuPersonalizado
       If lLista IsNot Nothing AndAlso lLista.Count = 0 Then lLista.AllowNew = False
       ' Rows added to the list while the grid was left are not its rows yet (Edit read past them).
       lGerente.Refresh()
+    End If
+  End Sub
+  ''' <summary>
+  ''' A list cleared (SelectedIndex = -1, Text = "") kept an item chosen under Mono: the clearing moved
+  ''' its source's position back to the first item (a position is never -1), as did
+  ''' AutoCompletarComboBox's completion of the empty text, and the empty text left it chosen. Choosing
+  ''' that item again then wrote no text, so the box stayed blank and its Text read "". On Windows a list
+  ''' whose text is emptied has no item chosen; so it has here, as Mono does for a key typed in it.
+  ''' </summary>
+  Private Shared Sub PreparaLista(ByVal pLista As ComboBox)
+    RemoveHandler pLista.TextChanged, AddressOf EsvaziaLista
+    AddHandler pLista.TextChanged, AddressOf EsvaziaLista
+  End Sub
+  Private Shared Sub EsvaziaLista(ByVal sender As Object, ByVal e As EventArgs)
+    Dim lLista As ComboBox = CType(sender, ComboBox)
+    If lLista.Text = "" AndAlso lLista.SelectedIndex <> -1 AndAlso lLista.GetItemText(lLista.SelectedItem) <> "" Then
+      GetType(ComboBox).GetField("selected_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(lLista, -1)
     End If
   End Sub
   ''' <summary>

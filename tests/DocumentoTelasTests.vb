@@ -352,6 +352,38 @@ Public Class DocumentoTelasTests
     End Sub
 
     <Fact>
+    Public Sub ValeAbastecimentoEmitidoNomeiaOPrimeiroFuncionarioNoCaixa()
+        MenuPersonalizado.PreparaGrades()
+        Posto(85)
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 85, .NomeIntegracao = "VALE ABASTECIMENTO-EMITIDO", .ContaDebito = "111010001", .ContaCredito = "211020001", .HistoricoPadrao = 5}.Incluir()
+        Dim lTela As movimento_vale_abastecimento_emitido = Ativa(Telas.Abre(Of movimento_vale_abastecimento_emitido)())
+        Aperta(lTela.btnNovo)
+        Escreve(lTela.txtDataEmissao, "10/09/2031")
+        lTela.cboPeriodo.SelectedIndex = 1
+        lTela.cboTipoMovimento.SelectedValue = 1S
+        lTela.cboIlha.SelectedIndex = 0
+        Escreve(lTela.txtNumero, "851")
+        Escreve(lTela.txtValor, "50")
+        ' 780, the first of the list by name.
+        Escreve(lTela.txtCodigoFuncionario, "780")
+        Foca(lTela.cboDocumentoOrigem)
+        lTela.cboDocumentoOrigem.SelectedValue = 781S
+        Escreve(lTela.txtNumeroOrigem, "CF-851")
+        Escreve(lTela.txtValorOrigem, "80")
+        Escreve(lTela.txtEmitenteOrigem, "TRANSPORTADORA 851")
+        Escreve(lTela.txtVeiculo, "CAMINHAO")
+        Escreve(lTela.txtPlacaLetra, "ABC")
+        Escreve(lTela.txtPlacaNumero, "1234")
+        Aperta(lTela.btnOk)
+        lTela.Close()
+        Dim lVale As New CadastroDLL.cMovValeAbastecimentoEmitido
+        Assert.True(lVale.LocalizarCodigo(CShort(85), 851, #9/10/2031#), String.Join(vbLf, Telas.Mensagens))
+        Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
+        Assert.True(lCaixa.LocalizarCodigo(CShort(85), #9/10/2031#, lVale.NumeroMovimentoCaixa))
+        Assert.Equal("TM:1 P:2 POR CAIXA 780", lCaixa.Complemento)
+    End Sub
+
+    <Fact>
     Public Sub ValeAbastecimentoRecebidoBaixaOValeEmitidoNoCaixa()
         Posto(79)
         Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 79, .NomeIntegracao = "VALE ABASTECIMENTO-RECEBIDO", .ContaDebito = "211020001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
