@@ -40,7 +40,10 @@ Partial Friend Class MenuPersonalizado
   ''' a key, ended the screen or the program. Mono tells of each form as it loads, before the form's
   ''' own Load (Application.FormAdded, its own): the form's grids, entered empty and read-only, then
   ''' take no new rows, as MovimentoBomba's grid does, and entered read-only, take the rows their list
-  ''' holds. Under .NET there is no such event, nor need.
+  ''' holds. Mono keeps an empty grid's cell on row 0, which CurrentRowIndex reads and a key, from
+  ''' ProcessDialogKey before any event, scrolls to (IndexOutOfRange in ScrollToRow): an empty
+  ''' read-only grid, while it has the focus, has no current row and no key moves its cell. Under .NET
+  ''' there is no such event, nor need.
   ''' </summary>
   Friend Shared Sub PreparaGrades()
     GetType(System.Windows.Forms.Application).GetEvent("FormAdded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.GetAddMethod(True).Invoke(Nothing, New Object() {New EventHandler(AddressOf PreparaGradesDaTela)})
@@ -51,6 +54,10 @@ Partial Friend Class MenuPersonalizado
       If TypeOf lControle Is DataGrid Then
         RemoveHandler lControle.Enter, AddressOf EntraNaGrade
         AddHandler lControle.Enter, AddressOf EntraNaGrade
+        RemoveHandler lControle.Leave, AddressOf SaiDaGrade
+        AddHandler lControle.Leave, AddressOf SaiDaGrade
+        RemoveHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
+        AddHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
       End If
       PreparaGradesDaTela(lControle, e)
     Next
@@ -63,7 +70,28 @@ Partial Friend Class MenuPersonalizado
       If lLista IsNot Nothing AndAlso lLista.Count = 0 Then lLista.AllowNew = False
       ' Rows added to the list while the grid was left are not its rows yet (Edit read past them).
       lGerente.Refresh()
+      If lLista IsNot Nothing AndAlso lLista.Count = 0 Then LinhaDaGrade(lGrade, True)
     End If
+  End Sub
+  Private Shared Sub SaiDaGrade(ByVal sender As Object, ByVal e As EventArgs)
+    Dim lGrade As DataGrid = CType(sender, DataGrid)
+    If lGrade.CurrentCell.RowNumber = -1 Then LinhaDaGrade(lGrade, False)
+  End Sub
+  Private Shared Sub LigaGrade(ByVal sender As Object, ByVal e As EventArgs)
+    Dim lGrade As DataGrid = CType(sender, DataGrid)
+    ' Bound again while it has the focus, Mono's cell on row 0 again: let go, and taken as entered.
+    If lGrade.ReadOnly AndAlso lGrade.ContainsFocus Then
+      If CBool(GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lGrade)) Then LinhaDaGrade(lGrade, False)
+      EntraNaGrade(sender, e)
+    End If
+  End Sub
+  ''' <summary>
+  ''' pSemLinha: the grid's cell on row -1 (CurrentRowIndex -1), and Mono's CurrentCell, which every key
+  ''' that moves the cell sets, held as Mono holds it while setting one; otherwise the cell on row 0.
+  ''' </summary>
+  Private Shared Sub LinhaDaGrade(ByVal pGrade As DataGrid, ByVal pSemLinha As Boolean)
+    GetType(DataGrid).GetField("current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, New DataGridCell(If(pSemLinha, -1, 0), pGrade.CurrentCell.ColumnNumber))
+    GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, pSemLinha)
   End Sub
   ''' <summary>
   ''' A grid with no source throws on losing the focus under Mono (NullReference in OnLeave), and

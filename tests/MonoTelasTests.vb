@@ -1,6 +1,6 @@
 ''' <summary>What Mono's Windows Forms does apart from Windows', met where the screens meet it: an empty
 ''' grid entered, a message opened while the preview draws, a list that takes a letter, a list
-''' given a value of its own type. Company 1919.</summary>
+''' given a value of its own type. Company 1919; 1931, which has no rows, for the empty grids.</summary>
 Public Class MonoTelasTests
 
     Private Const Empresa As Short = 1919
@@ -14,6 +14,53 @@ Public Class MonoTelasTests
         Dim lControle As Control = pTela.ActiveControl
         GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(AscW(pLetra)), IntPtr.Zero)})
         Application.DoEvents()
+    End Sub
+
+    ''' <summary>A key pressed in the control that has the focus, as the message loop hands it over.</summary>
+    Private Shared Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys)
+        Dim lControle As Control = pTela.ActiveControl
+        Dim lMensagem As Message = Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)
+        If Not lControle.PreProcessMessage(lMensagem) Then
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {lMensagem})
+        End If
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>The openings of company 1931, which has none, asked for as the till asks for one:
+    ''' the list empty, the focus in its grid.</summary>
+    Private Shared Function AberturasVazias() As Form
+        MenuPersonalizado.PreparaGrades()
+        sgp_variaveis_globais.gString = Today.ToString("dd/MM/yyyy") & "|@|-4|@|"
+        sgp_variaveis_globais.gStringChamada = ""
+        Return Telas.Inicia(Of ConsultaAberturaCaixa)(1931)
+    End Function
+
+    <Fact>
+    Public Sub AbastecimentosNaoAchadosTomamTab()
+        MenuPersonalizado.PreparaGrades()
+        ' Company 1931 has no fuelings: the search finds none and focuses its grid.
+        Dim lTela As Form = Telas.Inicia(Of ConsultaAbastecimento)(1931)
+        Telas.Clica(lTela, "BtnOk")
+        Tecla(lTela, Keys.Tab)
+        Assert.False(lTela.IsDisposed)
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AberturasVaziasTomamSeta()
+        Dim lTela As Form = AberturasVazias()
+        Tecla(lTela, Keys.Right)
+        Assert.False(lTela.IsDisposed)
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AberturasVaziasNaoTemLinhaParaOEnter()
+        Dim lTela As Form = AberturasVazias()
+        Tecla(lTela, Keys.Return)
+        Assert.False(lTela.IsDisposed)
+        Assert.Equal(-1, CType(Telas.Controle(lTela, "dtgDados"), DataGrid).CurrentRowIndex)
+        lTela.Close()
     End Sub
 
     <Fact>
