@@ -59,7 +59,10 @@ Partial Friend Class MenuPersonalizado
         RemoveHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
         AddHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
       End If
-      If TypeOf lControle Is ComboBox Then PreparaLista(CType(lControle, ComboBox))
+      If TypeOf lControle Is ComboBox Then
+        RemoveHandler lControle.TextChanged, AddressOf EsvaziaLista
+        AddHandler lControle.TextChanged, AddressOf EsvaziaLista
+      End If
       PreparaGradesDaTela(lControle, e)
     Next
   End Sub
@@ -101,10 +104,6 @@ Partial Friend Class MenuPersonalizado
   ''' that item again then wrote no text, so the box stayed blank and its Text read "". On Windows a list
   ''' whose text is emptied has no item chosen; so it has here, as Mono does for a key typed in it.
   ''' </summary>
-  Private Shared Sub PreparaLista(ByVal pLista As ComboBox)
-    RemoveHandler pLista.TextChanged, AddressOf EsvaziaLista
-    AddHandler pLista.TextChanged, AddressOf EsvaziaLista
-  End Sub
   Private Shared Sub EsvaziaLista(ByVal sender As Object, ByVal e As EventArgs)
     Dim lLista As ComboBox = CType(sender, ComboBox)
     If lLista.Text = "" AndAlso lLista.SelectedIndex <> -1 AndAlso lLista.GetItemText(lLista.SelectedItem) <> "" Then
