@@ -114,7 +114,7 @@ Partial Class MovimentoEnviaMensagemEmail
         '
         Me.cboTipoMensagem.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboTipoMensagem.Location = New System.Drawing.Point(128, 40)
-        Me.cboTipoMensagem.MaxLength = 1
+        Me.cboTipoMensagem.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboTipoMensagem.Name = "cboTipoMensagem"
         Me.cboTipoMensagem.Size = New System.Drawing.Size(184, 21)
         Me.cboTipoMensagem.TabIndex = 13
@@ -135,7 +135,7 @@ Partial Class MovimentoEnviaMensagemEmail
         '
         Me.cboMensagemPor.Anchor = CType((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
         Me.cboMensagemPor.Location = New System.Drawing.Point(128, 16)
-        Me.cboMensagemPor.MaxLength = 1
+        Me.cboMensagemPor.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
         Me.cboMensagemPor.Name = "cboMensagemPor"
         Me.cboMensagemPor.Size = New System.Drawing.Size(184, 21)
         Me.cboMensagemPor.TabIndex = 11

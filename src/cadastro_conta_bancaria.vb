@@ -238,7 +238,7 @@ Friend Class cadastro_conta_bancaria
         frmBanco.ShowDialog()
         txtAgencia.Focus()
         ' After the bank dialog closes, selects the bank whose code is in gBanco.
-        CboBanco.SelectedValue = CStr(gBanco)
+        CboBanco.SelectedValue = gBanco
     End Sub
 
     Private Sub btnNovo_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnNovo.Click

@@ -1,7 +1,7 @@
 ''' <summary>The screens of messages and e-mail, each opened as the program opens it: notes on
 ''' registration items, messages to users of the communication database, the communications
 ''' pending for the user, and the data sent to and received from other stations by e-mail.
-''' Companies 781 to 783, and 86 for the data files (their names hold the company in two digits).</summary>
+''' Companies 781 to 784, and 86 for the data files (their names hold the company in two digits).</summary>
 Public Class MensagemTelasTests
 
     ''' <summary>The globals the start and the menu's request file set.</summary>
@@ -17,6 +17,15 @@ Public Class MensagemTelasTests
     ''' <summary>One of the screen's own routines that no button reaches here (see each test).</summary>
     Private Shared Sub Executa(ByVal pTela As Form, ByVal pRotina As String)
         pTela.GetType.GetMethod(pRotina, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pTela, Nothing)
+        Application.DoEvents()
+    End Sub
+
+    ''' <summary>A key pressed in the control that has the focus: its key down, then its character if it types one.</summary>
+    Private Shared Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys, Optional ByVal pCaractere As Integer = 0)
+        Dim lControle As Control = pTela.ActiveControl
+        Dim lWndProc As Reflection.MethodInfo = GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+        lWndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)})
+        If pCaractere <> 0 Then lWndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, &H102, New IntPtr(pCaractere), IntPtr.Zero)})
         Application.DoEvents()
     End Sub
 
@@ -77,6 +86,31 @@ Public Class MensagemTelasTests
                                  lMensagem("Enviar Como"), lMensagem("Tipo de Mensagem"), lMensagem("Email do Remetente"), lMensagem("Email do Destinatario"), lMensagem("Mensagem")))
         ' Ok also queued it by e-mail: out of the way of the e-mail queue's tests.
         Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 782")
+    End Sub
+
+    <Fact>
+    Public Sub MensagemGravaOModoEOTipoEscolhidosComEnter()
+        sgp_variaveis_globais.gEmpresa = 784
+        Ambiente.Executa("INSERT INTO UsuarioComunicacao ([Codigo Global], Nome, [Empresa Global]) VALUES (787, 'MARTA 784', 0), (788, 'NELSON 784', 0)", "sgp_comunica")
+        Ambiente.Executa("INSERT INTO TipoEnviarMensagem VALUES (783, 'E-MAIL 784'), (784, 'SMS 784')")
+        Ambiente.Executa("INSERT INTO TipoMensagem VALUES (783, 'AVISO 784'), (784, 'SOLICITACAO 784')")
+        Dim lTela As Form = Telas.Abre(Of MovimentoEnviaMensagemEmail)()
+        ' Each list opens on its first entry: the next one is chosen with Down and taken with Enter.
+        Dim lEscolhas As New List(Of String)
+        For Each lLista As String In {"cboMensagemPor", "cboTipoMensagem"}
+            Foca(lTela, lLista)
+            Tecla(lTela, Keys.Down)
+            lEscolhas.Add(CStr(CType(Telas.Controle(lTela, lLista), ComboBox).SelectedValue))
+            Tecla(lTela, Keys.Return, 13)
+        Next
+        Telas.Digita(lTela, "txtAssunto", "Assunto 784")
+        Telas.Digita(lTela, "txtMensagem", "Mensagem 784")
+        Telas.Clica(lTela, "btnOk")
+        lTela.Close()
+        Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 784")
+        Dim lGravadas As DataTable = Ambiente.Consulta("SELECT [Enviar Como], [Tipo de Mensagem] FROM MovimentoMensagem WHERE Assunto = 'Assunto 784'")
+        Assert.True(lGravadas.Rows.Count = 1, String.Join(vbLf, Telas.Mensagens))
+        Assert.Equal(String.Join("|", lEscolhas), String.Join("|", lGravadas.Rows(0)(0), lGravadas.Rows(0)(1)))
     End Sub
 
     <Fact>
