@@ -51,6 +51,7 @@ Partial Friend Class MenuPersonalizado
   End Sub
   Private Shared Sub PreparaGradesDaTela(ByVal sender As Object, ByVal e As EventArgs)
     For Each lControle As Control In CType(sender, Control).Controls
+      If Not TypeOf sender Is DataGrid Then PreparaFoco(lControle)
       If TypeOf lControle Is DataGrid Then
         RemoveHandler lControle.Enter, AddressOf EntraNaGrade
         AddHandler lControle.Enter, AddressOf EntraNaGrade
@@ -96,6 +97,35 @@ Partial Friend Class MenuPersonalizado
   Private Shared Sub LinhaDaGrade(ByVal pGrade As DataGrid, ByVal pSemLinha As Boolean)
     GetType(DataGrid).GetField("current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, New DataGridCell(If(pSemLinha, -1, 0), pGrade.CurrentCell.ColumnNumber))
     GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, pSemLinha)
+  End Sub
+  Private Shared ReadOnly mFocosPreparados, mEntradas As New Runtime.CompilerServices.ConditionalWeakTable(Of Control, Object)
+  ''' <summary>
+  ''' Mono makes the control a focus goes to the active one before it raises the Leave of the one the
+  ''' focus leaves: a Focus() called in that Leave (a code found jumps past its list to the next box)
+  ''' raised the Leave of the list, never entered, and then its Enter; the purchase order's supplier
+  ''' list, so left, sent the focus to the name box behind it, where the product code typed next cleared
+  ''' the supplier. On Windows the focus goes straight on: here a control's Enter handlers run only
+  ''' while the focus goes to it, and its Leave handlers only after its Enter.
+  ''' </summary>
+  Private Shared Sub PreparaFoco(ByVal pControle As Control)
+    If mFocosPreparados.TryGetValue(pControle, Nothing) Then Exit Sub
+    mFocosPreparados.Add(pControle, Nothing)
+    Dim lEventos As System.ComponentModel.EventHandlerList = CType(GetType(System.ComponentModel.Component).GetProperty("Events", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pControle), System.ComponentModel.EventHandlerList)
+    Dim lChaveEntrada As Object = GetType(Control).GetField("EnterEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+    Dim lChaveSaida As Object = GetType(Control).GetField("LeaveEvent", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing)
+    Dim lEntrada As EventHandler = CType(lEventos(lChaveEntrada), EventHandler)
+    Dim lSaida As EventHandler = CType(lEventos(lChaveSaida), EventHandler)
+    lEventos(lChaveEntrada) = New EventHandler(Sub(pOrigem As Object, pArgumentos As EventArgs)
+                                                 Dim lAtivo As Control = pControle.Parent?.GetContainerControl()?.ActiveControl
+                                                 If lAtivo Is pControle OrElse pControle.Contains(lAtivo) Then
+                                                   mEntradas.Remove(pControle)
+                                                   mEntradas.Add(pControle, Nothing)
+                                                   lEntrada?.Invoke(pOrigem, pArgumentos)
+                                                 End If
+                                               End Sub)
+    lEventos(lChaveSaida) = New EventHandler(Sub(pOrigem As Object, pArgumentos As EventArgs)
+                                               If mEntradas.Remove(pControle) Then lSaida?.Invoke(pOrigem, pArgumentos)
+                                             End Sub)
   End Sub
   ''' <summary>
   ''' A list cleared (SelectedIndex = -1, Text = "") kept an item chosen under Mono: the clearing moved

@@ -21,6 +21,7 @@ Public Class ClienteTelasTests
 
     ''' <summary>Raises a control's event as a person's action does (OnLeave, OnDoubleClick).</summary>
     Private Shared Sub Dispara(ByVal pControle As Control, ByVal pEvento As String)
+        pControle.Focus()
         GetType(Control).GetMethod(pEvento, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControle, {EventArgs.Empty})
         Application.DoEvents()
     End Sub

@@ -18,8 +18,9 @@ Public Class CombustivelTelasTests
         Call New CadastroDLL.CConexao().ExecutaComandoSQLSemRetorno(pSQL, 0)
     End Sub
 
-    ''' <summary>Focus leaves the control (its Leave handler runs).</summary>
+    ''' <summary>Focus leaves the control, entered first as a person is (its Leave handler runs).</summary>
     Private Shared Sub Sai(ByVal pTela As Form, ByVal pNome As String)
+        Telas.Controle(pTela, pNome).Focus()
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Telas.Controle(pTela, pNome), New Object() {EventArgs.Empty})
         Application.DoEvents()
     End Sub

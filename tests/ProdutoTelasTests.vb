@@ -325,6 +325,19 @@ Public Class ProdutoTelasTests
     End Sub
 
     <Fact>
+    Public Sub OrdemDeCompraPassaDoFornecedorAchadoAoCodigoDoProduto()
+        Executa("INSERT INTO Fornecedor (Empresa, Codigo, Nome) VALUES (77, 723, 'FORNECEDOR 723')")
+        ' The start prepares the screens' focus for Mono.
+        MenuPersonalizado.PreparaGrades()
+        Dim lTela As Form = Abre(Of MovimentoOrdemCompra)()
+        Telas.Clica(lTela, "btnNovo")
+        DigitaEnter(lTela, "txtCodigoFornecedor", "723")
+        ' The code found jumps past the supplier list to the product code, where the next code is typed.
+        Assert.Equal("txtCodigoProduto FORNECEDOR 723", lTela.ActiveControl.Name & " " & Telas.Controle(lTela, "cboFornecedor").Text)
+        lTela.Close()
+    End Sub
+
+    <Fact>
     Public Sub PrecoDoCombustivelMudaPelaAutomacaoNaBombaENoEstoque()
         Executa("INSERT INTO Configuracao (Empresa, [Quantidade de Bico]) VALUES (77, 1)")
         Executa("INSERT INTO LiberacaoDigitacao (Empresa, Tipo, [Data Inicial], [Data Final], [Periodo Inicial], [Periodo Final]) VALUES (77, 2, '01/07/2026', '01/07/2026', 1, 1)")

@@ -7,8 +7,9 @@ Public Class ValeProventoTests
         sgp_variaveis_globais.gString = ""
     End Sub
 
-    ''' <summary>Focus leaves the control (its Leave handler runs).</summary>
+    ''' <summary>Focus leaves the control, entered first as a person is (its Leave handler runs).</summary>
     Private Shared Sub Sai(ByVal pControle As Control)
+        pControle.Focus()
         GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControle, {EventArgs.Empty})
         Application.DoEvents()
     End Sub
