@@ -18,10 +18,10 @@ Public Class CombustivelTelasTests
         Call New CadastroDLL.CConexao().ExecutaComandoSQLSemRetorno(pSQL, 0)
     End Sub
 
-    ''' <summary>Focus leaves the control, entered first as a person is (its Leave handler runs).</summary>
+    ''' <summary>The focus goes into the control and on to the next, as Tab takes it (its Leave handler runs).</summary>
     Private Shared Sub Sai(ByVal pTela As Form, ByVal pNome As String)
         Telas.Controle(pTela, pNome).Focus()
-        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(Telas.Controle(pTela, pNome), New Object() {EventArgs.Empty})
+        pTela.SelectNextControl(Telas.Controle(pTela, pNome), True, True, True, True)
         Application.DoEvents()
     End Sub
 

@@ -16,16 +16,6 @@ Public Class MonoTelasTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>A key pressed in the control that has the focus, as the message loop hands it over.</summary>
-    Private Shared Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys)
-        Dim lControle As Control = pTela.ActiveControl
-        Dim lMensagem As Message = Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)
-        If Not lControle.PreProcessMessage(lMensagem) Then
-            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {lMensagem})
-        End If
-        Application.DoEvents()
-    End Sub
-
     ''' <summary>The openings of company 1931, which has none, asked for as the till asks for one:
     ''' the list empty, the focus in its grid.</summary>
     Private Shared Function AberturasVazias() As Form

@@ -8,15 +8,6 @@ Public Class TeclasTests
         Ambiente.Prepara()
     End Sub
 
-    Private Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys)
-        Dim lControle As Control = If(pTela.ActiveControl, pTela)
-        Dim lMensagem As Message = Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)
-        If Not lControle.PreProcessMessage(lMensagem) Then
-            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {lMensagem})
-        End If
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub CadastroF3GravaAlteracaoEF2SoSaiForaDaEdicao()
         ' cadastro_programa opens on the last program by disk name: zzz_ comes after the other tests' zz_.

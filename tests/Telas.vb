@@ -74,6 +74,17 @@ Public Module Telas
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A key pressed in the control that has the focus, as the message loop hands it over
+    ''' (PreProcessMessage, then the control's WndProc).</summary>
+    Public Sub Tecla(ByVal pTela As Form, ByVal pTecla As Keys)
+        Dim lControle As Control = If(pTela.ActiveControl, pTela)
+        Dim lMensagem As Message = Message.Create(lControle.Handle, &H100, New IntPtr(pTecla), IntPtr.Zero)
+        If Not lControle.PreProcessMessage(lMensagem) Then
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {lMensagem})
+        End If
+        Application.DoEvents()
+    End Sub
+
     Private Sub Responde(ByVal sender As Object, ByVal e As EventArgs)
         For Each lJanela As Form In Application.OpenForms
             If lJanela.Modal AndAlso lJanela.Visible Then

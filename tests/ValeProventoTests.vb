@@ -7,10 +7,10 @@ Public Class ValeProventoTests
         sgp_variaveis_globais.gString = ""
     End Sub
 
-    ''' <summary>Focus leaves the control, entered first as a person is (its Leave handler runs).</summary>
+    ''' <summary>The focus goes into the control and on to the next, as Tab takes it (its Leave handler runs).</summary>
     Private Shared Sub Sai(ByVal pControle As Control)
         pControle.Focus()
-        GetType(Control).GetMethod("OnLeave", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pControle, {EventArgs.Empty})
+        pControle.FindForm().SelectNextControl(pControle, True, True, True, True)
         Application.DoEvents()
     End Sub
 
@@ -96,6 +96,8 @@ Public Class ValeProventoTests
         Ambiente.Executa("DELETE FROM Tabela_Provento_Desconto WHERE Codigo IN (2221, 2222, 2223)")
         Call New CadastroDLL.cTabelaProventoDesconto With {.Codigo = 2221, .Nome = "SALARIO BASE 2221", .Valor = 1000, .ProventoouDesconto = "P"}.Incluir()
         Call New CadastroDLL.cTabelaProventoDesconto With {.Codigo = 2222, .Nome = "HORAS EXTRAS 2222", .Percentual = 50, .ProventoouDesconto = "P"}.Incluir()
+        ' The start prepares the screens for Mono: the focus leaving the list goes to the empty grid.
+        MenuPersonalizado.PreparaGrades()
         Dim lTela As cadastro_tabela_provento_desconto = Telas.Inicia(Of cadastro_tabela_provento_desconto)(1)
         Telas.Clica(lTela, "cmd_novo")
         lTela.txt_codigo.Text = "2223"
