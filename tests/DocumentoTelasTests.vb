@@ -315,29 +315,36 @@ Public Class DocumentoTelasTests
         lTela.Close()
     End Sub
 
-    <Fact>
-    Public Sub ValeAbastecimentoEmitidoLancaOValeNoCaixa()
-        Posto(78)
-        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 78, .NomeIntegracao = "VALE ABASTECIMENTO-EMITIDO", .ContaDebito = "111010001", .ContaCredito = "211020001", .HistoricoPadrao = 5}.Incluir()
+    ''' <summary>A voucher of company pEmpresa issued on its screen, dated 10/09/2031: number pNumero,
+    ''' 50,00, the employee by code pFuncionario, a document of origin whose issuer's name fills driver
+    ''' and payee. The screen is returned.</summary>
+    Private Shared Function EmiteVale(ByVal pEmpresa As Short, ByVal pNumero As String, ByVal pFuncionario As String) As movimento_vale_abastecimento_emitido
+        Posto(pEmpresa)
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = pEmpresa, .NomeIntegracao = "VALE ABASTECIMENTO-EMITIDO", .ContaDebito = "111010001", .ContaCredito = "211020001", .HistoricoPadrao = 5}.Incluir()
         Dim lTela As movimento_vale_abastecimento_emitido = Ativa(Telas.Abre(Of movimento_vale_abastecimento_emitido)())
         Aperta(lTela.btnNovo)
         Escreve(lTela.txtDataEmissao, "10/09/2031")
         lTela.cboPeriodo.SelectedIndex = 1
         lTela.cboTipoMovimento.SelectedValue = 1S
         lTela.cboIlha.SelectedIndex = 0
-        Escreve(lTela.txtNumero, "781")
+        Escreve(lTela.txtNumero, pNumero)
         Escreve(lTela.txtValor, "50")
-        ' The employee by code; the issuer's name fills driver and payee.
-        Escreve(lTela.txtCodigoFuncionario, "781")
+        Escreve(lTela.txtCodigoFuncionario, pFuncionario)
         Foca(lTela.cboDocumentoOrigem)
         lTela.cboDocumentoOrigem.SelectedValue = 781S
-        Escreve(lTela.txtNumeroOrigem, "CF-781")
+        Escreve(lTela.txtNumeroOrigem, "CF-" & pNumero)
         Escreve(lTela.txtValorOrigem, "80")
-        Escreve(lTela.txtEmitenteOrigem, "TRANSPORTADORA 781")
+        Escreve(lTela.txtEmitenteOrigem, "TRANSPORTADORA " & pNumero)
         Escreve(lTela.txtVeiculo, "CAMINHAO")
         Escreve(lTela.txtPlacaLetra, "ABC")
         Escreve(lTela.txtPlacaNumero, "1234")
         Aperta(lTela.btnOk)
+        Return lTela
+    End Function
+
+    <Fact>
+    Public Sub ValeAbastecimentoEmitidoLancaOValeNoCaixa()
+        Dim lTela As movimento_vale_abastecimento_emitido = EmiteVale(78, "781", "781")
         Dim lVale As New CadastroDLL.cMovValeAbastecimentoEmitido
         Assert.True(lVale.LocalizarCodigo(CShort(78), 781, #9/10/2031#), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("2|1|1|50,00|781|781|80,00|TRANSPORTADORA 781|TRANSPORTADORA 781|ABC1234", String.Join("|", lVale.Periodo, lVale.TipoMovimento, lVale.NumeroIlha, lVale.Valor.ToString("0.00"), lVale.CodigoFuncionario,
@@ -354,28 +361,8 @@ Public Class DocumentoTelasTests
     <Fact>
     Public Sub ValeAbastecimentoEmitidoNomeiaOPrimeiroFuncionarioNoCaixa()
         MenuPersonalizado.PreparaGrades()
-        Posto(85)
-        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 85, .NomeIntegracao = "VALE ABASTECIMENTO-EMITIDO", .ContaDebito = "111010001", .ContaCredito = "211020001", .HistoricoPadrao = 5}.Incluir()
-        Dim lTela As movimento_vale_abastecimento_emitido = Ativa(Telas.Abre(Of movimento_vale_abastecimento_emitido)())
-        Aperta(lTela.btnNovo)
-        Escreve(lTela.txtDataEmissao, "10/09/2031")
-        lTela.cboPeriodo.SelectedIndex = 1
-        lTela.cboTipoMovimento.SelectedValue = 1S
-        lTela.cboIlha.SelectedIndex = 0
-        Escreve(lTela.txtNumero, "851")
-        Escreve(lTela.txtValor, "50")
         ' 780, the first of the list by name.
-        Escreve(lTela.txtCodigoFuncionario, "780")
-        Foca(lTela.cboDocumentoOrigem)
-        lTela.cboDocumentoOrigem.SelectedValue = 781S
-        Escreve(lTela.txtNumeroOrigem, "CF-851")
-        Escreve(lTela.txtValorOrigem, "80")
-        Escreve(lTela.txtEmitenteOrigem, "TRANSPORTADORA 851")
-        Escreve(lTela.txtVeiculo, "CAMINHAO")
-        Escreve(lTela.txtPlacaLetra, "ABC")
-        Escreve(lTela.txtPlacaNumero, "1234")
-        Aperta(lTela.btnOk)
-        lTela.Close()
+        EmiteVale(85, "851", "780").Close()
         Dim lVale As New CadastroDLL.cMovValeAbastecimentoEmitido
         Assert.True(lVale.LocalizarCodigo(CShort(85), 851, #9/10/2031#), String.Join(vbLf, Telas.Mensagens))
         Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
