@@ -16,15 +16,6 @@ Public Class MonoTelasTests
         Application.DoEvents()
     End Sub
 
-    ''' <summary>The openings of company 1931, which has none, asked for as the till asks for one:
-    ''' the list empty, the focus in its grid.</summary>
-    Private Shared Function AberturasVazias() As Form
-        MenuPersonalizado.PreparaGrades()
-        sgp_variaveis_globais.gString = Today.ToString("dd/MM/yyyy") & "|@|-4|@|"
-        sgp_variaveis_globais.gStringChamada = ""
-        Return Telas.Inicia(Of ConsultaAberturaCaixa)(1931)
-    End Function
-
     <Fact>
     Public Sub AbastecimentosNaoAchadosTomamTab()
         MenuPersonalizado.PreparaGrades()
@@ -37,16 +28,15 @@ Public Class MonoTelasTests
     End Sub
 
     <Fact>
-    Public Sub AberturasVaziasTomamSeta()
-        Dim lTela As Form = AberturasVazias()
+    Public Sub AberturasVaziasTomamSetaEEnterSemLinha()
+        MenuPersonalizado.PreparaGrades()
+        ' Company 1931 has no openings, asked for as the till asks for one: the list empty, the focus
+        ' in its grid. Right goes through the grid's keys, Return through the screen's own.
+        sgp_variaveis_globais.gString = Today.ToString("dd/MM/yyyy") & "|@|-4|@|"
+        sgp_variaveis_globais.gStringChamada = ""
+        Dim lTela As Form = Telas.Inicia(Of ConsultaAberturaCaixa)(1931)
         Tecla(lTela, Keys.Right)
         Assert.False(lTela.IsDisposed)
-        lTela.Close()
-    End Sub
-
-    <Fact>
-    Public Sub AberturasVaziasNaoTemLinhaParaOEnter()
-        Dim lTela As Form = AberturasVazias()
         Tecla(lTela, Keys.Return)
         Assert.False(lTela.IsDisposed)
         Assert.Equal(-1, CType(Telas.Controle(lTela, "dtgDados"), DataGrid).CurrentRowIndex)
