@@ -93,6 +93,8 @@ Partial Class mov_nota_abastecimento
 		'
 		txt_quantidade.Text = VB6.Format(RetiraGString(1), "###,##0.00")
 		txt_valor_total.Text = VB6.Format(RetiraGString(2), "###,##0.00")
+		' gString is cleared so a later reader does not take this answer again.
+		gString = ""
 		'
 		btnOk.Focus()
 	End Sub

@@ -270,6 +270,38 @@ Public Class DocumentoTelasTests
     End Sub
 
     <Fact>
+    Public Sub NotaAbastecimentoDoConveniadoPelaCalculadoraSegueAposAConsultaFechada()
+        sgp_variaveis_globais.gEmpresa = 795
+        Call New CadastroDLL.cConfiguracao With {.Empresa = 795, .QuantidadePeriodos = 4, .QuantidadeIlha = 2}.Incluir()
+        Call New CadastroDLL.cTipoMovimentoCaixa With {.Codigo = 2, .Nome = "PISTA"}.Incluir()
+        Call New CadastroDLL.cCliente With {.Codigo = 795, .RazaoSocial = "FROTA 795", .CodigoConvenio = 795, .GeraNotaAbastecimento = True}.Incluir()
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 795, .NomeIntegracao = "NOTA ABASTECIMENTO", .ContaDebito = "112040001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
+        Call New CadastroDLL.cClienteConveniado With {.CodigoConvenio = 795, .CodigoConveniado = 7951, .Nome = "MOTORISTA 7951"}.Incluir()
+        If Not New CadastroDLL.cProduto().LocalizarCodigo(120) Then Call New CadastroDLL.cProduto With {.Codigo = 120, .Nome = "DIESEL 120", .PrecoVenda = 5D}.Incluir()
+        Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
+        ' The member's product opens the litre calculator: 50,00 sold; the pump-sale lookup is then
+        ' closed with Sair, and the note keeps the calculator's item.
+        Telas.Dialogo = Function(pJanela As Form) As DialogResult
+                            If TypeOf pJanela Is calc_litro Then
+                                Escreve(Telas.Controle(pJanela, "txt_total_venda"), "50")
+                                Aperta(CType(Telas.Controle(pJanela, "cmd_ok"), Button))
+                            End If
+                            Return DialogResult.Cancel
+                        End Function
+        Aperta(lTela.btnNovo)
+        Escreve(lTela.txt_cliente, "795")
+        Foca(lTela.cboClienteConveniado)
+        lTela.cboClienteConveniado.SelectedValue = 7951
+        Foca(lTela.txt_numero_nota)
+        CliqueDuplo(lTela.txt_produto)
+        Assert.Equal("ConsultaAbastecimento", Telas.Mensagens.Last)
+        Assert.Equal("120|10,00|50,00", String.Join("|", lTela.cboProduto.SelectedValue, lTela.txt_quantidade.Text, lTela.txt_valor_total.Text))
+        Aperta(lTela.btnOk)
+        Assert.Equal("10,00|50,00", Ambiente.Consulta("SELECT Quantidade, [Valor Total] FROM Movimento_Nota_Abastecimento WHERE Empresa = 795").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00") & "|" & CDec(r(1)).ToString("0.00")).Single)
+        lTela.Close()
+    End Sub
+
+    <Fact>
     Public Sub BaixaNotaAbastecimentoRecebeAsNotasMarcadasEEstorna()
         sgp_variaveis_globais.gEmpresa = 76
         Call New CadastroDLL.cCliente With {.Codigo = 7761, .RazaoSocial = "FROTA 7761"}.Incluir()
