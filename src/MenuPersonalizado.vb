@@ -50,6 +50,7 @@ Partial Friend Class MenuPersonalizado
     AddHandler System.Windows.Forms.Application.ThreadException, AddressOf ErroDaGrade
   End Sub
   Private Shared Sub PreparaGradesDaTela(ByVal sender As Object, ByVal e As EventArgs)
+    PreparaMensagem(sender)
     For Each lControle As Control In CType(sender, Control).Controls
       If Not TypeOf sender Is DataGrid Then PreparaFoco(lControle)
       If TypeOf lControle Is DataGrid Then
@@ -139,6 +140,19 @@ Partial Friend Class MenuPersonalizado
     If lLista.Text = "" AndAlso lLista.SelectedIndex <> -1 AndAlso lLista.GetItemText(lLista.SelectedItem) <> "" Then
       GetType(ComboBox).GetField("selected_index", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(lLista, -1)
     End If
+  End Sub
+  ''' <summary>
+  ''' Mono's message box takes a letter typed in it as its buttons' shortcut (Y, N, A, R, I), and for
+  ''' an I reads a third button it keeps a place for in its list of four without asking whether it has
+  ''' one (NullReference in ProcessDialogChar, out of the box's ShowDialog): a name typed on while a box
+  ''' came up ended the program from the start, or every window from a screen. On Windows a letter that
+  ''' names none of the box's buttons is ignored. Mono tells of the box as it loads, its buttons placed:
+  ''' its list then holds the buttons it has, and Mono's own check of the list's length passes over the I.
+  ''' </summary>
+  Private Shared Sub PreparaMensagem(ByVal pTela As Object)
+    If pTela.GetType IsNot GetType(MessageBox).GetNestedType("MessageBoxForm", Reflection.BindingFlags.NonPublic) Then Exit Sub
+    Dim lBotoes As Reflection.FieldInfo = pTela.GetType.GetField("buttons", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance)
+    lBotoes.SetValue(pTela, Array.FindAll(CType(lBotoes.GetValue(pTela), Button()), Function(pBotao As Button) pBotao IsNot Nothing))
   End Sub
   ''' <summary>
   ''' A grid with no source throws on losing the focus under Mono (NullReference in OnLeave), and

@@ -168,6 +168,49 @@ Public Class MonoTelasTests
         Assert.Equal("1919@", lProvento.BaseparaCalculo)
     End Sub
 
+    ''' <summary>A key posted to the control as the window system hands it to Mono's loop (pMensagem:
+    ''' &amp;H100 a key pressed, &amp;H102 a letter typed).</summary>
+    Private Shared Sub Posta(ByVal pControle As Control, ByVal pMensagem As Integer, ByVal pTecla As Integer)
+        Dim lTipo As Type = GetType(Control).Assembly.GetType("System.Windows.Forms.Msg")
+        GetType(Control).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("PostMessage", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static, Nothing, {GetType(IntPtr), lTipo, GetType(IntPtr), GetType(IntPtr)}, Nothing).
+            Invoke(Nothing, {pControle.Handle, [Enum].ToObject(lTipo, pMensagem), New IntPtr(pTecla), IntPtr.Zero})
+    End Sub
+
+    <Fact>
+    Public Sub CaixaDeMensagemTomaLetrasEResposta()
+        Call New CadastroDLL.cFuncionario With {.Empresa = 3201, .Codigo = 1, .Nome = "FRENTISTA 3201"}.Incluir()
+        MenuPersonalizado.PreparaGrades()
+        Dim lTela As Form = Telas.Inicia(Of cadastro_funcionario)(3201)
+        ' A box up takes an I, an R and a Y typed in it; still up, it is taken with Enter.
+        Dim lDigitadas As New List(Of Form)
+        Dim lTeclado As New Timer With {.Interval = 100, .Enabled = True}
+        AddHandler lTeclado.Tick, Sub()
+                                      Dim lCaixa As Form = Application.OpenForms.Cast(Of Form).LastOrDefault(Function(f) f.Modal AndAlso f.Visible)
+                                      If lCaixa Is Nothing Then Exit Sub
+                                      If lDigitadas.Contains(lCaixa) Then Posta(lCaixa.ActiveControl, &H100, Keys.Return) : Exit Sub
+                                      lDigitadas.Add(lCaixa)
+                                      For Each lLetra As Char In "IRY"
+                                          Posta(lCaixa.ActiveControl, &H102, AscW(lLetra))
+                                      Next
+                                  End Sub
+        Telas.Resposta = DialogResult.None
+        ' An employee's code taken again: the OK box, Y naming none of its buttons.
+        Telas.Clica(lTela, "cmd_novo")
+        Telas.Digita(lTela, "txt_codigo", "1")
+        Telas.Digita(lTela, "txt_nome", "CAIXA 3201")
+        Telas.Clica(lTela, "cmd_ok")
+        Telas.Digita(lTela, "txt_codigo", "2")
+        Telas.Clica(lTela, "cmd_ok")
+        Dim lFuncionario As New CadastroDLL.cFuncionario
+        Assert.True(lFuncionario.LocalizarCodigo(3201S, 2S), String.Join(vbLf, Telas.Mensagens))
+        ' Its deletion asked: the Yes/No box answered by the Y.
+        Telas.Clica(lTela, "cmd_excluir")
+        lTeclado.Dispose()
+        Assert.False(lFuncionario.LocalizarCodigo(3201S, 2S))
+        Assert.False(lTela.IsDisposed)
+        lTela.Close()
+    End Sub
+
     <Fact>
     Public Sub MenuMostraOUsuarioEOQueSeDigita()
         Ambiente.Executa("INSERT INTO Usuario (Codigo, Nome, Situacao, [Tipo de Acesso]) VALUES (1919, 'USUARIO 1919', 'A', 4), (1920, 'USUARIO 1920', 'A', 4)")
