@@ -103,8 +103,8 @@ Public Class InicioTests
     End Function
 
     ''' <summary>Waits for the window whose title matches pTitulo (a pattern of bytes: accented
-    ''' letters as .*) and presses pTecla on it.</summary>
-    Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
+    ''' letters as .*); its number.</summary>
+    Private Function Janela(ByVal pTitulo As String) As String
         Dim lLimite As Date = Now.AddSeconds(30)
         Dim lJanela As String = ""
         ' Windows come and go while xdotool reads the tree, which fails that search: retried.
@@ -113,32 +113,45 @@ Public Class InicioTests
             Threading.Thread.Sleep(200)
             lJanela = Xdotool("search --onlyvisible --name """ & pTitulo & """")
         Loop
-        Xdotool("windowactivate --sync " & lJanela.Split(CChar(vbLf))(0) & " key " & pTecla)
+        Return lJanela.Split(CChar(vbLf))(0)
+    End Function
+
+    ''' <summary>Presses pTecla on the window whose title matches pTitulo.</summary>
+    Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
+        Xdotool("windowactivate --sync " & Janela(pTitulo) & " key " & pTecla)
     End Sub
 
-    <Fact>
-    Public Sub InicioAbreATelaPedidaPeloMenuETerminaComFinalizaSgp()
-        Dim lPasta As String = Ambiente.Pasta & "inicio/"
-        Script("start.sh", "-p", lPasta)
-        Dim lInicio As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sgp_cadastro.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = lPasta}
-        lInicio.EnvironmentVariables("SGP_DADOS") = lPasta
+    ''' <summary>The program started from its Main in the run folder pPasta, which start.sh prepares,
+    ''' the mail server answering its first check for new mail and the day's backup's notice answered;
+    ''' pAcao plays the user and the menu until the program ends.</summary>
+    Private Sub ComOPrograma(ByVal pPasta As String, ByVal pAcao As Action)
+        Script("start.sh", "-p", pPasta)
+        Dim lInicio As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sgp_cadastro.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = pPasta}
+        lInicio.EnvironmentVariables("SGP_DADOS") = pPasta
         lInicio.EnvironmentVariables("LANG") = "pt_BR.UTF-8"
-        lInicio.EnvironmentVariables("ODBCSYSINI") = lPasta
-        ' The mail server answers the first check for new mail.
+        lInicio.EnvironmentVariables("ODBCSYSINI") = pPasta
         ComCorreio(Sub()
                        Dim lPrograma As Process = Process.Start(lInicio)
                        Try
                            ' The day's backup, made at the start, says it is done.
                            Tecla("^C.*pia Conclu", "Return")
-                           Script("stubs/menu.sh", "cadastro_banco", lPasta)
-                           ' Timer1 waits while a screen it opened is open: the screen is closed first.
-                           Tecla("^Cadastro de Bancos$", "Escape")
-                           Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                           pAcao()
                            Assert.True(lPrograma.WaitForExit(30000))
                        Finally
                            If Not lPrograma.HasExited Then lPrograma.Kill()
                        End Try
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InicioAbreATelaPedidaPeloMenuETerminaComFinalizaSgp()
+        Dim lPasta As String = Ambiente.Pasta & "inicio/"
+        ComOPrograma(lPasta, Sub()
+                                 Script("stubs/menu.sh", "cadastro_banco", lPasta)
+                                 ' Timer1 waits while a screen it opened is open: the screen is closed first.
+                                 Tecla("^Cadastro de Bancos$", "Escape")
+                                 Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                             End Sub)
         Assert.True(IO.File.Exists(lPasta & "C:\Bradeza.Net\Backup\sgp_data.bak"))
         ' The finish request is taken off before the program ends.
         Assert.False(IO.File.Exists(lPasta & "sgp_cadastro.ini"))
