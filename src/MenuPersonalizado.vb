@@ -26,12 +26,42 @@ Partial Friend Class MenuPersonalizado
   Private WithEvents taskbarNotifier3 As TaskBarNotifier
 
   ''' <summary>
-  ''' Windows Forms needs a single-threaded apartment for its UI and COM-based controls.
+  ''' Windows Forms needs a single-threaded apartment for its UI and COM-based controls. Mono fires a
+  ''' timer's tick and hands a key to ProcessCmdKey outside any window's handler, and its ShowDialog
+  ''' cleans up nothing when an error leaves it: such an error in a screen Timer1 holds open (Return in
+  ''' MovimentoCaixaPista's empty grid) left the screen up as modal and ended the process. Under .NET it
+  ''' leaves ShowDialog, which closes the screen, and the tick, whose timer window shows it in the error
+  ''' dialog. So here Timer1's tick closes the screens it opened as ShowDialog would (the forms they
+  ''' disabled enabled again, off Mono's list of modal forms, the message loop's context of before back)
+  ''' and hands the error to OnThreadException.
   ''' </summary>
   <System.STAThread()> _
   Public Shared Sub Main()
     PreparaGrades()
-    System.Windows.Forms.Application.Run(New MenuPersonalizado())
+    Dim lMenu As New MenuPersonalizado()
+    Dim lExecucao As Object = GetType(System.Windows.Forms.Application).GetNestedType("MWFThread", Reflection.BindingFlags.NonPublic).GetProperty("Current").GetValue(Nothing)
+    Dim lModais As ArrayList = CType(GetType(Form).GetField("modal_dialogs", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static).GetValue(Nothing), ArrayList)
+    RemoveHandler lMenu.Timer1.Tick, AddressOf lMenu.Timer1_Tick
+    AddHandler lMenu.Timer1.Tick, Sub(pOrigem As Object, pArgumentos As EventArgs)
+                                    Dim lContexto As Object = lExecucao.Context
+                                    Dim lAbertas As Object() = lModais.ToArray()
+                                    Try
+                                      lMenu.Timer1_Tick(pOrigem, pArgumentos)
+                                    Catch ex As Exception
+                                      For Each lTela As Form In lModais.ToArray().Except(lAbertas).Reverse()
+                                        For Each lDesabilitada As Form In CType(GetType(Form).GetField("disabled_by_showdialog", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lTela), ArrayList)
+                                          lDesabilitada.Enabled = True
+                                        Next
+                                        lModais.Remove(lTela)
+                                        lTela.Dispose()
+                                      Next
+                                      lExecucao.Context = lContexto
+                                      ' The window system's focus leaves the closed screens first: the dialog is not theirs.
+                                      System.Windows.Forms.Application.DoEvents()
+                                      System.Windows.Forms.Application.OnThreadException(ex)
+                                    End Try
+                                  End Sub
+    System.Windows.Forms.Application.Run(lMenu)
   End Sub
   ''' <summary>
   ''' Mono's DataGrid, entered, edits its current cell; on an empty list that takes new rows it reads
@@ -141,15 +171,16 @@ Partial Friend Class MenuPersonalizado
     End If
   End Sub
   ''' <summary>
-  ''' A grid with no source throws on losing the focus under Mono (NullReference in OnLeave), and
-  ''' Mono, with no user session to ask, ends the windows on an error in a window's event: the start
-  ''' was left with none and took no more requests. The focus has moved by then, so the screen goes
-  ''' on; any other error ends the windows as Mono does.
+  ''' Mono, with no user session to ask, shows no error dialog: an error no handler takes ended the
+  ''' windows, and the start was left with none, taking no more requests. .NET shows it in its error
+  ''' dialog, and so it is shown here: Ignore (.NET's Continue) goes on; Abort (Quit) ends the windows
+  ''' (Mono's dialog calls Application.Exit) and then the process, as .NET's does. A grid with no source
+  ''' throws on losing the focus under Mono (NullReference in OnLeave); the focus has moved by then, so
+  ''' that error is passed over and the screen goes on.
   ''' </summary>
   Private Shared Sub ErroDaGrade(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
     If e.Exception.TargetSite?.DeclaringType Is GetType(DataGrid) AndAlso e.Exception.TargetSite.Name = "OnLeave" Then Exit Sub
-    Console.WriteLine(e.Exception)
-    System.Windows.Forms.Application.Exit()
+    If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then End
   End Sub
   Private Sub MenuPersonalizado_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
     ' Finaliza ends the process with End, so nothing runs after this handler.

@@ -121,6 +121,12 @@ Public Class InicioTests
         Xdotool("windowactivate --sync " & Janela(pTitulo) & " key " & pTecla)
     End Sub
 
+    ''' <summary>Clicks pVezes at pX, pY of the window whose title matches pTitulo (a button's is its
+    ''' text).</summary>
+    Private Sub Clica(ByVal pTitulo As String, ByVal pX As Integer, ByVal pY As Integer, ByVal pVezes As Integer)
+        Xdotool("mousemove --window " & Janela(pTitulo) & " " & pX & " " & pY & " click --repeat " & pVezes & " --delay 80 1")
+    End Sub
+
     ''' <summary>The program started from its Main in the run folder pPasta, which start.sh prepares,
     ''' the mail server answering its first check for new mail and the day's backup's notice answered;
     ''' pAcao plays the user and the menu until the program ends.</summary>
@@ -155,6 +161,46 @@ Public Class InicioTests
         Assert.True(IO.File.Exists(lPasta & "C:\Bradeza.Net\Backup\sgp_data.bak"))
         ' The finish request is taken off before the program ends.
         Assert.False(IO.File.Exists(lPasta & "sgp_cadastro.ini"))
+    End Sub
+
+    ''' <summary>The menu asks for the till of company 3232 on an opening it lacks: the screen opens
+    ''' empty, its grid of entries too.</summary>
+    Private Shared Sub PedeOCaixa(ByVal pPasta As String)
+        Dim lMenu As New ProcessStartInfo("bash", """" & IO.Path.Combine(Ambiente.Raiz(), "stubs/menu.sh") & """ MovimentoCaixaPista """ & pPasta & """") With {.UseShellExecute = False}
+        lMenu.EnvironmentVariables("SGP_EMPRESA") = "3232"
+        lMenu.EnvironmentVariables("SGP_CHAMADA") = "19/01/2031|@|1|@|2|@|1|@|NF|@|"
+        Process.Start(lMenu).WaitForExit()
+    End Sub
+
+    <Fact>
+    Public Sub ErroNumEventoDaTelaMostraODialogoEATelaContinua()
+        Dim lPasta As String = Ambiente.Pasta & "erro-evento/"
+        ComOPrograma(lPasta, Sub()
+                                 PedeOCaixa(lPasta)
+                                 ' A double click in the empty grid: the screen's handler reads a row it lacks.
+                                 Clica("^Movimento do Caixa de Pista$", 500, 250, 2)
+                                 ' The error dialog's Ignore (.NET's Continue): the screen goes on, and closes.
+                                 Clica("^&Ignore$", 10, 10, 1)
+                                 Tecla("^Movimento do Caixa de Pista$", "alt+s")
+                                 Script("stubs/menu.sh", "cadastro_banco", lPasta)
+                                 Tecla("^Cadastro de Bancos$", "Escape")
+                                 Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ErroDeUmaTeclaFechaATelaEOProximoPedidoAbre()
+        Dim lPasta As String = Ambiente.Pasta & "erro-tecla/"
+        ComOPrograma(lPasta, Sub()
+                                 ' Return in the empty grid, which the screen's ProcessCmdKey reads.
+                                 PedeOCaixa(lPasta)
+                                 Tecla("^Movimento do Caixa de Pista$", "Return")
+                                 ' Ignore: the screen closed, the next request opens; there Abort (Quit) ends.
+                                 Clica("^&Ignore$", 10, 10, 1)
+                                 PedeOCaixa(lPasta)
+                                 Tecla("^Movimento do Caixa de Pista$", "Return")
+                                 Clica("^&Abort$", 10, 10, 1)
+                             End Sub)
     End Sub
 
     ''' <summary>A background MenuPersonalizado whose Timer1 answers requests until pFeito or 10
