@@ -103,8 +103,8 @@ Public Class InicioTests
     End Function
 
     ''' <summary>Waits for the window whose title matches pTitulo (a pattern of bytes: accented
-    ''' letters as .*) and presses pTecla on it.</summary>
-    Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
+    ''' letters as .*); its number.</summary>
+    Private Function Janela(ByVal pTitulo As String) As String
         Dim lLimite As Date = Now.AddSeconds(30)
         Dim lJanela As String = ""
         ' Windows come and go while xdotool reads the tree, which fails that search: retried.
@@ -113,35 +113,94 @@ Public Class InicioTests
             Threading.Thread.Sleep(200)
             lJanela = Xdotool("search --onlyvisible --name """ & pTitulo & """")
         Loop
-        Xdotool("windowactivate --sync " & lJanela.Split(CChar(vbLf))(0) & " key " & pTecla)
+        Return lJanela.Split(CChar(vbLf))(0)
+    End Function
+
+    ''' <summary>Presses pTecla on the window whose title matches pTitulo.</summary>
+    Private Sub Tecla(ByVal pTitulo As String, ByVal pTecla As String)
+        Xdotool("windowactivate --sync " & Janela(pTitulo) & " key " & pTecla)
     End Sub
 
-    <Fact>
-    Public Sub InicioAbreATelaPedidaPeloMenuETerminaComFinalizaSgp()
-        Dim lPasta As String = Ambiente.Pasta & "inicio/"
-        Script("start.sh", "-p", lPasta)
-        Dim lInicio As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sgp_cadastro.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = lPasta}
-        lInicio.EnvironmentVariables("SGP_DADOS") = lPasta
+    ''' <summary>Clicks pVezes at pX, pY of the window whose title matches pTitulo (a button's is its
+    ''' text).</summary>
+    Private Sub Clica(ByVal pTitulo As String, ByVal pX As Integer, ByVal pY As Integer, ByVal pVezes As Integer)
+        Xdotool("mousemove --window " & Janela(pTitulo) & " " & pX & " " & pY & " click --repeat " & pVezes & " --delay 80 1")
+    End Sub
+
+    ''' <summary>The program started from its Main in the run folder pPasta, which start.sh prepares,
+    ''' the mail server answering its first check for new mail and the day's backup's notice answered;
+    ''' pAcao plays the user and the menu until the program ends.</summary>
+    Private Sub ComOPrograma(ByVal pPasta As String, ByVal pAcao As Action)
+        Script("start.sh", "-p", pPasta)
+        Dim lInicio As New ProcessStartInfo("mono", """" & IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "sgp_cadastro.exe") & """") With {.UseShellExecute = False, .WorkingDirectory = pPasta}
+        lInicio.EnvironmentVariables("SGP_DADOS") = pPasta
         lInicio.EnvironmentVariables("LANG") = "pt_BR.UTF-8"
-        lInicio.EnvironmentVariables("ODBCSYSINI") = lPasta
-        ' The mail server answers the first check for new mail.
+        lInicio.EnvironmentVariables("ODBCSYSINI") = pPasta
         ComCorreio(Sub()
                        Dim lPrograma As Process = Process.Start(lInicio)
                        Try
                            ' The day's backup, made at the start, says it is done.
                            Tecla("^C.*pia Conclu", "Return")
-                           Script("stubs/menu.sh", "cadastro_banco", lPasta)
-                           ' Timer1 waits while a screen it opened is open: the screen is closed first.
-                           Tecla("^Cadastro de Bancos$", "Escape")
-                           Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                           pAcao()
                            Assert.True(lPrograma.WaitForExit(30000))
                        Finally
                            If Not lPrograma.HasExited Then lPrograma.Kill()
                        End Try
                    End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub InicioAbreATelaPedidaPeloMenuETerminaComFinalizaSgp()
+        Dim lPasta As String = Ambiente.Pasta & "inicio/"
+        ComOPrograma(lPasta, Sub()
+                                 Script("stubs/menu.sh", "cadastro_banco", lPasta)
+                                 ' Timer1 waits while a screen it opened is open: the screen is closed first.
+                                 Tecla("^Cadastro de Bancos$", "Escape")
+                                 Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                             End Sub)
         Assert.True(IO.File.Exists(lPasta & "C:\Bradeza.Net\Backup\sgp_data.bak"))
         ' The finish request is taken off before the program ends.
         Assert.False(IO.File.Exists(lPasta & "sgp_cadastro.ini"))
+    End Sub
+
+    ''' <summary>The menu asks for the till of company 3232 on an opening it lacks: the screen opens
+    ''' empty, its grid of entries too.</summary>
+    Private Shared Sub PedeOCaixa(ByVal pPasta As String)
+        Dim lMenu As New ProcessStartInfo("bash", """" & IO.Path.Combine(Ambiente.Raiz(), "stubs/menu.sh") & """ MovimentoCaixaPista """ & pPasta & """") With {.UseShellExecute = False}
+        lMenu.EnvironmentVariables("SGP_EMPRESA") = "3232"
+        lMenu.EnvironmentVariables("SGP_CHAMADA") = "19/01/2031|@|1|@|2|@|1|@|NF|@|"
+        Process.Start(lMenu).WaitForExit()
+    End Sub
+
+    <Fact>
+    Public Sub ErroNumEventoDaTelaMostraODialogoEATelaContinua()
+        Dim lPasta As String = Ambiente.Pasta & "erro-evento/"
+        ComOPrograma(lPasta, Sub()
+                                 PedeOCaixa(lPasta)
+                                 ' A double click in the empty grid: the screen's handler reads a row it lacks.
+                                 Clica("^Movimento do Caixa de Pista$", 500, 250, 2)
+                                 ' The error dialog's Ignore (.NET's Continue): the screen goes on, and closes.
+                                 Clica("^&Ignore$", 10, 10, 1)
+                                 Tecla("^Movimento do Caixa de Pista$", "alt+s")
+                                 Script("stubs/menu.sh", "cadastro_banco", lPasta)
+                                 Tecla("^Cadastro de Bancos$", "Escape")
+                                 Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                             End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ErroDeUmaTeclaFechaATelaEOProximoPedidoAbre()
+        Dim lPasta As String = Ambiente.Pasta & "erro-tecla/"
+        ComOPrograma(lPasta, Sub()
+                                 ' Return in the empty grid, which the screen's ProcessCmdKey reads.
+                                 PedeOCaixa(lPasta)
+                                 Tecla("^Movimento do Caixa de Pista$", "Return")
+                                 ' Ignore: the screen closed, the next request opens; there Abort (Quit) ends.
+                                 Clica("^&Ignore$", 10, 10, 1)
+                                 PedeOCaixa(lPasta)
+                                 Tecla("^Movimento do Caixa de Pista$", "Return")
+                                 Clica("^&Abort$", 10, 10, 1)
+                             End Sub)
     End Sub
 
     ''' <summary>A background MenuPersonalizado whose Timer1 answers requests until pFeito or 10
