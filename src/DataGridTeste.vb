@@ -26,7 +26,19 @@ Public Class DataGridTeste
         End Set
     End Property
 
+    ''' <summary>Mono's DataGrid bound to a new list ends the edit on a column of the table style it
+    ''' has then: where the form replaced the styles first, the edit box of the column edited before
+    ''' stays shown over the new row, with what was typed, and takes the next click and keys. .NET
+    ''' ends the edit in progress as it binds the list: the edit boxes still shown are hidden here.</summary>
+    Protected Overrides Sub OnDataSourceChanged(ByVal e As System.EventArgs)
+        For Each lControle As Control In Controls
+            If Not TypeOf lControle Is ScrollBar Then lControle.Hide()
+        Next
+        MyBase.OnDataSourceChanged(e)
+    End Sub
+
     Private mNoEvento As Boolean
+    Private mMesmaCelula As Boolean
 
     ''' <summary>Mono's DataGrid ignores a cell set while it raises CurrentCellChanged, where the
     ''' forms move the cursor on, and edits the cell after it, taking back the focus a form gave
@@ -45,6 +57,7 @@ Public Class DataGridTeste
     End Property
 
     Protected Overrides Sub OnCurrentCellChanged(ByVal e As System.EventArgs)
+        If mMesmaCelula Then Return
         Dim lComFoco As Boolean = ContainsFocus
         mNoEvento = True
         MyBase.OnCurrentCellChanged(e)
@@ -55,9 +68,14 @@ Public Class DataGridTeste
 
     ''' <summary>Mono's DataGrid begins the new row when the cursor moves onto it, not when the grid
     ''' is entered there (an empty list, a new row left untouched): the cursor is set on it again,
-    ''' so that what is typed first has its row.</summary>
+    ''' so that what is typed first has its row. The cell stays the same, so no CurrentCellChanged
+    ''' is raised, as in .NET (Mono raises one, which a form takes for a move of the cursor).</summary>
     Protected Overrides Sub OnEnter(ByVal e As System.EventArgs)
-        If Not Me.ReadOnly AndAlso DataSource IsNot Nothing AndAlso CurrentRowIndex = BindingContext(DataSource, DataMember).Count Then MyBase.CurrentCell = CurrentCell
+        If Not mMesmaCelula AndAlso Not Me.ReadOnly AndAlso DataSource IsNot Nothing AndAlso CurrentRowIndex = BindingContext(DataSource, DataMember).Count Then
+            mMesmaCelula = True
+            MyBase.CurrentCell = CurrentCell
+            mMesmaCelula = False
+        End If
         MyBase.OnEnter(e)
     End Sub
 
