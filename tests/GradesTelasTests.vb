@@ -163,6 +163,44 @@ Public Class GradesTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>A click of the mouse in cell (pLinha, pColuna) of the grid, as the window system
+    ''' delivers it: to the topmost control shown at that point (the grid or one it holds).</summary>
+    Private Shared Sub Clique(ByVal pGrade As DataGrid, ByVal pLinha As Integer, ByVal pColuna As Integer)
+        Dim lCelula As Rectangle = pGrade.GetCellBounds(pLinha, pColuna)
+        Dim lPonto As New Point(lCelula.X + lCelula.Width \ 2, lCelula.Y + lCelula.Height \ 2)
+        Dim lControle As Control = If(pGrade.GetChildAtPoint(lPonto), pGrade)
+        lPonto = lControle.PointToClient(pGrade.PointToScreen(lPonto))
+        For Each lMensagem As Integer In {&H201, &H202}
+            WndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, lMensagem, New IntPtr(If(lMensagem = &H201, 1, 0)), New IntPtr(lPonto.Y << 16 Or lPonto.X))})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub LocalizacoesDeProdutoDigitadasUmaAposAOutraGravamCadaUmaOSeuCodigo()
+        Produto(2081, "ITEM PRATELEIRA 2081", 1)
+        Produto(2091, "ITEM PRATELEIRA 2091", 1)
+        Produto(2101, "ITEM PRATELEIRA 2101", 1)
+        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo IN (208, 209, 210)")
+        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (208, 'PRATELEIRA 2028 A'), (209, 'PRATELEIRA 2028 B'), (210, 'PRATELEIRA 2028 C')")
+        Executa("DELETE FROM MovimentoLocalizacaoProduto WHERE Empresa = 2028")
+        Dim lTela As Form = Telas.Inicia(Of MovimentoLocalizacaoProduto)(2028)
+        ' Each: Novo, the shelf, a click in the new row's code, the code (the second one with Enter,
+        ' to the name), a click on Ok.
+        For Each lLocalizacao As Short In {208S, 209S, 210S}
+            Telas.Clica(lTela, "btnNovo")
+            CType(Telas.Controle(lTela, "cboLocalizacao"), ComboBox).SelectedValue = lLocalizacao
+            Clique(CType(Telas.Controle(lTela, "dtgDados"), DataGrid), 0, 0)
+            Digita(lTela, lLocalizacao & "1", lLocalizacao = 209S)
+            Telas.Foca(lTela, "btnOk")
+            Telas.Clica(lTela, "btnOk")
+        Next
+        Dim lItens As DataTable = Ambiente.Consulta("SELECT [Codigo da Localizacao], [Codigo do Produto] FROM MovimentoLocalizacaoProduto WHERE Empresa = 2028 ORDER BY 1")
+        Assert.Equal("208 2081 | 209 2091 | 210 2101", String.Join(" | ", lItens.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & r(1))))
+        Assert.Empty(Telas.Mensagens)
+        lTela.Close()
+    End Sub
+
     <Fact>
     Public Sub BombasGravaAsLeiturasDoTurnoNovo()
         Executa("DELETE FROM Combustivel WHERE Empresa = " & Empresa)
