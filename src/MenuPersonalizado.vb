@@ -59,6 +59,12 @@ Partial Friend Class MenuPersonalizado
         AddHandler lControle.Leave, AddressOf SaiDaGrade
         RemoveHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
         AddHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf LigaGrade
+        RemoveHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf CaixasDaGrade
+        AddHandler CType(lControle, DataGrid).DataSourceChanged, AddressOf CaixasDaGrade
+        RemoveHandler lControle.MouseDown, AddressOf MarcaDaGrade
+        AddHandler lControle.MouseDown, AddressOf MarcaDaGrade
+        RemoveHandler lControle.KeyDown, AddressOf EspacoDaGrade
+        AddHandler lControle.KeyDown, AddressOf EspacoDaGrade
       End If
       If TypeOf lControle Is ComboBox Then
         RemoveHandler lControle.TextChanged, AddressOf EsvaziaLista
@@ -98,6 +104,55 @@ Partial Friend Class MenuPersonalizado
     GetType(DataGrid).GetField("current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, New DataGridCell(If(pSemLinha, -1, 0), pGrade.CurrentCell.ColumnNumber))
     GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, pSemLinha)
   End Sub
+  ''' <summary>
+  ''' Mono's DataGridBoolColumn takes a value equal to its NullValue as null before it takes it as
+  ''' false: a check box whose NullValue is its FalseValue drew every unmarked row grey, and a change took
+  ''' it to unchecked (written back as DBNull), a second one to checked. And a column not yet edited, or
+  ''' bound again, draws the row it edited last (row 0 at first) as it was then: the first row of a list
+  ''' was drawn unchecked, marked or not. On .NET NullValue stands only for DBNull, the box goes from
+  ''' unchecked to checked and back, and each row is drawn as it is. So here, as the grid is bound, its
+  ''' check boxes edit no row, and one whose NullValue is its FalseValue takes DBNull as null and no null
+  ''' state.
+  ''' </summary>
+  Private Shared Sub CaixasDaGrade(ByVal sender As Object, ByVal e As EventArgs)
+    For Each lEstilo As DataGridTableStyle In CType(sender, DataGrid).TableStyles
+      For Each lColuna As DataGridColumnStyle In lEstilo.GridColumnStyles
+        Dim lCaixa As DataGridBoolColumn = TryCast(lColuna, DataGridBoolColumn)
+        If lCaixa Is Nothing Then Continue For
+        GetType(DataGridBoolColumn).GetField("editing_row", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(lCaixa, -1)
+        If Equals(lCaixa.NullValue, lCaixa.FalseValue) Then
+          lCaixa.NullValue = DBNull.Value
+          lCaixa.AllowNull = False
+        End If
+      Next
+    Next
+  End Sub
+  ''' <summary>
+  ''' Mono's DataGrid, clicked on a cell other than the one it edits, only moves there, and hands a Space
+  ''' to no column: a check box took a second click to change, and Space did nothing. On .NET one click
+  ''' on a check box, or Space on the one the grid is on, marks or unmarks it. So here such a click first
+  ''' moves the grid's cell there, where Mono's click then changes it, and Space changes it as Mono's
+  ''' column does on a Space (its OnKeyDown, which Mono's grid never calls).
+  ''' </summary>
+  Private Shared Sub MarcaDaGrade(ByVal sender As Object, ByVal e As MouseEventArgs)
+    Dim lPonto As DataGrid.HitTestInfo = CType(sender, DataGrid).HitTest(e.X, e.Y)
+    If lPonto.Type = DataGrid.HitTestType.Cell Then CaixaDaGrade(CType(sender, DataGrid), New DataGridCell(lPonto.Row, lPonto.Column))
+  End Sub
+  Private Shared Sub EspacoDaGrade(ByVal sender As Object, ByVal e As KeyEventArgs)
+    Dim lGrade As DataGrid = CType(sender, DataGrid)
+    Dim lColuna As DataGridBoolColumn = If(e.KeyData = Keys.Space, CaixaDaGrade(lGrade, lGrade.CurrentCell), Nothing)
+    If lColuna IsNot Nothing Then GetType(DataGridBoolColumn).GetMethod("OnKeyDown", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lColuna, New Object() {e, lGrade.CurrentCell.RowNumber, lGrade.CurrentCell.ColumnNumber})
+  End Sub
+  ''' <summary>The check box of the cell pCelula that can change, with the grid's cell on it and editing
+  ''' it; Nothing when the cell has none.</summary>
+  Private Shared Function CaixaDaGrade(ByVal pGrade As DataGrid, ByVal pCelula As DataGridCell) As DataGridBoolColumn
+    Dim lColunas As GridColumnStylesCollection = CType(GetType(DataGrid).GetProperty("CurrentTableStyle", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(pGrade), DataGridTableStyle).GridColumnStyles
+    Dim lColuna As DataGridBoolColumn = If(pCelula.ColumnNumber < lColunas.Count, TryCast(lColunas(pCelula.ColumnNumber), DataGridBoolColumn), Nothing)
+    If lColuna Is Nothing OrElse lColuna.ReadOnly OrElse pGrade.ReadOnly Then Return Nothing
+    pGrade.CurrentCell = pCelula
+    pGrade.BeginEdit(lColuna, pCelula.RowNumber)
+    Return lColuna
+  End Function
   Private Shared ReadOnly mFocosPreparados, mEntradas As New Runtime.CompilerServices.ConditionalWeakTable(Of Control, Object)
   ''' <summary>
   ''' Mono makes the control a focus goes to the active one before it raises the Leave of the one the

@@ -499,4 +499,38 @@ Public Class DocumentoTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>A click on the cell (pLinha, pColuna) of the grid, as the window system delivers it.</summary>
+    Private Shared Sub Clica(ByVal pGrade As DataGrid, ByVal pLinha As Integer, ByVal pColuna As Integer)
+        Dim lCelula As Rectangle = pGrade.GetCellBounds(pLinha, pColuna)
+        Dim lPonto As New IntPtr((lCelula.Y + lCelula.Height \ 2) << 16 Or (lCelula.X + lCelula.Width \ 2))
+        For Each lMensagem As Integer In {&H201, &H202}
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pGrade, New Object() {Message.Create(pGrade.Handle, lMensagem, New IntPtr(1), lPonto)})
+        Next
+        Application.DoEvents()
+    End Sub
+
+    <Fact>
+    Public Sub CupomComplementarConvenienciaImprimeAsVendasMarcadasComUmCliqueCada()
+        MenuPersonalizado.PreparaGrades()
+        sgp_variaveis_globais.gEmpresa = 88
+        Ambiente.Executa("INSERT INTO Aliquota VALUES ('ECF001', 88, 'ICMS 18', 'T01', 18)")
+        ' Products 881 to 883: quantity sold and price.
+        For Each lVenda As Integer() In {New Integer() {881, 2, 3}, New Integer() {882, 3, 5}, New Integer() {883, 1, 4}}
+            Ambiente.Executa("INSERT INTO Produto (Codigo, Nome, [Codigo do Grupo], [Codigo da Aliquota], [Preco de Venda], Inativo) VALUES (" & lVenda(0) & ", 'PRODUTO " & lVenda(0) & "', 2, 88, " & lVenda(2) & ", 0)")
+            Ambiente.Executa("INSERT INTO Movimento_Venda_Conveniencia VALUES (88, 1, '" & Today.ToString("yyyy-MM-dd") & " 00:00:00', 1, 'VENDA', " & lVenda(0) - 880 & ", " & lVenda(0) & ", 2, " & lVenda(1) & ", " & lVenda(2) & ", 0, 0)")
+        Next
+        Dim lImpresso As Integer = If(IO.File.Exists("ImpressoraFiscal.txt"), IO.File.ReadAllLines("ImpressoraFiscal.txt").Length, 0)
+        Dim lTela As CupomComplementarConveniencia = Telas.Abre(Of CupomComplementarConveniencia)()
+        Aperta(lTela.btnOk)
+        ' One click on each one's box marks the three sales; Space unmarks the second.
+        Clica(lTela.dtgDados, 0, 0)
+        Clica(lTela.dtgDados, 1, 0)
+        Telas.Tecla(lTela, Keys.Space)
+        Clica(lTela.dtgDados, 2, 0)
+        Aperta(lTela.btnImprimir)
+        lTela.Close()
+        Assert.Equal({"001 881 PRODUTO 881 T01 2 x 3,00", "002 883 PRODUTO 883 T01 1 x 4,00", "Desconto Percentual 0,00", "Dinheiro 10,00 Obrigado pela preferencia", "FIM DO CUPOM FISCAL"},
+                     IO.File.ReadAllLines("ImpressoraFiscal.txt").Skip(lImpresso + 1))
+    End Sub
+
 End Class
