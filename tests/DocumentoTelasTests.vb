@@ -232,16 +232,22 @@ Public Class DocumentoTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>Company pEmpresa works 4 periods on 2 islands, with the cash movement type PISTA and the
+    ''' cash integration of the fuelling notes.</summary>
+    Private Shared Sub PostoDeNotas(ByVal pEmpresa As Short)
+        sgp_variaveis_globais.gEmpresa = pEmpresa
+        Call New CadastroDLL.cConfiguracao With {.Empresa = pEmpresa, .QuantidadePeriodos = 4, .QuantidadeIlha = 2}.Incluir()
+        Call New CadastroDLL.cTipoMovimentoCaixa With {.Codigo = 2, .Nome = "PISTA"}.Incluir()
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = pEmpresa, .NomeIntegracao = "NOTA ABASTECIMENTO", .ContaDebito = "112040001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
+    End Sub
+
     <Fact>
     Public Sub NotaAbastecimentoLancaANotaNoCaixa()
-        sgp_variaveis_globais.gEmpresa = 75
-        Call New CadastroDLL.cConfiguracao With {.Empresa = 75, .QuantidadePeriodos = 4, .QuantidadeIlha = 2}.Incluir()
-        Call New CadastroDLL.cTipoMovimentoCaixa With {.Codigo = 2, .Nome = "PISTA"}.Incluir()
+        PostoDeNotas(75)
         Call New CadastroDLL.cCliente With {.Codigo = 775, .RazaoSocial = "TRANSPORTES 775", .CodigoConvenio = 1, .GeraNotaAbastecimento = True}.Incluir()
         Call New CadastroDLL.cCliente With {.Codigo = 776, .RazaoSocial = "AUTO PECAS 776"}.Incluir()
         Call New CadastroDLL.cProduto With {.Codigo = 775, .Nome = "OLEO 775", .PrecoVenda = 9D}.Incluir()
         Call New CadastroDLL.cEstoque With {.Empresa = 75, .CodigoProduto = 775, .PrecoVenda = 12.5D}.Incluir()
-        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 75, .NomeIntegracao = "NOTA ABASTECIMENTO", .ContaDebito = "112040001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
         Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
         ' Novo proposes the day before the working date, period 1 and the first island; the movement
         ' type is chosen;
@@ -271,11 +277,8 @@ Public Class DocumentoTelasTests
 
     <Fact>
     Public Sub NotaAbastecimentoDoConveniadoPelaCalculadoraSegueAposAConsultaFechada()
-        sgp_variaveis_globais.gEmpresa = 795
-        Call New CadastroDLL.cConfiguracao With {.Empresa = 795, .QuantidadePeriodos = 4, .QuantidadeIlha = 2}.Incluir()
-        Call New CadastroDLL.cTipoMovimentoCaixa With {.Codigo = 2, .Nome = "PISTA"}.Incluir()
+        PostoDeNotas(795)
         Call New CadastroDLL.cCliente With {.Codigo = 795, .RazaoSocial = "FROTA 795", .CodigoConvenio = 795, .GeraNotaAbastecimento = True}.Incluir()
-        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 795, .NomeIntegracao = "NOTA ABASTECIMENTO", .ContaDebito = "112040001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
         Call New CadastroDLL.cClienteConveniado With {.CodigoConvenio = 795, .CodigoConveniado = 7951, .Nome = "MOTORISTA 7951"}.Incluir()
         If Not New CadastroDLL.cProduto().LocalizarCodigo(120) Then Call New CadastroDLL.cProduto With {.Codigo = 120, .Nome = "DIESEL 120", .PrecoVenda = 5D}.Incluir()
         Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
