@@ -534,16 +534,6 @@ Public Class DocumentoTelasTests
         lTela.Close()
     End Sub
 
-    ''' <summary>A click on the cell (pLinha, pColuna) of the grid, as the window system delivers it.</summary>
-    Private Shared Sub Clica(ByVal pGrade As DataGrid, ByVal pLinha As Integer, ByVal pColuna As Integer)
-        Dim lCelula As Rectangle = pGrade.GetCellBounds(pLinha, pColuna)
-        Dim lPonto As New IntPtr((lCelula.Y + lCelula.Height \ 2) << 16 Or (lCelula.X + lCelula.Width \ 2))
-        For Each lMensagem As Integer In {&H201, &H202}
-            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pGrade, New Object() {Message.Create(pGrade.Handle, lMensagem, New IntPtr(1), lPonto)})
-        Next
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub CupomComplementarConvenienciaImprimeAsVendasMarcadasComUmCliqueCada()
         MenuPersonalizado.PreparaGrades()
@@ -558,10 +548,10 @@ Public Class DocumentoTelasTests
         Dim lTela As CupomComplementarConveniencia = Telas.Abre(Of CupomComplementarConveniencia)()
         Aperta(lTela.btnOk)
         ' One click on each one's box marks the three sales; Space unmarks the second.
-        Clica(lTela.dtgDados, 0, 0)
-        Clica(lTela.dtgDados, 1, 0)
+        Telas.Clique(lTela.dtgDados, 0, 0)
+        Telas.Clique(lTela.dtgDados, 1, 0)
         Telas.Tecla(lTela, Keys.Space)
-        Clica(lTela.dtgDados, 2, 0)
+        Telas.Clique(lTela.dtgDados, 2, 0)
         Aperta(lTela.btnImprimir)
         lTela.Close()
         Assert.Equal({"001 881 PRODUTO 881 T01 2 x 3,00", "002 883 PRODUTO 883 T01 1 x 4,00", "Desconto Percentual 0,00", "Dinheiro 10,00 Obrigado pela preferencia", "FIM DO CUPOM FISCAL"},

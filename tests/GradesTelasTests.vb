@@ -163,19 +163,6 @@ Public Class GradesTelasTests
         lTela.Close()
     End Sub
 
-    ''' <summary>A click of the mouse in cell (pLinha, pColuna) of the grid, as the window system
-    ''' delivers it: to the topmost control shown at that point (the grid or one it holds).</summary>
-    Private Shared Sub Clique(ByVal pGrade As DataGrid, ByVal pLinha As Integer, ByVal pColuna As Integer)
-        Dim lCelula As Rectangle = pGrade.GetCellBounds(pLinha, pColuna)
-        Dim lPonto As New Point(lCelula.X + lCelula.Width \ 2, lCelula.Y + lCelula.Height \ 2)
-        Dim lControle As Control = If(pGrade.GetChildAtPoint(lPonto), pGrade)
-        lPonto = lControle.PointToClient(pGrade.PointToScreen(lPonto))
-        For Each lMensagem As Integer In {&H201, &H202}
-            WndProc.Invoke(lControle, New Object() {Message.Create(lControle.Handle, lMensagem, New IntPtr(If(lMensagem = &H201, 1, 0)), New IntPtr(lPonto.Y << 16 Or lPonto.X))})
-        Next
-        Application.DoEvents()
-    End Sub
-
     <Fact>
     Public Sub LocalizacoesDeProdutoDigitadasUmaAposAOutraGravamCadaUmaOSeuCodigo()
         Produto(2081, "ITEM PRATELEIRA 2081", 1)
@@ -190,7 +177,7 @@ Public Class GradesTelasTests
         For Each lLocalizacao As Short In {208S, 209S, 210S}
             Telas.Clica(lTela, "btnNovo")
             CType(Telas.Controle(lTela, "cboLocalizacao"), ComboBox).SelectedValue = lLocalizacao
-            Clique(CType(Telas.Controle(lTela, "dtgDados"), DataGrid), 0, 0)
+            Telas.Clique(CType(Telas.Controle(lTela, "dtgDados"), DataGrid), 0, 0)
             Digita(lTela, lLocalizacao & "1", lLocalizacao = 209S)
             Telas.Foca(lTela, "btnOk")
             Telas.Clica(lTela, "btnOk")

@@ -85,6 +85,19 @@ Public Module Telas
         Application.DoEvents()
     End Sub
 
+    ''' <summary>A click of the mouse in cell (pLinha, pColuna) of the grid, as the window system
+    ''' delivers it: to the topmost control shown at that point (the grid or one it holds).</summary>
+    Public Sub Clique(ByVal pGrade As DataGrid, ByVal pLinha As Integer, ByVal pColuna As Integer)
+        Dim lCelula As Rectangle = pGrade.GetCellBounds(pLinha, pColuna)
+        Dim lPonto As New Point(lCelula.X + lCelula.Width \ 2, lCelula.Y + lCelula.Height \ 2)
+        Dim lControle As Control = If(pGrade.GetChildAtPoint(lPonto), pGrade)
+        lPonto = lControle.PointToClient(pGrade.PointToScreen(lPonto))
+        For Each lMensagem As Integer In {&H201, &H202}
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lControle, New Object() {Message.Create(lControle.Handle, lMensagem, New IntPtr(If(lMensagem = &H201, 1, 0)), New IntPtr(lPonto.Y << 16 Or lPonto.X))})
+        Next
+        Application.DoEvents()
+    End Sub
+
     Private Sub Responde(ByVal sender As Object, ByVal e As EventArgs)
         For Each lJanela As Form In Application.OpenForms
             If lJanela.Modal AndAlso lJanela.Visible Then
