@@ -121,9 +121,11 @@ Partial Friend Class MenuPersonalizado
   End Sub
   Private Shared Sub LigaGrade(ByVal sender As Object, ByVal e As EventArgs)
     Dim lGrade As DataGrid = CType(sender, DataGrid)
-    ' Bound again while it has the focus, Mono's cell on row 0 again: let go, and taken as entered.
+    ' Bound again while it has the focus, Mono's cell on row 0 again: let go if held here (not while Mono
+    ' sets a cell, whose CurrentCellChanged bound it: Mono's hold keeps its Refresh from raising another),
+    ' and taken as entered.
     If lGrade.ReadOnly AndAlso lGrade.ContainsFocus Then
-      If CBool(GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lGrade)) Then LinhaDaGrade(lGrade, False)
+      If mSemLinha.TryGetValue(lGrade, Nothing) Then LinhaDaGrade(lGrade, False)
       EntraNaGrade(sender, e)
     End If
   End Sub
@@ -134,6 +136,8 @@ Partial Friend Class MenuPersonalizado
   Private Shared Sub LinhaDaGrade(ByVal pGrade As DataGrid, ByVal pSemLinha As Boolean)
     GetType(DataGrid).GetField("current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, New DataGridCell(If(pSemLinha, -1, 0), pGrade.CurrentCell.ColumnNumber))
     GetType(DataGrid).GetField("setting_current_cell", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).SetValue(pGrade, pSemLinha)
+    mSemLinha.Remove(pGrade)
+    If pSemLinha Then mSemLinha.Add(pGrade, Nothing)
   End Sub
   ''' <summary>
   ''' Mono's DataGridBoolColumn takes a value equal to its NullValue as null before it takes it as
@@ -184,7 +188,7 @@ Partial Friend Class MenuPersonalizado
     pGrade.BeginEdit(lColuna, pCelula.RowNumber)
     Return lColuna
   End Function
-  Private Shared ReadOnly mFocosPreparados, mEntradas As New Runtime.CompilerServices.ConditionalWeakTable(Of Control, Object)
+  Private Shared ReadOnly mFocosPreparados, mEntradas, mSemLinha As New Runtime.CompilerServices.ConditionalWeakTable(Of Control, Object)
   ''' <summary>
   ''' Mono makes the control a focus goes to the active one before it raises the Leave of the one the
   ''' focus leaves: a Focus() called in that Leave (a code found jumps past its list to the next box)
