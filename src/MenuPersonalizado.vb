@@ -242,14 +242,21 @@ Partial Friend Class MenuPersonalizado
   ''' <summary>
   ''' Mono, with no user session to ask, shows no error dialog: an error no handler takes ended the
   ''' windows, and the start was left with none, taking no more requests. .NET shows it in its error
-  ''' dialog, and so it is shown here: Ignore (.NET's Continue) goes on; Abort (Quit) ends the windows
-  ''' (Mono's dialog calls Application.Exit) and then the process, as .NET's does. A grid with no source
-  ''' throws on losing the focus under Mono (NullReference in OnLeave); the focus has moved by then, so
-  ''' that error is passed over and the screen goes on.
+  ''' dialog, and so it is shown here. Mono's names its buttons Abort and Ignore, takes a letter as
+  ''' their shortcut and Escape as Abort, so a name typed on ended the program at its first A; they are
+  ''' named as .NET's: Continue (Escape too) goes on; Quit (Q or a click) ends the windows (Mono's
+  ''' dialog calls Application.Exit) and then the process, as .NET's does; other letters do nothing. A
+  ''' grid with no source throws on losing the focus under Mono (NullReference in OnLeave); the focus
+  ''' has moved by then, so that error is passed over and the screen goes on.
   ''' </summary>
   Private Shared Sub ErroDaGrade(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
     If e.Exception.TargetSite?.DeclaringType Is GetType(DataGrid) AndAlso e.Exception.TargetSite.Name = "OnLeave" Then Exit Sub
-    If New ThreadExceptionDialog(e.Exception).ShowDialog() = DialogResult.Abort Then End
+    Dim lDialogo As New ThreadExceptionDialog(e.Exception)
+    lDialogo.Controls("buttonIgnore").Text = "&Continue"
+    lDialogo.Controls("buttonAbort").Text = "&Quit"
+    lDialogo.Controls("helpText").Text = lDialogo.Controls("helpText").Text.Replace("Ignore", "Continue").Replace("Abort", "Quit")
+    lDialogo.CancelButton = lDialogo.Controls("buttonIgnore")
+    If lDialogo.ShowDialog() = DialogResult.Abort Then End
   End Sub
   Private Sub MenuPersonalizado_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
     ' Finaliza ends the process with End, so nothing runs after this handler.

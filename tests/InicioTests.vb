@@ -179,12 +179,16 @@ Public Class InicioTests
                                  PedeOCaixa(lPasta)
                                  ' A double click in the empty grid: the screen's handler reads a row it lacks.
                                  Clica("^Movimento do Caixa de Pista$", 500, 250, 2)
-                                 ' The error dialog's Ignore (.NET's Continue): the screen goes on, and closes.
-                                 Clica("^&Ignore$", 10, 10, 1)
+                                 ' On the error dialog a letter naming none of its buttons (Mono's A, I) does nothing,
+                                 ' and Escape is its Continue: the screen goes on, and closes.
+                                 Janela("^&Continue$")
+                                 Xdotool("key a i Escape")
                                  Tecla("^Movimento do Caixa de Pista$", "alt+s")
-                                 Script("stubs/menu.sh", "cadastro_banco", lPasta)
-                                 Tecla("^Cadastro de Bancos$", "Escape")
-                                 Script("stubs/menu.sh", "Finaliza SGP", lPasta)
+                                 ' The next request opens; there the dialog's Q, its Quit, ends the program.
+                                 PedeOCaixa(lPasta)
+                                 Clica("^Movimento do Caixa de Pista$", 500, 250, 2)
+                                 Janela("^&Quit$")
+                                 Xdotool("key q")
                              End Sub)
     End Sub
 
@@ -195,11 +199,11 @@ Public Class InicioTests
                                  ' Return in the empty grid, which the screen's ProcessCmdKey reads.
                                  PedeOCaixa(lPasta)
                                  Tecla("^Movimento do Caixa de Pista$", "Return")
-                                 ' Ignore: the screen closed, the next request opens; there Abort (Quit) ends.
-                                 Clica("^&Ignore$", 10, 10, 1)
+                                 ' Continue: the screen closed, the next request opens; there Quit ends.
+                                 Clica("^&Continue$", 10, 10, 1)
                                  PedeOCaixa(lPasta)
                                  Tecla("^Movimento do Caixa de Pista$", "Return")
-                                 Clica("^&Abort$", 10, 10, 1)
+                                 Clica("^&Quit$", 10, 10, 1)
                              End Sub)
     End Sub
 
