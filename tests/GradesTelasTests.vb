@@ -246,23 +246,4 @@ Public Class GradesTelasTests
         lTela.Close()
     End Sub
 
-    <Fact>
-    Public Sub CartaoClicadoNaListaApareceNaTela()
-        Executa("DELETE FROM CartaoAbastecimento WHERE Empresa = 2036")
-        For Each lCodigo As Short In {1S, 2S}
-            Executa("DELETE FROM Funcionario WHERE Empresa = 2036 AND Codigo = " & lCodigo)
-            Assert.True(New CadastroDLL.cFuncionario With {.Empresa = 2036, .Codigo = lCodigo, .Nome = "FRENTISTA 2036 " & lCodigo, .Situacao = "A"}.Incluir())
-            Assert.True(New CadastroDLL.cCartaoAbastecimento With {.Empresa = 2036, .NumeroCartao = "203600000000000" & lCodigo, .CodigoFuncionario = lCodigo, .Periodo = lCodigo, .PosicaoRegistro = "0" & lCodigo}.Incluir())
-        Next
-        ' The start prepares the grids; a click on each card's row of the list (read-only, bound again by the screen).
-        MenuPersonalizado.PreparaGrades()
-        Dim lTela As CadastroCartaoAbastecimento = Telas.Inicia(Of CadastroCartaoAbastecimento)(2036)
-        For Each lCartao As String In {"2036000000000001", "2036000000000002"}
-            Dim lLista As DataView = CType(lTela.dgDados.DataSource, DataView)
-            Telas.Clique(lTela.dgDados, Enumerable.Range(0, lLista.Count).First(Function(i) CStr(lLista(i)("Numero do Cartao")) = lCartao), 0)
-            Assert.Equal(lCartao & " " & lCartao.Last() & " 0" & lCartao.Last(), lTela.txtNumeroCartao.Text & " " & lTela.cboPeriodo.Text & " " & lTela.txtPosicaoRegistro.Text)
-        Next
-        lTela.Close()
-    End Sub
-
 End Class

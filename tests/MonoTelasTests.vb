@@ -1,6 +1,7 @@
 ''' <summary>What Mono's Windows Forms does apart from Windows', met where the screens meet it: an empty
-''' grid entered, a message opened while the preview draws, a list that takes a letter, a list
-''' given a value of its own type. Company 1919; 1931, which has no rows, for the empty grids.</summary>
+''' grid entered, a list bound again in its own CurrentCellChanged, a message opened while the preview
+''' draws, a list that takes a letter, a list given a value of its own type. Company 1919; 1931, which
+''' has no rows, for the empty grids; 2036 for the cards.</summary>
 Public Class MonoTelasTests
 
     Private Const Empresa As Short = 1919
@@ -40,6 +41,25 @@ Public Class MonoTelasTests
         Tecla(lTela, Keys.Return)
         Assert.False(lTela.IsDisposed)
         Assert.Equal(-1, CType(Telas.Controle(lTela, "dtgDados"), DataGrid).CurrentRowIndex)
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CartaoClicadoNaListaApareceNaTela()
+        Ambiente.Executa("DELETE FROM CartaoAbastecimento WHERE Empresa = 2036")
+        For Each lCodigo As Short In {1S, 2S}
+            Ambiente.Executa("DELETE FROM Funcionario WHERE Empresa = 2036 AND Codigo = " & lCodigo)
+            Assert.True(New CadastroDLL.cFuncionario With {.Empresa = 2036, .Codigo = lCodigo, .Nome = "FRENTISTA 2036 " & lCodigo, .Situacao = "A"}.Incluir())
+            Assert.True(New CadastroDLL.cCartaoAbastecimento With {.Empresa = 2036, .NumeroCartao = "203600000000000" & lCodigo, .CodigoFuncionario = lCodigo, .Periodo = lCodigo, .PosicaoRegistro = "0" & lCodigo}.Incluir())
+        Next
+        ' The start prepares the grids; a click on each card's row of the list (read-only, bound again by the screen).
+        MenuPersonalizado.PreparaGrades()
+        Dim lTela As CadastroCartaoAbastecimento = Telas.Inicia(Of CadastroCartaoAbastecimento)(2036)
+        For Each lCartao As String In {"2036000000000001", "2036000000000002"}
+            Dim lLista As DataView = CType(lTela.dgDados.DataSource, DataView)
+            Telas.Clique(lTela.dgDados, Enumerable.Range(0, lLista.Count).First(Function(i) CStr(lLista(i)("Numero do Cartao")) = lCartao), 0)
+            Assert.Equal(lCartao & " " & lCartao.Last() & " 0" & lCartao.Last(), lTela.txtNumeroCartao.Text & " " & lTela.cboPeriodo.Text & " " & lTela.txtPosicaoRegistro.Text)
+        Next
         lTela.Close()
     End Sub
 
