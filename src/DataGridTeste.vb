@@ -26,17 +26,6 @@ Public Class DataGridTeste
         End Set
     End Property
 
-    ''' <summary>Mono's DataGrid bound to a new list ends the edit on a column of the table style it
-    ''' has then: where the form replaced the styles first, the edit box of the column edited before
-    ''' stays shown over the new row, with what was typed, and takes the next click and keys. .NET
-    ''' ends the edit in progress as it binds the list: the edit boxes still shown are hidden here.</summary>
-    Protected Overrides Sub OnDataSourceChanged(ByVal e As System.EventArgs)
-        For Each lControle As Control In Controls
-            If Not TypeOf lControle Is ScrollBar Then lControle.Hide()
-        Next
-        MyBase.OnDataSourceChanged(e)
-    End Sub
-
     Private mNoEvento As Boolean
     Private mMesmaCelula As Boolean
 

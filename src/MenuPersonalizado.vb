@@ -121,13 +121,17 @@ Partial Friend Class MenuPersonalizado
   End Sub
   Private Shared Sub LigaGrade(ByVal sender As Object, ByVal e As EventArgs)
     Dim lGrade As DataGrid = CType(sender, DataGrid)
-    ' Bound again while it has the focus, Mono's cell on row 0 again: let go if held here (not while Mono
-    ' sets a cell, whose CurrentCellChanged bound it: Mono's hold keeps its Refresh from raising another),
-    ' and taken as entered.
-    If lGrade.ReadOnly AndAlso lGrade.ContainsFocus Then
-      If mSemLinha.TryGetValue(lGrade, Nothing) Then LinhaDaGrade(lGrade, False)
-      EntraNaGrade(sender, e)
-    End If
+    ' Mono leaves the edit box of a column it edited shown where it was, also of a column replaced
+    ' first; .NET ends the edit as it binds the list.
+    For Each lControle As Control In lGrade.Controls
+      If Not TypeOf lControle Is ScrollBar Then lControle.Hide()
+    Next
+    ' Bound again, Mono's cell on row 0 again: held here, let go wherever the focus is (not Mono's own
+    ' hold, set while it sets a cell whose CurrentCellChanged bound it: it keeps its Refresh from
+    ' raising another), and taken as entered, as with the focus.
+    Dim lPresa As Boolean = mSemLinha.TryGetValue(lGrade, Nothing)
+    If lPresa Then LinhaDaGrade(lGrade, False)
+    If lGrade.ReadOnly AndAlso (lPresa OrElse lGrade.ContainsFocus) Then EntraNaGrade(sender, e)
   End Sub
   ''' <summary>
   ''' pSemLinha: the grid's cell on row -1 (CurrentRowIndex -1), and Mono's CurrentCell, which every key

@@ -171,6 +171,8 @@ Public Class GradesTelasTests
         Executa("DELETE FROM LocalizacaoProduto WHERE Codigo IN (208, 209, 210)")
         Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (208, 'PRATELEIRA 2028 A'), (209, 'PRATELEIRA 2028 B'), (210, 'PRATELEIRA 2028 C')")
         Executa("DELETE FROM MovimentoLocalizacaoProduto WHERE Empresa = 2028")
+        ' The start prepares the grids, as the program does (the edit boxes left shown as a list is bound).
+        MenuPersonalizado.PreparaGrades()
         Dim lTela As Form = Telas.Inicia(Of MovimentoLocalizacaoProduto)(2028)
         ' Each: Novo, the shelf, a click in the new row's code, the code (the second one with Enter,
         ' to the name), a click on Ok.

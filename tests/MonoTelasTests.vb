@@ -1,7 +1,8 @@
 ''' <summary>What Mono's Windows Forms does apart from Windows', met where the screens meet it: an empty
-''' grid entered, a list bound again in its own CurrentCellChanged, a message opened while the preview
-''' draws, a list that takes a letter, a list given a value of its own type. Company 1919; 1931, which
-''' has no rows, for the empty grids; 2036 for the cards.</summary>
+''' grid entered, a list bound again in its own CurrentCellChanged or while another window has the focus,
+''' a message opened while the preview draws, a list that takes a letter, a list given a value of its own
+''' type. Company 1919; 1931, which has no rows, for the empty grids; 2036 for the cards; 2039 for the
+''' till bound from another window.</summary>
 Public Class MonoTelasTests
 
     Private Const Empresa As Short = 1919
@@ -59,6 +60,9 @@ Public Class MonoTelasTests
             Dim lLista As DataView = CType(lTela.dgDados.DataSource, DataView)
             Telas.Clique(lTela.dgDados, Enumerable.Range(0, lLista.Count).First(Function(i) CStr(lLista(i)("Numero do Cartao")) = lCartao), 0)
             Assert.Equal(lCartao & " " & lCartao.Last() & " 0" & lCartao.Last(), lTela.txtNumeroCartao.Text & " " & lTela.cboPeriodo.Text & " " & lTela.txtPosicaoRegistro.Text)
+            ' Edit boxes shown in the list are of its columns now, none of the columns it replaced.
+            Dim lCaixas As IEnumerable(Of Control) = lTela.dgDados.TableStyles(0).GridColumnStyles.Cast(Of DataGridTextBoxColumn).Select(Function(c) CType(c.TextBox, Control))
+            Assert.All(lTela.dgDados.Controls.Cast(Of Control).Where(Function(c) c.Visible AndAlso Not TypeOf c Is ScrollBar), Sub(c) Assert.Contains(c, lCaixas))
         Next
         lTela.Close()
     End Sub
@@ -92,6 +96,31 @@ Public Class MonoTelasTests
         Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
         Assert.True(lCaixa.LocalizarPrimeiro(Empresa, #1/19/2031#), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("19,19 1919", lCaixa.Valor.ToString("0.00") & " " & lCaixa.CodigoLancamentoPadrao)
+    End Sub
+
+    <Fact>
+    Public Sub CaixaLigadaComOFocoEmOutraJanelaTomaOCliqueNaLinha()
+        Ambiente.Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao) VALUES (2039, 1, 'FRENTISTA 2039', 'A')")
+        Ambiente.Executa("INSERT INTO AberturaCaixa (Empresa, [Data da Abertura], Periodo, [Tipo do Movimento], [Numero da Ilha], [Codigo do Funcionario], [Tipo de Caixa]) VALUES (2039, '2031-01-19 00:00:00', 1, 2, 1, 1, 'NF')")
+        Ambiente.Executa("INSERT INTO LancamentoPadrao (Empresa, Codigo, Nome) VALUES (2039, 1, 'SUPRIMENTO 2039')")
+        MenuPersonalizado.PreparaGrades()
+        sgp_variaveis_globais.gStringChamada = "19/01/2031|@|1|@|2|@|1|@|NF|@|"
+        Dim lTela As MovimentoCaixaPista = Telas.Ativa(Telas.Inicia(Of MovimentoCaixaPista)(2039))
+        ' The employee's box left for Novo: the empty list entered, held by the start.
+        Foca(lTela, "cboFuncionario")
+        lTela.btnNovo.Select()
+        ' Two entries saved and the list bound while another window has the focus, as after Novo's entry screen.
+        Dim lOutra As Form = Telas.Ativa(Telas.Abre(Of Form)())
+        For lNumero As Integer = 1 To 2
+            Ambiente.Executa("INSERT INTO MovimentoCaixaPista (Empresa, Data, [Numero do Movimento], Valor, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Lancamento Padrao], [Numero do Documento], Complemento, [Numero da Conta Debito], [Numero da Conta Credito], [Data da Digitacao], [Hora da Digitacao], [Data da Alteracao], [Hora da Alteracao]) VALUES (2039, '2031-01-19 00:00:00', " & lNumero & ", 10, 1, 1, 2, 1, '', '', '111010001', '311010001', '2031-01-19 00:00:00', '1899-12-30 08:00:00', '2031-01-19 00:00:00', '1899-12-30 08:00:00')")
+        Next
+        GetType(MovimentoCaixaPista).GetMethod("AtualizaDataGrid", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lTela, Nothing)
+        lOutra.Close()
+        Telas.Ativa(lTela)
+        Telas.Clique(lTela.dgDados, 1, 1)
+        Assert.Equal(1, lTela.dgDados.CurrentRowIndex)
+        Assert.Equal(2, CInt(GetType(MovimentoCaixaPista).GetField("lNumeroMovimento", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lTela)))
+        lTela.Close()
     End Sub
 
     <Fact>
