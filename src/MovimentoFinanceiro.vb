@@ -459,7 +459,7 @@ Partial Friend Class MovimentoFinanceiro
 			lTipoMovimento = AberturaCaixa.TipoMovimento
 			
 			lblDataAbertura.Text = Format(AberturaCaixa.DataAbertura, "dd/MM/yyyy")
-			lblHoraAbertura.Text = Format(AberturaCaixa.HoraAbertura, "hh:mm:ss")
+			lblHoraAbertura.Text = Format(AberturaCaixa.HoraAbertura, "HH:mm:ss")
 			lblPeriodo.Text = CStr(AberturaCaixa.Periodo)
 			lblPortador.Text = ""
 			If PortadorFinanceiro.LocalizarCodigo(gPortadorFinanceiro) Then
@@ -469,7 +469,7 @@ Partial Friend Class MovimentoFinanceiro
 			cboFuncionario.SelectedValue = AberturaCaixa.CodigoFuncionario
 			If AberturaCaixa.DataFechamento <> "00:00:00" Then
 				lblDataFechamento.Text = Format(AberturaCaixa.DataFechamento, "dd/MM/yyyy")
-				lblHoraFechamento.Text = Format(AberturaCaixa.HoraFechamento, "hh:mm:ss")
+				lblHoraFechamento.Text = Format(AberturaCaixa.HoraFechamento, "HH:mm:ss")
 			Else
 				lblDataFechamento.Text = ""
 				lblHoraFechamento.Text = ""

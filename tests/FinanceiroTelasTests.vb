@@ -368,6 +368,18 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>An afternoon shift's opening and closing hours read on the 24-hour clock.</summary>
+    <Fact>
+    Public Sub MovimentoFinanceiroMostraAsHorasDaTarde()
+        Call New CadastroDLL.cAberturaCaixa With {.Empresa = 618, .DataAbertura = Today, .HoraAbertura = #6:40:43 PM#, .DataFechamento = Today,
+                                                 .HoraFechamento = #11:05:00 PM#, .TipoCaixa = "NF", .Periodo = 1, .NumeroIlha = 1, .CodigoFuncionario = 1, .TipoMovimento = 4}.Incluir()
+        Call New CadastroDLL.cPortadorFinanceiro With {.Codigo = 618, .Nome = "CAIXA GERAL 618", .Empresa = 618}.Incluir()
+        gString = Format(Today, "dd/MM/yyyy") & "|@|1|@|4|@|1|@|1|@|NF|@|"
+        Dim lTela As MovimentoFinanceiro = Abre(Of MovimentoFinanceiro)(618)
+        Assert.Equal("18:40:43|23:05:00", Telas.Controle(lTela, "lblHoraAbertura").Text & "|" & Telas.Controle(lTela, "lblHoraFechamento").Text)
+        lTela.Close()
+    End Sub
+
     <Fact>
     Public Sub CalendarioDevolveODiaEscolhido()
         sgp_variaveis_globais.gString = ""
