@@ -25,6 +25,7 @@ Public Class FiltroDateTimeXml
     End Sub
     Public Overrides Sub WriteStartElement(ByVal prefix As String, ByVal localName As String, ByVal ns As String)
         MyBase.WriteStartElement(prefix, localName, ns)
+        Me._alterar = False
         Dim data As String
         For Each data In Me._datasParaAlterar
             ' Element names are compared without regard to case. A match marks the next text
@@ -39,8 +40,8 @@ Public Class FiltroDateTimeXml
             ' Date.Parse reads the text with the current culture and throws if it is not a date.
             ' The result keeps only the day, written as year-month-day.
             text = Date.Parse(text).ToString("yyyy-MM-dd")
-            ' The flag is cleared only here, so it applies to the next WriteString call even if
-            ' the matched element had no text.
+            ' The flag is also cleared when any element starts, so an empty matched element does
+            ' not mark the text of a later element.
             Me._alterar = False
         End If
         MyBase.WriteString(text)
@@ -276,6 +277,7 @@ Public Class cTefCliente
             gSQL = gSQL + "Inativo = ?, Email = ?, [Codigo da Bandeira] = ?"
             gSQL = gSQL + " WHERE Codigo = ?"
             cmd = New OleDbCommand(gSQL, gTefConn)
+            cmd.Transaction = gTefTrans
             AdicionaCampos(cmd)
             ' OleDb parameters are bound by position, not by name. The 18 from AdicionaCampos fill
             ' the SET list in order, and this 19th fills the WHERE. Because pCodigo is separate
@@ -307,6 +309,7 @@ Public Class cTefCliente
             gSQL = "DELETE FROM " & "Cliente"
             gSQL = gSQL + " WHERE Codigo = " & CStr(pCodigo)
             cmd = New OleDbCommand(gSQL, gTefConn)
+            cmd.Transaction = gTefTrans
 
             ' Zero rows means nothing matched pCodigo. The method then returns False without an
             ' exception.
@@ -338,6 +341,7 @@ Public Class cTefCliente
             ' 18 placeholders, one per listed column, filled by AdicionaCampos.
             gSQL = gSQL + "?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ?, ? )"
             cmd = New OleDbCommand(gSQL, gTefConn)
+            cmd.Transaction = gTefTrans
             AdicionaCampos(cmd)
 
             If cmd.ExecuteNonQuery() > 0 Then
@@ -374,6 +378,7 @@ Public Class cTefCliente
 
         Try
             daTabela = New OleDbDataAdapter(pSQL, gTefConn)
+            daTabela.SelectCommand.Transaction = gTefTrans
             ' Fill opens the connection if it is closed and closes it again afterwards, but leaves
             ' an already open connection open.
             daTabela.Fill(MontaDS, "Cliente")
@@ -429,51 +434,57 @@ Public Class cTefCliente
 
         Try
 
-            ' xLocal records which field was being read, so the log shows where it failed. Fields
-            ' before it are already assigned, and later ones keep their previous values. A NULL
-            ' column fails when converted to String, Boolean or Date.
+            ' xLocal records which field was being read, so the log shows where it failed. A NULL
+            ' column is read as Nothing: an empty text, False, 0 or the empty date. On a failure
+            ' the error goes on to Localizar, which then returns False.
             xLocal = 1
-            Codigo = drTabela("Codigo")
+            Codigo = Campo("Codigo")
             xLocal = 2
-            RazaoSocial = drTabela("Razao Social")
+            RazaoSocial = Campo("Razao Social")
             xLocal = 3
-            NomeFantasia = drTabela("Nome Fantasia")
+            NomeFantasia = Campo("Nome Fantasia")
             xLocal = 4
-            CNPJ = drTabela("CNPJ")
+            CNPJ = Campo("CNPJ")
             xLocal = 5
-            Endereco = drTabela("Endereco")
+            Endereco = Campo("Endereco")
             xLocal = 6
-            Bairro = drTabela("Bairro")
+            Bairro = Campo("Bairro")
             xLocal = 7
-            Cidade = drTabela("Cidade")
+            Cidade = Campo("Cidade")
             xLocal = 8
-            UF = drTabela("UF")
+            UF = Campo("UF")
             xLocal = 9
-            CEP = drTabela("CEP")
+            CEP = Campo("CEP")
             xLocal = 10
-            Telefone = drTabela("Telefone")
+            Telefone = Campo("Telefone")
             xLocal = 11
-            Responsavel = drTabela("Responsavel")
+            Responsavel = Campo("Responsavel")
             xLocal = 12
-            ContatoParaSuporte = drTabela("Contato para Suporte")
+            ContatoParaSuporte = Campo("Contato para Suporte")
             xLocal = 13
-            DataCadastro = drTabela("Data do Cadastro")
+            DataCadastro = Campo("Data do Cadastro")
             xLocal = 14
-            Observacao = drTabela("Observacao")
+            Observacao = Campo("Observacao")
             xLocal = 15
-            Frota = drTabela("Frota")
+            Frota = Campo("Frota")
             xLocal = 16
-            Inativo = drTabela("Inativo")
+            Inativo = Campo("Inativo")
             xLocal = 17
-            Email = drTabela("Email")
+            Email = Campo("Email")
             xLocal = 18
-            CodigoBandeira = drTabela("Codigo da Bandeira")
+            CodigoBandeira = Campo("Codigo da Bandeira")
 
         Catch exc As Exception
             CriaLogSGP(Me.GetType.Name + ":AtribuiValor - Erro não identificado.", Err.Description, "xLocal=" & CStr(xLocal))
+            Throw
         End Try
 
     End Sub
+
+    Private Function Campo(ByVal pNome As String) As Object
+        Campo = drTabela(pNome)
+        If IsDBNull(Campo) Then Campo = Nothing
+    End Function
 
     Private Function Localizar(ByVal pQtdRegistro As Short, ByVal pLeRegistro As Boolean, ByVal pAtribuiValor As Boolean, ByVal pFecha As Boolean) As Boolean
         Dim Length As Short
@@ -493,15 +504,16 @@ Public Class cTefCliente
         Try
 
             cmd = New OleDbCommand(gSQL, gTefConn)
+            cmd.Transaction = gTefTrans
             drTabela = cmd.ExecuteReader()
 
             If pLeRegistro Then
 
                 If drTabela.Read Then
-                    Localizar = True
                     If pAtribuiValor Then
                         AtribuiValor()
                     End If
+                    Localizar = True
                 End If
 
             Else
@@ -517,7 +529,7 @@ Public Class cTefCliente
             ' With pFecha False the reader and command stay open on the shared connection, and the
             ' caller must close drTabela.
             If pFecha = True Then
-                drTabela.Close()
+                If drTabela IsNot Nothing Then drTabela.Close()
                 cmd.Dispose()
             End If
         End Try
@@ -598,7 +610,8 @@ Public Class cTefConexao
 
     Sub ConfirmaTransacao()
 
-        gTefConn.BeginTransaction.Commit()
+        gTefTrans.Commit()
+        gTefTrans = Nothing
 
     End Sub
 
@@ -615,7 +628,8 @@ Public Class cTefConexao
 
     Sub DesfazTransacao()
 
-        gTefConn.BeginTransaction.Rollback()
+        gTefTrans.Rollback()
+        gTefTrans = Nothing
 
     End Sub
 
@@ -624,6 +638,7 @@ Public Class cTefConexao
 
         Try
             cmd = New OleDbCommand(pSQL, gTefConn)
+            cmd.Transaction = gTefTrans
             ' pTempo is in seconds, and 0 waits without limit. As a Short it cannot exceed 32767.
             cmd.CommandTimeout = pTempo
             cmd.ExecuteNonQuery()
@@ -650,14 +665,14 @@ Public Class cTefConexao
             End If
 
         Catch exc As Exception
-            CriaLogSGP(Me.GetType.Name + ":FechaConexao - Erro inesperado", Err.Description, "State: " & CStr(gTefConn.State))
+            CriaLogSGP(Me.GetType.Name + ":FechaConexao - Erro inesperado", Err.Description, "State: " & If(gTefConn Is Nothing, "Nothing", CStr(gTefConn.State)))
         End Try
 
     End Function
 
     Sub IniciaTransacao()
 
-        gTefConn.BeginTransaction()
+        gTefTrans = gTefConn.BeginTransaction()
 
     End Sub
 
@@ -669,6 +684,7 @@ Public Class cTefConexao
         Try
 
             daTabela = New OleDbDataAdapter(pSQL, gTefConn)
+            daTabela.SelectCommand.Transaction = gTefTrans
             daTabela.Fill(MontaDS, pNomeTabela)
 
         Catch
@@ -685,6 +701,7 @@ Public Class cTefConexao
 
         Try
             cmd = New OleDbCommand(pSQL, gTefConn)
+            cmd.Transaction = gTefTrans
             cmd.CommandTimeout = pTempo
             ' ExecuteScalar gives the first column of the first row. With no row the result is
             ' Nothing, not "". A NULL value fails the String conversion, is logged, and "" is
@@ -761,6 +778,7 @@ Module mTefFuncoesDiversas
 
     ' Objetos genericos para o banco de dados
     Public gTefConn As OleDbConnection
+    Friend gTefTrans As OleDbTransaction
 
     Private Function OpenGConn(ByVal pStringConexao As String) As Boolean
         OpenGConn = False
