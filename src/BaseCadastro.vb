@@ -97,7 +97,7 @@ Partial Public Class BaseCadastro
             ' The code is written only on insert. On edit the key stays as loaded, and Alterar
             ' receives it through lCodigo.
             If lOpcao = 1 Then
-                TabelaCadastro.Codigo = Val(txtCodigo.Text)
+                TabelaCadastro.Codigo = CShort(txtCodigo.Text)
             End If
 
             TabelaCadastro.Nome = "" & txtNome.Text
@@ -249,6 +249,7 @@ Partial Public Class BaseCadastro
                             AtualizaDataGrid()
                         Else
                             DesativaBotoes()
+                            AtualizaDataGrid()
                             btnNovo.Enabled = True
                             btnSair.Enabled = True
                             btnNovo.Focus()
@@ -287,7 +288,7 @@ Partial Public Class BaseCadastro
                 If TabelaCadastro.Incluir() Then
                     ' lCodigo moves to the new code only after Incluir succeeds. After a failed
                     ' insert, the Finally block goes back to the record shown before Novo.
-                    lCodigo = Val(txtCodigo.Text)
+                    lCodigo = CShort(txtCodigo.Text)
                 Else
                     MessageBox.Show("Não foi possível incluir este registro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
@@ -368,7 +369,7 @@ Partial Public Class BaseCadastro
         ' The duplicate-code check runs only on insert, and the cursor goes back to the code until
         ' it is changed.
         If lOpcao = 1 And Not txtCodigo.Text = "" Then
-            If TabelaCadastro.LocalizarCodigo(CShort(txtCodigo.Text)) Then
+            If Val(txtCodigo.Text) <= Short.MaxValue AndAlso TabelaCadastro.LocalizarCodigo(CShort(txtCodigo.Text)) Then
                 MessageBox.Show("Já existe " & lNomeEntidadeUsuario & " cadastrad" & lLetra & " com este código." & vbLf & vbLf & "Mude o código informado.", _
                               "Duplicidade de Registro!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 txtCodigo.Focus()
