@@ -33,7 +33,7 @@ Public Class BaseConsulta
     End Sub
 
     Private Sub dtgDados_DoubleClick(ByVal sender As Object, ByVal e As System.EventArgs) Handles dtgDados.DoubleClick
-        MarcaCelulas()
+        If dtgDados.CurrentRowIndex < 0 Then gString = "" Else MarcaCelulas()
         btnSair_Click(btnSair, New System.EventArgs())
 
     End Sub
@@ -45,7 +45,7 @@ Public Class BaseConsulta
             If KeyAscii = 0 Then
                 e.Handled = True
             End If
-            MarcaCelulas()
+            If dtgDados.CurrentRowIndex < 0 Then gString = "" Else MarcaCelulas()
             btnSair_Click(btnSair, New System.EventArgs())
         End If
 
@@ -114,7 +114,7 @@ Public Class BaseConsulta
                     If dtDados.Columns(i).DataType.ToString = "System.String" And cboOperador.Text = "Semelhante" Then
                         sSQL = "'%" & Replace(sSQL, "'", "''") & "%" & "'"
                     ElseIf dtDados.Columns(i).DataType.ToString = "System.String" And cboOperador.Text <> "Semelhante" Then
-                        sSQL = Chr(34) & Replace(sSQL, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                        sSQL = "'" & Replace(sSQL, "'", "''") & "'"
                     ElseIf dtDados.Columns(i).DataType.ToString = "System.DateTime" Then
                         If bdAccess Then
                             sSQL = "#" & VB6.Format(CDate(sSQL), "mm/dd/yyyy") & "#"
