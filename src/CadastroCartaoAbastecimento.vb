@@ -131,6 +131,7 @@ Friend Class CadastroCartaoAbastecimento
         lSQl &= "  FROM CartaoAbastecimento, Funcionario"
         lSQl &= " WHERE Funcionario.Empresa = CartaoAbastecimento.Empresa"                  'baseado na classe CarregaGridFilial - montado carga do grid direto, pois não usa chave primária
         lSQl &= "   AND Funcionario.Codigo = CartaoAbastecimento.[Codigo do Funcionario]"
+        lSQl &= "   AND CartaoAbastecimento.Empresa = " & gEmpresa
         lSQl &= " ORDER BY Funcionario.Nome"
 
         dgDados.TableStyles.Clear()
