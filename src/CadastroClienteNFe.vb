@@ -654,7 +654,7 @@ Friend Class CadastroClienteNFe
         form.ShowDialog()  'mostra o formulário na tela
         If Len(gString) > 0 Then
             ' Setting lCodigo here makes Cancelar return to the record chosen in the search.
-            lCodigo = CShort(RetiraGString(1))
+            lCodigo = CInt(RetiraGString(1))
             Cliente.LocalizarCodigo(lCodigo)
             AtualizaTela()
         End If
@@ -885,7 +885,7 @@ Friend Class CadastroClienteNFe
 
         If lOpcao = 1 And txt_razao_social.Text <> "" Then
             If Cliente.LocalizarNome(txt_razao_social.Text) Then
-                If MessageBox.Show("Já existe cliente cadastrado com este nome." & ControlChars.Lf & ControlChars.Lf & "Deseja cadastrar assim mesmo?", "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+                If MessageBox.Show("Já existe cliente cadastrado com este nome." & ControlChars.Lf & ControlChars.Lf & "Deseja cadastrar assim mesmo?", "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                     txt_razao_social.Focus()
                 End If
             End If
