@@ -633,7 +633,7 @@ Friend Class CadastroClienteTemporario
             If ClienteTemporario.LocalizarNome(gEmpresa, txt_razao_social.Text) Then
                 Resultado = MessageBox.Show("Já existe cliente cadastrado com este nome." & vbLf & vbLf & _
                 "Deseja cadastrar assim mesmo?", "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2)
-                If Resultado = DialogResult.Yes Then txt_razao_social.Focus()
+                If Resultado = DialogResult.No Then txt_razao_social.Focus()
             End If
         End If
     End Sub
