@@ -112,18 +112,20 @@ Friend Class CadastroLancamentoFinanceiro
         Dim objDataGridTableStyle As New DataGridTableStyle
         Dim objDataGridTextBoxColumn As DataGridTextBoxColumn
         Dim Rows As Short
-        ' The joins are written in the WHERE clause, so a record whose program, debit account or
-        ' credit account has no matching row is left out of the grid. Only the account tables are
-        ' filtered by company.
+        ' A record whose program has no matching row is left out of the grid. The accounts are
+        ' left joined, so a record with only a debit or only a credit account is still shown, but
+        ' one whose filled account has no row in this company is left out. Only the account
+        ' tables are filtered by company.
         lSQl = "SELECT LancamentoFinanceiro.Codigo, LancamentoFinanceiro.Nome, LancamentoFinanceiro.[Conta de Debito],"
         lSQl = lSQl & "      Plano_Conta.Nome as NomeDebito, LancamentoFinanceiro.[Conta de Credito],"
         lSQl = lSQl & "      Plano_Conta_C.Nome as NomeCredito, Programa.[Nome para Menu] as NomePrograma"
-        lSQl = lSQl & " FROM LancamentoFinanceiro, Programa, Plano_Conta, Plano_Conta AS Plano_Conta_C"
-        lSQl = lSQl & " WHERE Programa.Codigo = LancamentoFinanceiro.[Codigo do Programa]"
-        lSQl = lSQl & " AND Plano_Conta.Empresa = " & gEmpresa
-        lSQl = lSQl & " AND Plano_Conta.Codigo = LancamentoFinanceiro.[Conta de Debito]"
-        lSQl = lSQl & " AND Plano_Conta_C.Empresa = " & gEmpresa
-        lSQl = lSQl & " AND Plano_Conta_C.Codigo = LancamentoFinanceiro.[Conta de Credito]"
+        lSQl = lSQl & " FROM ((LancamentoFinanceiro INNER JOIN Programa ON Programa.Codigo = LancamentoFinanceiro.[Codigo do Programa])"
+        lSQl = lSQl & " LEFT JOIN (SELECT Codigo, Nome FROM Plano_Conta WHERE Empresa = " & gEmpresa & ") AS Plano_Conta"
+        lSQl = lSQl & " ON Plano_Conta.Codigo = LancamentoFinanceiro.[Conta de Debito])"
+        lSQl = lSQl & " LEFT JOIN (SELECT Codigo, Nome FROM Plano_Conta WHERE Empresa = " & gEmpresa & ") AS Plano_Conta_C"
+        lSQl = lSQl & " ON Plano_Conta_C.Codigo = LancamentoFinanceiro.[Conta de Credito]"
+        lSQl = lSQl & " WHERE (LancamentoFinanceiro.[Conta de Debito] IS NULL OR LancamentoFinanceiro.[Conta de Debito] = '' OR Plano_Conta.Codigo IS NOT NULL)"
+        lSQl = lSQl & " AND (LancamentoFinanceiro.[Conta de Credito] IS NULL OR LancamentoFinanceiro.[Conta de Credito] = '' OR Plano_Conta_C.Codigo IS NOT NULL)"
         lSQl = lSQl & " ORDER BY LancamentoFinanceiro.Nome, LancamentoFinanceiro.Codigo"
         ' The MappingName must equal the DataMember set below, "LancamentoFinanceiro". Otherwise
         ' the grid ignores these columns and shows its default layout.
@@ -301,6 +303,8 @@ Friend Class CadastroLancamentoFinanceiro
         Me.cboPrograma.Text = ""
         Me.chbDocumento.Checked = False
         Me.chbComplemento.Checked = False
+        Me.chbNomePlanoDebito.Checked = False
+        Me.chbNomePlanoCredito.Checked = False
         Me.txtHistoricoPadrao.Text = ""
         Me.cboHistoricoPadrao.SelectedIndex = -1
         Me.cboHistoricoPadrao.Text = ""
@@ -414,6 +418,7 @@ Friend Class CadastroLancamentoFinanceiro
                         AtualizaDataGrid()
                         AtivaBotoes()
                     Else
+                        AtualizaDataGrid()
                         DesativaBotoes()
                         Me.btnNovo.Enabled = True
                         Me.btnSair.Enabled = True
@@ -421,6 +426,7 @@ Friend Class CadastroLancamentoFinanceiro
                     End If
                     lOpcao = 0
                 Else
+                    lOpcao = 0
                     MessageBox.Show("Registro não excluido!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                 End If
             End If
