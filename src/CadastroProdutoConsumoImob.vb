@@ -534,7 +534,7 @@ Friend Class CadastroProdutoConsumoImob
         Dim ContPos As Short
         Dim lComp As String
 
-        lComp = PermiteExclusao(CInt(txt_codigo.Text))
+        lComp = PermiteExclusao(CInt(Val(txt_codigo.Text)))
 
         Try
 
@@ -638,7 +638,7 @@ Friend Class CadastroProdutoConsumoImob
 
                     ' Must run before AtualizaTabela, which overwrites Produto.Nome with the
                     ' edited value.
-                    GravaAuditoria(1, Me.Name, 10, "De: Nome:" & Produto.Nome & " Vlr: " & CStr(Estoque.PrecoVenda) & " Tipo Comb: " & Produto.TipoCombustivel)
+                    GravaAuditoria(1, Me.Name, 10, "De: Nome:" & Produto.Nome & " Vlr: " & CStr(Produto.PrecoVenda) & " Tipo Comb: " & Produto.TipoCombustivel)
                     AtualizaTabela()
                     GravaAuditoria(2, Me.Name, 10, "Para: Nome:" & Produto.Nome & " Vlr: " & CStr(Produto.PrecoVenda) & " Tipo Comb: " & Produto.TipoCombustivel)
 
