@@ -392,10 +392,10 @@ Friend Class CadastroVeiculoCliente
                     ' Alterar gets the old key pair saved by AtualizaTela, while the new values
                     ' come from the object fields just filled. The key can still change, because
                     ' cboCliente stays enabled during edit.
-                    If Not VeiculoCliente.Alterar(lCodigoCliente, lCodigoVeiculo) Then
+                    If VeiculoCliente.Alterar(lCodigoCliente, lCodigoVeiculo) Then
                         lCodigoCliente = Val(cboCliente.SelectedValue)
                         lCodigoVeiculo = Val(txtCodigo.Text)
-
+                    Else
                         MessageBox.Show("Não foi possível alterar este registro!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 End If
