@@ -120,6 +120,7 @@ Friend Class cadastro_grau_dependencia
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
