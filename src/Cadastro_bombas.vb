@@ -160,6 +160,14 @@ Partial Friend Class cadastro_bomba
                 mArquivo.Close()
                 System.IO.File.Move(mArquivoSolicitacaoTemporario, mArquivoSolicitacao)
             Catch l As Exception
+                Try
+                    If mArquivoEscrita IsNot Nothing Then
+                        mArquivoEscrita.Close()
+                    ElseIf mArquivo IsNot Nothing Then
+                        mArquivo.Close()
+                    End If
+                Catch
+                End Try
                 MessageBox.Show("AlteraPrecoBombaEzTech: Erro desconhecido", "Erro Desconhecido", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 Exit Sub
             End Try
@@ -356,8 +364,11 @@ Partial Friend Class cadastro_bomba
 	
 	Private Sub Finaliza()
 		Call GravaAuditoria(1, Me.Name, 11, "")
-		' The price-update request is written on every close, whether or not a price was changed.
-		Call AlteraPrecoBombaEzTech()
+		' The price-update request is written on close only when a price was changed or a nozzle
+		' was added.
+		If lValorAlterado Then
+			Call AlteraPrecoBombaEzTech()
+		End If
 		If lAutomacaoAtivada Then
 			' The port is closed only when automation was enabled and the port object exists and
 			' is open.
@@ -584,6 +595,7 @@ Erro_Definir_Impressora:
                     If Bomba.Incluir() Then
                         lCodigo = CShort(Val(txtCodigo.Text))
                         l_preco = fValidaValor4(txtVenda.Text)
+                        lValorAlterado = True
                     Else
                         MessageBox.Show("Não foi possível incluir este registro!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
