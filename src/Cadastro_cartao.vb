@@ -252,11 +252,11 @@ Friend Class cadastro_cartao
                         MessageBox.Show("Não foi possível excluir o registro Taxa Adm!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                     Call LimpaTela()
-                    ' After a delete the screen moves to the last record. The grid is refreshed
-                    ' only if some record remains.
+                    ' After a delete the grid is refreshed and the screen moves to the last
+                    ' record.
+                    Call AtualizaDataGrid()
                     If CartaoCredito.LocalizarUltimo() Then
                         Call AtualizaTela()
-                        Call AtualizaDataGrid()
                     Else
                         Call DesativaBotoes()
                         Me.cmd_novo.Enabled = True
@@ -279,7 +279,7 @@ Friend Class cadastro_cartao
     End Sub
 
     Private Sub cmd_ok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_ok.Click
-        ' Any runtime error ends the handler with no message and leaves lOpcao unchanged.
+        ' Any runtime error ends the handler with a message and returns lOpcao to browsing.
         On Error GoTo Erro_Processamento
         If ValidaCampos() Then
             ' Buttons return to browse state before saving, so they stay there even when a save
@@ -322,6 +322,8 @@ Friend Class cadastro_cartao
 
         Exit Sub
 Erro_Processamento:
+        lOpcao = 0
+        Call MsgBox("Não foi possível gravar este registro!" & Chr(10) & Chr(10) & Err.Description, 64, "Erro de Verificação!")
     End Sub
 
     Private Sub cmd_primeiro_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_primeiro.Click
