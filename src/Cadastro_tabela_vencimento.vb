@@ -219,6 +219,7 @@ Friend Class cadastro_tabela_vencimento
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
