@@ -20,14 +20,14 @@ Friend Class ConsultaAbastecimento
 	End Sub
 
 	Private Sub ConsultaAbastecimento_Activated(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Activated
-		' Each activation toggles lFlagConsulta, and Inicializa runs only when the flag was 0.
+		' The first activation sets lFlagConsulta to 1, and Inicializa runs only when the flag was 0.
 		' Load does not set the flag, so Load and the first activation both run Inicializa.
 		If lFlagConsulta = 0 Then
             lFlagConsulta = 1
             Inicializa()
             txtCondicao.Focus()
         Else
-			lFlagConsulta = 0
+			lFlagConsulta = 1
 		End If
 	End Sub
 	Private Sub ConsultaAbastecimento_Closed(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles MyBase.Closed
@@ -71,9 +71,9 @@ Friend Class ConsultaAbastecimento
                     If oDados.Columns(i).DataType.ToString = "System.String" And cboOperador.Text = "Semelhante" Then
                         lcondicao = "'%" & Replace(lcondicao, "'", "''") & "%'"
                     ElseIf oDados.Columns(i).DataType.ToString = "System.String" And cboOperador.Text <> "Semelhante" Then
-                        ' Other text comparisons use double quotes, and embedded double quotes are
+                        ' Other text comparisons use single quotes, and embedded single quotes are
                         ' doubled.
-                        lcondicao = """" & Replace(lcondicao, """", """""") & """"
+                        lcondicao = "'" & Replace(lcondicao, "'", "''") & "'"
                     ElseIf oDados.Columns(i).DataType.ToString = "System.DateTime" Then
                         ' Access takes #mm/dd/yyyy# and SQL Server takes 'dd/MM/yyyy'. When
                         ' neither flag is set, the text is left as typed. CDate throws on
@@ -201,7 +201,7 @@ Friend Class ConsultaAbastecimento
 		' The row is returned through gString as "Bico|@|Data|@|Hora|@|". Indexes 0, 5 and 6
 		' follow the order of GridColumnStyles in MontaGrid, so reordering those columns changes
 		' what is returned. A Bico that is not above zero leaves gString empty.
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
 			gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 5) & "|@|"
 			gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 6) & "|@|"
