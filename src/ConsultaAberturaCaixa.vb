@@ -64,7 +64,7 @@ Public Class ConsultaAberturaCaixa
                     If tabela.Columns(lCont).DataType.ToString = "System.String" And cboOperador.Text = "Semelhante" Then
                         lcondicao = "'%" & Replace(lcondicao, "'", "''") & "%" & "'"
                     ElseIf tabela.Columns(lCont).DataType.ToString = "System.String" And cboOperador.Text <> "Semelhante" Then
-                        lcondicao = Chr(34) & Replace(lcondicao, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                        lcondicao = "'" & Replace(lcondicao, "'", "''") & "'"
                     ElseIf tabela.Columns(lCont).DataType.ToString = "System.DateTime" Then
                         If bdAccess Then
                             lcondicao = "#" & VB6.Format(CDate(lcondicao), "mm/dd/yyyy") & "#"
@@ -523,7 +523,7 @@ Public Class ConsultaAberturaCaixa
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As Message, ByVal keyData As Keys) As Boolean
         If msg.WParam.ToInt32 = CInt(Keys.Enter) Then
-            If dtgDados.Focus Then
+            If dtgDados.ContainsFocus Then
                 If dtgDados.CurrentRowIndex <> -1 Then
                     MarcaCelulas()
                     btnSair_Click(btnSair, New System.EventArgs())
