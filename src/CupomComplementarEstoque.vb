@@ -286,6 +286,7 @@ Public Class CupomComplementarEstoque
             End If
         Catch ex As Bematech.Fiscal.ECF.FiscalException
             MessageBox.Show("Erro na rotina: FinalizaCupomFiscal: " + ex.Message, "Erro Inesperado!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
 
@@ -312,12 +313,12 @@ Public Class CupomComplementarEstoque
                 lBematechFiscal.Cupom.AumentarDescricaoItem(pNomeProduto)
                 lProximidade = 4
                 lBematechFiscal.Cupom.Vender(pCodigoProduto, "teste", pAliquota, pQuantidade, pValorUnitario)
+                ' The coupon total grows for every item sold on the printer. That total is what
+                ' FinalizaCupomFiscal pays in cash.
+                lTotalCupom += lValorTotal
                 lProximidade = 5
-                ' The coupon total grows only when every database record for the item was written.
-                ' That total is what FinalizaCupomFiscal pays in cash.
                 If IncluiCupomFiscal(pValorUnitario, pQuantidade, lValorTotal) Then
                     lProximidade = 6
-                    lTotalCupom += lValorTotal
                 End If
             End If
 
@@ -365,7 +366,7 @@ Public Class CupomComplementarEstoque
                         .FormaPagamento = 1
                         ' This is the running total before the current item is added. Relatorio
                         ' later sets the final total through AlterarFormaPagamento.
-                        .ValorRecebido = lTotalCupom
+                        .ValorRecebido = lTotalCupom - pValorTotal
                         .NumeroCheque = ""
                         .Telefone = ""
                         .CupomCancelado = False
@@ -543,33 +544,33 @@ Public Class CupomComplementarEstoque
                 If lCurrentColumnIndex = 1 Then
                     If Not IsDBNull(dtgDados.Item(lLinha, 0)) Then
                         If Val(dtgDados.Item(lLinha, 0)) > 0 Then
-                            If Produto.LocalizarCodigo(CInt(Val(dtgDados.Item(dtgDados.CurrentRowIndex, 0)))) Then
-                                dtgDados.Item(dtgDados.CurrentRowIndex, 1) = Produto.Nome
+                            If Produto.LocalizarCodigo(CInt(Val(dtgDados.Item(lLinha, 0)))) Then
+                                dtgDados.Item(lLinha, 1) = Produto.Nome
                             End If
                         End If
                     End If
                 End If
                 If Not IsDBNull(dtgDados.Item(lLinha, 1)) Then
-                    If Produto.LocalizarNome(dtgDados.Item(dtgDados.CurrentRowIndex, 1)) Then
-                        dtgDados.Item(dtgDados.CurrentRowIndex, 0) = Produto.Codigo
+                    If Produto.LocalizarNome(dtgDados.Item(lLinha, 1)) Then
+                        dtgDados.Item(lLinha, 0) = Produto.Codigo
                     End If
                     If Not IsDBNull(dtgDados.Item(lLinha, 0)) Then
-                        If Produto.LocalizarCodigo(CInt(Val(dtgDados.Item(dtgDados.CurrentRowIndex, 0)))) Then
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 1) = Produto.Nome
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 4) = 0
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 6) = 0
+                        If Produto.LocalizarCodigo(CInt(Val(dtgDados.Item(lLinha, 0)))) Then
+                            dtgDados.Item(lLinha, 1) = Produto.Nome
+                            dtgDados.Item(lLinha, 4) = 0
+                            dtgDados.Item(lLinha, 6) = 0
                             ' Current stock is read from sub-stock type 2 and shows 0 when there
                             ' is none. The price comes from Estoque, or from Produto when Estoque
                             ' has no entry.
                             If SubEstoque.LocalizarCodigo(gEmpresa, Produto.Codigo, 2) Then
-                                dtgDados.Item(dtgDados.CurrentRowIndex, 3) = SubEstoque.Quantidade
+                                dtgDados.Item(lLinha, 3) = SubEstoque.Quantidade
                             Else
-                                dtgDados.Item(dtgDados.CurrentRowIndex, 3) = 0
+                                dtgDados.Item(lLinha, 3) = 0
                             End If
                             If Estoque.LocalizarCodigo(gEmpresa, Produto.Codigo) Then
-                                dtgDados.Item(dtgDados.CurrentRowIndex, 5) = Estoque.PrecoVenda
+                                dtgDados.Item(lLinha, 5) = Estoque.PrecoVenda
                             Else
-                                dtgDados.Item(dtgDados.CurrentRowIndex, 5) = Produto.PrecoVenda
+                                dtgDados.Item(lLinha, 5) = Produto.PrecoVenda
                             End If
                         Else
                             MessageBox.Show("Produto não Cadastrado!", "Produto Inexistente!", MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -578,13 +579,13 @@ Public Class CupomComplementarEstoque
                     ' The quantity to print is current stock minus the count, and never less than
                     ' zero. The line total is that quantity times the unit price. For example,
                     ' stock 10, count 7 and price 12.50 give 3 to print and 37.50.
-                    If Not IsDBNull(dtgDados.Item(dtgDados.CurrentRowIndex, 2)) Then '-- Validações 
-                        If dtgDados.Item(dtgDados.CurrentRowIndex, 3) > dtgDados.Item(dtgDados.CurrentRowIndex, 2) Then
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 4) = dtgDados.Item(dtgDados.CurrentRowIndex, 3) - dtgDados.Item(dtgDados.CurrentRowIndex, 2)
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 6) = dtgDados.Item(dtgDados.CurrentRowIndex, 4) * dtgDados.Item(dtgDados.CurrentRowIndex, 5)
+                    If Not IsDBNull(dtgDados.Item(lLinha, 2)) Then '-- Validações 
+                        If dtgDados.Item(lLinha, 3) > dtgDados.Item(lLinha, 2) Then
+                            dtgDados.Item(lLinha, 4) = dtgDados.Item(lLinha, 3) - dtgDados.Item(lLinha, 2)
+                            dtgDados.Item(lLinha, 6) = dtgDados.Item(lLinha, 4) * dtgDados.Item(lLinha, 5)
                         Else
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 4) = 0
-                            dtgDados.Item(dtgDados.CurrentRowIndex, 6) = 0
+                            dtgDados.Item(lLinha, 4) = 0
+                            dtgDados.Item(lLinha, 6) = 0
                         End If
                         lValorTotal += dtgDados.Item(lLinha, 6)
                     End If
@@ -661,6 +662,7 @@ Public Class CupomComplementarEstoque
                 End If
                 lProximidade = 11
                 FinalizaCupomFiscal()
+                MessageBox.Show("Emissão de cupom fiscal concluída!.", "Fim de Impressão!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             End If
         Catch ex As Exception
             CriaLogSGP(Me.GetType.Name & ":Relatorio - Erro inesperado", Err.Description, "Proximidade:" & lProximidade)
@@ -669,9 +671,8 @@ Public Class CupomComplementarEstoque
             ' Any unexpected error cancels the open coupon on the printer.
             lBematechFiscal.Cupom.Cancelar()
         Finally
-            ' This message and disabling the button run even after an error. Printing again needs
+            ' Disabling the button runs even after an error. Printing again needs
             ' a recalculation to re-enable the button.
-            MessageBox.Show("Emissão de cupom fiscal concluída!.", "Fim de Impressão!", MessageBoxButtons.OK, MessageBoxIcon.Error)
             btnImprimir.Enabled = False
             btnSair.Focus()
         End Try
