@@ -121,12 +121,11 @@ Public Class EmissaoAbastecimentoAutomacaoConf
         ' Encerrante minus Quantidade. Zero means the chain starts cleanly.
         lRestoValor = lValor - (dataView.Item(pI).Item("Encerrante") - (dataView.Item(pI).Item("Quantidade")))
 
-        ' Since the Or reduces to lRestoValor <= 0.01, every nonzero gap up to 0.01 is replaced by
-        ' the fill's own start reading, including every negative gap. Example: opening 1000.00,
-        ' Encerrante 1050.005 and Quantidade 50 give a gap of -0.005, so 1000.005 is used. A gap
-        ' of +0.50 keeps 1000.00 and shows as a difference on the first row. When the opening call
-        ' yields 0 the gap is negative, so the fill's start reading is returned.
-        If lRestoValor <> 0 And (lRestoValor <= 0.01 Or lRestoValor <= -0.01) Then
+        ' Only a nonzero gap within ±0.01 is replaced by the fill's own start reading. Example:
+        ' opening 1000.00, Encerrante 1050.005 and Quantidade 50 give a gap of -0.005, so 1000.005
+        ' is used. A gap of +0.50 or -0.50 keeps 1000.00 and shows as a difference on the first
+        ' row. When the opening call yields 0 the gap is negative, so 0 is returned.
+        If lRestoValor <> 0 And (lRestoValor <= 0.01 And lRestoValor >= -0.01) Then
             lValor = dataView.Item(pI).Item("Encerrante") - (dataView.Item(pI).Item("Quantidade"))
         End If
 
@@ -443,7 +442,7 @@ Public Class EmissaoAbastecimentoAutomacaoConf
                 If lLinha > 255 Then
 
                     'Caso afirmativo continua na próxima página
-                    If lIndexDados < dataView.Count Then
+                    If lIndexDados < dataView.Count - 1 Then
 
                         lMaisPagina = True
 
@@ -637,6 +636,7 @@ Public Class EmissaoAbastecimentoAutomacaoConf
         ' paints while the check's message is up, and keeps the pages of that run.
         AddHandler Doc.BeginPrint, AddressOf Me.ZeraVariaveis
 
+        PreviewDialog.Dispose()
         PreviewDialog = New PrintPreviewDialog
 
 
@@ -649,6 +649,9 @@ Public Class EmissaoAbastecimentoAutomacaoConf
             .ShowDialog()
 
         End With
+
+        PreviewDialog.Dispose()
+        Doc.Dispose()
 
     End Sub
 
