@@ -380,11 +380,11 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                     lTotalEntrada = lTotalEntrada + lDvMovimentoCaixa(iI)("Entrada")
                     lSubTotal = lSubTotal + lDvMovimentoCaixa(iI)("Saida")
                     lTotal = lTotal + lDvMovimentoCaixa(iI)("Saida")
-                    ' Sets the same flags as the end of LoopDados, deferring the grand total to
-                    ' the next page.
+                    ' Once the data rows are finished, sets the same flags as the end of
+                    ' LoopDados, deferring the grand total to the next page.
                     If lLinha > 220 Then
                         lMaisPagina = True
-                        lImprimeTotal = True
+                        If Not lImprimeDados Then lImprimeTotal = True
                     End If
                 Next
             End If
@@ -536,8 +536,12 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lColuna = lMargemE + 3      'Esquerda
 
             ImprimeCabecalho(Rel)
-            ' A grand total deferred by a full page is printed first, straight under the header.
-            If lImprimeTotal Then ImprimeTotal(Rel)
+            ' A grand total deferred by a full page is printed first, straight under the header,
+            ' after any product-only warnings.
+            If lImprimeTotal Then
+                VerificaVendaProdutoIsolado(Rel)
+                ImprimeTotal(Rel)
+            End If
             If lImprimeDados Then LoopDados(Rel)
 
             Rel.HasMorePages = False
@@ -615,7 +619,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
     ''' LoopRelatorio once per page.
     ''' </summary>
     Private Sub Relatorio()
-        Dim VizualizarImpressao As New PrintPreviewDialog
+        Dim VizualizarImpressao As PrintPreviewDialog
         Dim Documento As New PrintDocument
         AddHandler Documento.PrintPage, AddressOf LoopRelatorio
         VizualizarImpressao = New PrintPreviewDialog
@@ -627,6 +631,8 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             .Text = "RELAÇÃO DE ABASTECIMENTO DA AUTOMAÇÃO POR FUNCIONÁRIO"
             .ShowDialog()
         End With
+        VizualizarImpressao.Dispose()
+        Documento.Dispose()
     End Sub
     Private Function ValidaCampos() As Boolean
         ValidaCampos = False
@@ -699,6 +705,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lSQl = lSQl & "   AND Data <= " & preparaData(Me.txtDataFinal.Text)
             lSQl = lSQl & "   AND Periodo >= " & Val(Me.cboPeriodoInicial.Text)
             lSQl = lSQl & "   AND Periodo <= " & Val(Me.cboPeriodoFinal.Text)
+            If lCodigoFuncionario > 0 Then lSQl = lSQl & "   AND [Codigo do Funcionario] = " & lCodigoFuncionario
             lSQl = lSQl & " GROUP BY Data, Periodo, [Codigo do Funcionario]"
             lSQl = lSQl & " ORDER BY Data, Periodo, [Codigo do Funcionario]"
             lDvVendaProduto = Bomba.MontaDS(lSQl).Tables(0).DefaultView
@@ -823,18 +830,18 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lSQl = lSQl & "   AND Periodo <= " & Val(Me.cboPeriodoFinal.Text)
             If lCodigoBico > 0 Then lSQl = lSQl & "   AND Bico = " & lCodigoBico
             If lCodigoFuncionario > 0 Then lSQl = lSQl & "   AND [Codigo do Funcionario] = " & lCodigoFuncionario
-            ' This ORDER BY sorts the whole union. Detailed rows come by employee first, which the
-            ' employee break in LoopDados needs. Summary rows come by date first, so one employee
-            ' can form several groups across dates when more than one employee is listed.
+            ' This ORDER BY sorts the whole union. Both styles come by employee first, which the
+            ' employee break in LoopDados needs, so each employee forms one group, or one per
+            ' period when separating by period.
             If rbtEstiloDetalhado.Checked Then
                 lSQl = lSQl & " ORDER BY [Codigo do Funcionario], Data, Hora, Bico, [Valor Total]"
             ElseIf rbtEstiloResumidoCombustivel.Checked Then
                 If chkbSepararPeriodo.Checked Then
                     lSQl = lSQl & " GROUP BY Data, Periodo, [Codigo do Funcionario], [Tipo de Combustivel]"
-                    lSQl = lSQl & " ORDER BY Data, Periodo, [Codigo do Funcionario], [Tipo de Combustivel]"
+                    lSQl = lSQl & " ORDER BY [Codigo do Funcionario], Periodo, Data, [Tipo de Combustivel]"
                 Else
                     lSQl = lSQl & " GROUP BY Data, [Codigo do Funcionario], [Tipo de Combustivel], Periodo"
-                    lSQl = lSQl & " ORDER BY Data, [Codigo do Funcionario], [Tipo de Combustivel], Periodo"
+                    lSQl = lSQl & " ORDER BY [Codigo do Funcionario], Data, [Tipo de Combustivel], Periodo"
                 End If
             End If
             ' lDsTabela is kept for VerificaVendaProdutoIsolado, which checks it after all rows
