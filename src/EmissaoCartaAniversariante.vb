@@ -281,7 +281,7 @@ Public Class EmissaoCartaAniversariante
     End Sub
 
     Private Sub Relatorio1()
-        Dim preview As PrintPreviewDialog = New PrintPreviewDialog()
+        Dim preview As PrintPreviewDialog
         Dim pd As PrintDocument = New PrintDocument
 
         Call ZeraVariaveis()
@@ -296,11 +296,13 @@ Public Class EmissaoCartaAniversariante
             .Text = "Carta de Aniversariante"
             .ShowDialog()
         End With
+        preview.Dispose()
+        pd.Dispose()
 
     End Sub
 
     Private Sub Relatorio2()
-        Dim preview As PrintPreviewDialog = New PrintPreviewDialog()
+        Dim preview As PrintPreviewDialog
         Dim pd As PrintDocument = New PrintDocument
 
         Call ZeraVariaveis()
@@ -315,6 +317,8 @@ Public Class EmissaoCartaAniversariante
             .Text = "Envelope de Aniversariante"
             .ShowDialog()
         End With
+        preview.Dispose()
+        pd.Dispose()
 
     End Sub
 End Class
