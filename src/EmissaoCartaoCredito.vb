@@ -435,7 +435,7 @@ Public Class EmissaoCartaoCredito
                 ' and get a second subtotal line.
                 If lData <> dataView.Item(i).Item("Data") Then
                     ' Imprime o total do dia anterior
-                    If lSubTotal > 0 Then
+                    If lSubTotalQuantidade > 0 Then
                         ImprimeDados(Rel, False, -1)
 
                         lSubTotalQuantidade = 0
@@ -477,7 +477,7 @@ Public Class EmissaoCartaoCredito
             End If
         End If
 
-        If lSubTotal > 0 Then
+        If lSubTotalQuantidade > 0 Then
             Call ImprimeDados(Rel, False, -1)
         End If
 
@@ -576,7 +576,7 @@ Public Class EmissaoCartaoCredito
     End Sub
 
     Private Sub Relatorio()
-        Dim visualizacao As New PrintPreviewDialog
+        Dim visualizacao As PrintPreviewDialog
         Dim documento As New System.Drawing.Printing.PrintDocument
 
         ' The preview renders pages by calling LoopRelatorio once per page until HasMorePages is
@@ -593,6 +593,9 @@ Public Class EmissaoCartaoCredito
             .Text = "RELAÇÃO DE CARTÃO DE CRÉDITO"
             .ShowDialog()
         End With
+
+        visualizacao.Dispose()
+        documento.Dispose()
 
     End Sub
 
@@ -642,7 +645,7 @@ Public Class EmissaoCartaoCredito
 
         lPagina = 0
 
-        ' This reset leaves lSubTotal at 0, so the first row opens a date group without printing
+        ' This reset leaves lSubTotalQuantidade at 0, so the first row opens a date group without printing
         ' an empty subtotal.
         lData = CDate("00:00:00")
         lSubTotalQuantidade = 0
