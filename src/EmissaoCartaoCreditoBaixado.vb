@@ -356,9 +356,9 @@ Public Class EmissaoCartaoCreditoBaixado
 				Else
 					' Rows arrive ordered by date first, so a change of Data closes the previous
 					' date's group. Its subtotal is printed for the old lData before the new row.
-					' On the first row lSubTotal is still 0, so only the key is set.
+					' On the first row lSubTotalQuantidade is still 0, so only the key is set.
 					If lData <> dataView.Item(I).Item("Data") Then
-						If lSubTotal > 0 Then
+						If lSubTotalQuantidade > 0 Then
 							Call ImprimeDados(Rel, False, -1)
 							lSubTotalQuantidade = 0
 							lSubTotal = 0
@@ -399,7 +399,7 @@ Public Class EmissaoCartaoCreditoBaixado
 		
 		If rbtResumidoCartao.Checked Then
 		Else
-			If lSubTotal > 0 Then
+			If lSubTotalQuantidade > 0 Then
 				Call ImprimeDados(Rel, False, -1)
 			End If
 		End If
@@ -504,7 +504,7 @@ Public Class EmissaoCartaoCreditoBaixado
     End Sub
 
 	Private Sub Relatorio()
-		Dim lPrintPreviewDialog As New PrintPreviewDialog
+		Dim lPrintPreviewDialog As PrintPreviewDialog
 		Dim lPoPrint As New PrintDocument
 		' A new PrintDocument is created per run, so LoopRelatorio is attached exactly once.
 		AddHandler lPoPrint.PrintPage, AddressOf LoopRelatorio
@@ -517,6 +517,8 @@ Public Class EmissaoCartaoCreditoBaixado
 			.Text = "RELAÇÃO DE CARTÃO DE CRÉDITO BAIXADO"
 			.ShowDialog()
 		End With
+		lPrintPreviewDialog.Dispose()
+		lPoPrint.Dispose()
 	End Sub
 	
 	Private Function ValidaCampos() As Boolean
