@@ -638,7 +638,7 @@ Public Class EmissaoComissaoVenda
         cboFuncionario.SelectedIndex = 1
     End Sub
     Private Sub Relatorio()
-        Dim printPreviewDlg As New PrintPreviewDialog()
+        Dim printPreviewDlg As PrintPreviewDialog
         Dim printDocument As New Printing.PrintDocument()
 
         AddHandler printDocument.PrintPage, AddressOf LoopRelatorio
@@ -652,6 +652,8 @@ Public Class EmissaoComissaoVenda
             ' The preview is modal and renders the pages by running LoopRelatorio.
             .ShowDialog()
         End With
+        printPreviewDlg.Dispose()
+        printDocument.Dispose()
     End Sub
     ''' <summary>
     ''' Checks the fields in order and focuses the first one that fails. It returns True only when
