@@ -383,7 +383,7 @@ Partial Public Class EmissaoConciliaEstoqueComb
         End With
     End Sub
     Private Sub Relatorio()
-        Dim lRel As New PrintPreviewDialog
+        Dim lRel As PrintPreviewDialog
         Dim lImprimir As New PrintDocument
 
         ' LoopRelatorio draws the entire report each time a page is requested.
@@ -396,6 +396,8 @@ Partial Public Class EmissaoConciliaEstoqueComb
             .Text = "Conciliação do Estoque de Combustível"
             .ShowDialog()
         End With
+        lRel.Dispose()
+        lImprimir.Dispose()
     End Sub
     Private Sub LoopRelatorio(ByVal sender As Object, ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
         '  ******   VARIAVEIS
