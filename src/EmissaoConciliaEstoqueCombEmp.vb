@@ -195,6 +195,12 @@ Public Class EmissaoConciliaEstoqueCombEmp
 
         ' Percorrendo...
         For i = lIndexDados + 1 To dataView.Count - 1
+            ' Sem espaço para a linha, continuo na próxima página...
+            If lMargemS + lLinha + 5 > lAltura Then
+                Rel.HasMorePages = True
+                Exit Sub
+            End If
+
             ' Variável...
             lIndexDados = i
 
@@ -203,6 +209,10 @@ Public Class EmissaoConciliaEstoqueCombEmp
         Next
 
         ' Imprimo o total...
+        If lMargemS + lLinha + 5 > lAltura Then
+            Rel.HasMorePages = True
+            Exit Sub
+        End If
         ImprimeTotal(Rel)
     End Sub
 
@@ -294,7 +304,7 @@ Public Class EmissaoConciliaEstoqueCombEmp
                 ' Empresa column. The result is trimmed after the removals.
                 lNomeEmpresa = Empresa.Nome.ToString.Replace("AUTO", "")
                 lNomeEmpresa = lNomeEmpresa.Replace("Auto", "")
-                lNomeEmpresa = lNomeEmpresa.Replace("Posto", "")
+                lNomeEmpresa = lNomeEmpresa.Replace("POSTO", "")
                 lNomeEmpresa = lNomeEmpresa.Replace("Posto", "")
                 ImprimeTexto(lNomeEmpresa.Trim, FontMenor, lMargemE + 168, lMargemE + lLargura, lMargemS + lLinha + 5, "E")
             Else
@@ -358,8 +368,12 @@ Public Class EmissaoConciliaEstoqueCombEmp
         ImprimeTexto(FormatNumber(lTotalFechamento, 2), FontMenorNegrito, lMargemE + 133, lMargemE + 153, lMargemS + lLinha + 5, "D")
         ImprimeTexto(FormatNumber(lPercQuebra, 2), FontMenorNegrito, lMargemE + 153, lMargemE + 168, lMargemS + lLinha + 5, "D")
         ' The loss percentage is taken over opening stock plus deliveries. For example, -20 * 100
-        ' / 6000 = -0.33%. When both totals are zero, the Decimal division raises an exception.
-        lPercQuebra = (lPercQuebra * 100) / (lTotalInicial + lTotalEntrada)
+        ' / 6000 = -0.33%. When both totals are zero, the percentage is shown as zero.
+        If lTotalInicial + lTotalEntrada <> 0 Then
+            lPercQuebra = (lPercQuebra * 100) / (lTotalInicial + lTotalEntrada)
+        Else
+            lPercQuebra = 0
+        End If
         ' The percentage is printed in the Empresa column, since the total row has no company.
         ImprimeTexto(FormatNumber(lPercQuebra, 2) & "%", FontMenorNegrito, lMargemE + 168, lMargemE + lLargura, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
@@ -432,7 +446,7 @@ Public Class EmissaoConciliaEstoqueCombEmp
 
     Private Sub Relatorio()
         ' Variáveis
-        Dim lPrintDialog As New PrintPreviewDialog
+        Dim lPrintDialog As PrintPreviewDialog
         Dim lRel As New Printing.PrintDocument
 
         ' Adiciono o evento de impressão
@@ -447,6 +461,8 @@ Public Class EmissaoConciliaEstoqueCombEmp
             .Text = "Conciliação Geral do Estoque de Combustível"
             .ShowDialog()
         End With
+        lPrintDialog.Dispose()
+        lRel.Dispose()
     End Sub
 
     Private Sub LoopRelatorio(ByVal sender As Object, ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
@@ -479,6 +495,7 @@ Public Class EmissaoConciliaEstoqueCombEmp
         LoopDados(Rel)
 
         ' Saio do Relatório...
+        If Rel.HasMorePages Then Exit Sub
         Rel.HasMorePages = False
         ' The preview dialog can run the document again when the user prints from it. Resetting
         ' the index, page number and totals after each pass makes the next pass start again from
