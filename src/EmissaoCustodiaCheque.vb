@@ -165,14 +165,14 @@ Public Class EmissaoCustodiaCheque
                 ' per row the break comes when lLinha reaches 260, after 47 cheques per page, with
                 ' the last row ending 280 mm from the top.
                 If lLinha > 255 Then
-                    If lIndexDados < dataView.Count Then
+                    If lIndexDados < dataView.Count - 1 Then
                         lMaisPagina = True
                         Exit Sub
                     End If
                 End If
             Next
-            ' When the last row lands exactly on a page break, the loop exits above before
-            ' reaching here. The next page then prints only the column header and the totals.
+            ' When the last row fills the page, the loop still ends here, and the totals below
+            ' move to the next page.
             If lIndexDados = dataView.Count - 1 Then
                 lImprimeDados = False
                 lImprimeRodape = True
@@ -317,7 +317,7 @@ Public Class EmissaoCustodiaCheque
         End With
     End Sub
     Private Sub Relatorio()
-        Dim lView As New System.Windows.Forms.PrintPreviewDialog
+        Dim lView As System.Windows.Forms.PrintPreviewDialog
         Dim lPrint As New Printing.PrintDocument
 
         ' A new document is built on each click, so the handler is attached to that document only.
@@ -331,6 +331,7 @@ Public Class EmissaoCustodiaCheque
             .Text = "Custódia de Cheque"
             .ShowDialog()
         End With
+        lView.Dispose()
     End Sub
     Private Sub LoopRelatorio(ByVal sender As Object, ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
         Dim Y, X As Single
