@@ -132,7 +132,7 @@ Public Class EmissaoDescontoPersonalizado
             ' 15 and data rows run from 15 to 255, which gives 49 rows per page. The last row ends
             ' at 20 + 255 + 5 = 280 mm.
             If lLinha > 255 Then
-                If lIndexDesconto < dvDescontos.Count Then
+                If lIndexDesconto < dvDescontos.Count - 1 Then
                     lContinuaDesconto = True
                     Exit Sub
                     End If
@@ -183,7 +183,7 @@ Public Class EmissaoDescontoPersonalizado
 
     End Sub
     Private Sub Relatorio()
-        Dim lRelatorio As System.Windows.Forms.PrintPreviewDialog = New System.Windows.Forms.PrintPreviewDialog
+        Dim lRelatorio As System.Windows.Forms.PrintPreviewDialog
         Dim lDoc As New System.Drawing.Printing.PrintDocument
 
         ' Starting from a clean state matters because a run that was cut short can leave the index
@@ -200,6 +200,8 @@ Public Class EmissaoDescontoPersonalizado
             .Text = "Desconto Personalizado de Clientes"
             .ShowDialog()
         End With
+        lRelatorio.Dispose()
+        lDoc.Dispose()
     End Sub
     Private Sub LoopRelatorio(ByVal sender As Object, ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
         Dim altVertical As Single
