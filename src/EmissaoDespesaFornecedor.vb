@@ -300,9 +300,9 @@ Public Class EmissaoDespesaFornecedor
                         ' A subtotal row is printed only when the group's sum is positive.
                         If lSubTotal > 0 Then
                             ImprimeDados(Rel, False, -1)
-                            lSubTotalQuantidade = 0
-                            lSubTotal = 0
                         End If
+                        lSubTotalQuantidade = 0
+                        lSubTotal = 0
                         lCodigoFornecedor = dataView.Item(I).Item("Codigo_Fornecedor")
                     End If
                 End If
@@ -415,7 +415,7 @@ Public Class EmissaoDespesaFornecedor
 
         dsTabela = Fornecedor.MontaDS("SELECT Codigo, Nome FROM Fornecedor" & _
                                  " WHERE Empresa = " & gEmpresa & _
-                                 "ORDER BY Nome")
+                                 " ORDER BY Nome")
 
         ' Overwrites the shared dataView; btnImprimir replaces it with the report rows before
         ' printing.
@@ -430,7 +430,7 @@ Public Class EmissaoDespesaFornecedor
 
 
     Private Sub Relatorio()
-        Dim PD As New System.Windows.Forms.PrintPreviewDialog
+        Dim PD As System.Windows.Forms.PrintPreviewDialog
         Dim PrintDoc As New System.Drawing.Printing.PrintDocument
         ' LoopRelatorio runs once per page, and state carries between calls in form fields.
         AddHandler PrintDoc.PrintPage, AddressOf LoopRelatorio
@@ -443,6 +443,8 @@ Public Class EmissaoDespesaFornecedor
             .Text = "RELAÇÃO DE DESPESAS POR FORNECEDOR"
             .ShowDialog()
         End With
+        PD.Dispose()
+        PrintDoc.Dispose()
 
     End Sub
 
