@@ -114,7 +114,7 @@ Public Class EmissaoEspelhoNfProduto
             ' stays 0.
             lSQl &= "   AND Entrada_Produto.[Data da Entrada] = " & sgp_variaveis_globais.preparaData(CDate(txtDataEmissao.Text))
             lSQl &= " GROUP BY Entrada_Produto.[Data da Entrada], Entrada_Produto.[Numero do Documento], Fornecedor.Nome, Entrada_Produto.[Tipo da Entrada]"
-            lSQl &= " ORDER BY Entrada_Produto.Data, Entrada_Produto.Numero, Fornecedor.Nome, Entrada_Produto.[Tipo da Entrada]"
+            lSQl &= " ORDER BY Entrada_Produto.[Data da Entrada], Entrada_Produto.[Numero do Documento], Fornecedor.Nome, Entrada_Produto.[Tipo da Entrada]"
             dsDados = EntradaProduto.MontaDS(lSQl)
 
             tbDados = dsDados.Tables(0)
@@ -154,7 +154,7 @@ Public Class EmissaoEspelhoNfProduto
             lSQl &= "   AND Fornecedor.Codigo = Entrada_Combustivel.[Codigo do Fornecedor]"
             lSQl &= "   AND Entrada_Combustivel.Data = " & sgp_variaveis_globais.preparaData(CDate(txtDataEmissao.Text))
             lSQl &= " GROUP BY Entrada_Combustivel.Data, Entrada_Combustivel.[Numero da Nota], Fornecedor.Nome"
-            lSQl &= " ORDER BY Entrada_Combustivel.Data, Entrada_Combustivel.Numero, Fornecedor.Nome"
+            lSQl &= " ORDER BY Entrada_Combustivel.Data, Entrada_Combustivel.[Numero da Nota], Fornecedor.Nome"
             dsDados = EntradaProduto.MontaDS(lSQl)
 
             dvDados = dsDados.Tables(0).DefaultView
@@ -190,6 +190,7 @@ Public Class EmissaoEspelhoNfProduto
                 btnImprimir.Enabled = True
                 btnImprimir.Focus()
             Else
+                btnImprimir.Enabled = False
                 btnSair.Focus()
             End If
         End Try
@@ -446,10 +447,12 @@ Public Class EmissaoEspelhoNfProduto
                 If Estoque.LocalizarCodigo(gEmpresa, dataView.Item(lIndex1).Item("Codigo do Produto")) Then
                     ImprimeTexto(FormatNumber(Estoque.PrecoVenda, 2), FontNormal, lMargemE + 140, lMargemE + 160, lMargemS + lLinha + 5, "D")
                     ' Margin over cost is (sale - cost) * 100 / cost. For example, cost 4.00 and
-                    ' sale 5.00 give 25.00%. This needs a non-zero cost. Sale price and margin
+                    ' sale 5.00 give 25.00%. The margin stays blank when the cost is zero. Sale price and margin
                     ' stay blank when the product has no stock record for the company.
-                    lLucroString = FormatNumber(((Estoque.PrecoVenda - dataView.Item(lIndex1).Item("Preco de Custo")) * 100) / dataView.Item(lIndex1).Item("Preco de Custo"), 2) & "%"
-                    ImprimeTexto(lLucroString, FontNormal, lMargemE + 160, lMargemE + 185, lMargemS + lLinha + 5, "D")
+                    If dataView.Item(lIndex1).Item("Preco de Custo") <> 0 Then
+                        lLucroString = FormatNumber(((Estoque.PrecoVenda - dataView.Item(lIndex1).Item("Preco de Custo")) * 100) / dataView.Item(lIndex1).Item("Preco de Custo"), 2) & "%"
+                        ImprimeTexto(lLucroString, FontNormal, lMargemE + 160, lMargemE + 185, lMargemS + lLinha + 5, "D")
+                    End If
                 End If
             ElseIf lTipoProduto = "C" Then
                 ImprimeTexto(dataView.Item(lIndex1).Item("Tipo de Combustivel"), FontNormal, lMargemE, lMargemE + 12, lMargemS + lLinha + 5, "D")
@@ -462,9 +465,11 @@ Public Class EmissaoEspelhoNfProduto
                 If Bomba.LocalizarTipoCombustivel(gEmpresa, dataView.Item(lIndex1).Item("Tipo de Combustivel")) Then
                     ImprimeTexto(FormatNumber(Bomba.PrecoVenda, 2), FontNormal, lMargemE + 140, lMargemE + 160, lMargemS + lLinha + 5, "D")
                     ' Same margin on the price per litre, using the pump's sale price for that
-                    ' fuel type. Blank when no pump has that fuel type.
-                    lLucroString = FormatNumber(((Bomba.PrecoVenda - dataView.Item(lIndex1).Item("Valor do Litro")) * 100) / dataView.Item(lIndex1).Item("Valor do Litro"), 2) & "%"
-                    ImprimeTexto(lLucroString, FontNormal, lMargemE + 160, lMargemE + 185, lMargemS + lLinha + 5, "D")
+                    ' fuel type. Blank when no pump has that fuel type or the price per litre is zero.
+                    If dataView.Item(lIndex1).Item("Valor do Litro") <> 0 Then
+                        lLucroString = FormatNumber(((Bomba.PrecoVenda - dataView.Item(lIndex1).Item("Valor do Litro")) * 100) / dataView.Item(lIndex1).Item("Valor do Litro"), 2) & "%"
+                        ImprimeTexto(lLucroString, FontNormal, lMargemE + 160, lMargemE + 185, lMargemS + lLinha + 5, "D")
+                    End If
                 End If
             End If
             lLinha = lLinha + 5
@@ -686,7 +691,7 @@ Public Class EmissaoEspelhoNfProduto
     End Sub
 
     Private Sub Relatorio()
-        Dim lPreview As New PrintPreviewDialog
+        Dim lPreview As PrintPreviewDialog
         Dim lPrint As New PrintDocument
 
         ' Start from row -1 with no page open, whatever a previous run left.
@@ -704,6 +709,8 @@ Public Class EmissaoEspelhoNfProduto
             .Text = "Catálogo de Produtos"
             .ShowDialog()
         End With
+        lPreview.Dispose()
+        lPrint.Dispose()
 
     End Sub
 
