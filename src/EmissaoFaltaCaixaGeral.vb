@@ -271,18 +271,18 @@ Public Class EmissaoFaltaCaixaGeral
                     End If
                 End If
                 If lOK Then
-                    ' A change in date, period or movement type starts a new group, seeded from
-                    ' this row's sums.
+                    ' A change in date, period or movement type starts a new group with zero
+                    ' sums. Each row's sums are added, and the group prints at its last row.
                     If lData <> dataView.Item(I).Item("Data") Or lPeriodo <> dataView.Item(I).Item("Periodo") Or lTipoMovimento <> dataView.Item(I).Item("Tipo do Movimento") Then
                         lData = CDate(dataView.Item(I).Item("Data"))
                         lPeriodo = CShort(dataView.Item(I).Item("Periodo"))
                         lTipoMovimento = CShort(dataView.Item(I).Item("Tipo do Movimento"))
-                        lSubEntrada = dataView.Item(I).Item("TotalEntrada")
-                        lSubSaida = dataView.Item(I).Item("TotalSaida")
+                        lSubEntrada = 0
+                        lSubSaida = 0
                     End If
-                    If dataView.Item(I).Item("TotalEntrada") = 0 Then
-                        lSubEntrada = lSubEntrada + dataView.Item(I).Item("TotalEntrada")
-                        lSubSaida = lSubSaida + dataView.Item(I).Item("TotalSaida")
+                    lSubEntrada = lSubEntrada + dataView.Item(I).Item("TotalEntrada")
+                    lSubSaida = lSubSaida + dataView.Item(I).Item("TotalSaida")
+                    If FimGrupo(I) Then
                         lSaldo = lSubEntrada - lSubSaida
                         ' A positive balance adds to the surplus total. A zero or negative balance
                         ' adds to lTotalSaida, so lTotalSaida is a sum of non-positive values.
@@ -298,7 +298,7 @@ Public Class EmissaoFaltaCaixaGeral
                         lSubSaida = 0
                     End If
                     If lLinha > 255 Then
-                        If lIndexDados < dataView.Count Then
+                        If lIndexDados < dataView.Count - 1 Then
                             lMaisPagina = True
                             Exit Sub
                         End If
@@ -306,7 +306,7 @@ Public Class EmissaoFaltaCaixaGeral
                 End If
             Next
             ' lImprimeDados is cleared only when the last row has been consumed. If a page filled
-            ' exactly on the last row, the next page gets only the headers and the total.
+            ' exactly on the last row, the total below is deferred to the next page.
             If lIndexDados = dataView.Count - 1 Then lImprimeDados = False
         End If
 
@@ -319,6 +319,11 @@ Public Class EmissaoFaltaCaixaGeral
             ImprimeTotal(Rel)
         End If
     End Sub
+
+    Private Function FimGrupo(ByVal pI As Short) As Boolean
+        If pI >= dataView.Count - 1 Then Return True
+        Return CDate(dataView.Item(pI + 1).Item("Data")) <> CDate(dataView.Item(pI).Item("Data")) OrElse CShort(dataView.Item(pI + 1).Item("Periodo")) <> CShort(dataView.Item(pI).Item("Periodo")) OrElse CShort(dataView.Item(pI + 1).Item("Tipo do Movimento")) <> CShort(dataView.Item(pI).Item("Tipo do Movimento"))
+    End Function
 
     ''' <summary>
     ''' PrintPage handler, called once per page. The position, the row index and the totals live in
@@ -425,7 +430,7 @@ Public Class EmissaoFaltaCaixaGeral
     ''' again on each print from it.
     ''' </summary>
     Private Sub Relatorio()
-        Dim lDialog As New System.Windows.Forms.PrintPreviewDialog
+        Dim lDialog As System.Windows.Forms.PrintPreviewDialog
         Dim Doc As New System.Drawing.Printing.PrintDocument
 
         AddHandler Doc.PrintPage, AddressOf LoopRelatorio
@@ -438,6 +443,8 @@ Public Class EmissaoFaltaCaixaGeral
             .Text = "FALTA DE CAIXA GERAL"
             .ShowDialog()
         End With
+        lDialog.Dispose()
+        Doc.Dispose()
 
 
     End Sub
