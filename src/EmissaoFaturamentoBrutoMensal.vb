@@ -542,7 +542,7 @@ Public Class EmissaoFaturamentoBrutoMensal
     ''' attached only once.
     ''' </summary>
     Private Sub Relatorio()
-        Dim lPreview As New PrintPreviewDialog
+        Dim lPreview As PrintPreviewDialog
         Dim lDoc As New System.Drawing.Printing.PrintDocument
 
         AddHandler lDoc.PrintPage, AddressOf LoopRelatorio
@@ -555,6 +555,8 @@ Public Class EmissaoFaturamentoBrutoMensal
             .Text = "Faturamento Bruto Mensal"
             .ShowDialog()
         End With
+        lPreview.Dispose()
+        lDoc.Dispose()
 
     End Sub
 
