@@ -183,7 +183,7 @@ Public Class EmissaoFuncionario
             ' 20 and each row adds 5, so a page holds 48 data rows. The last row ends at lMargemS
             ' + 260.
             If lLinha > 255 Then
-                If lIndexProduto < dataView.Count Then
+                If lIndexProduto < dataView.Count - 1 Then
                     lContinuaProduto = True
                     Exit Sub
                 End If
@@ -236,7 +236,7 @@ Public Class EmissaoFuncionario
 
     Private Sub Relatorio()
         'preview
-        Dim pdi As New PrintPreviewDialog
+        Dim pdi As PrintPreviewDialog
         Dim ppd As New PrintDocument
 
         ' Clearing state before each preview means a new click never continues from an earlier
@@ -252,6 +252,8 @@ Public Class EmissaoFuncionario
             .Text = "Emissão da Relação de Funcionários"
             .ShowDialog()
         End With
+        pdi.Dispose()
+        ppd.Dispose()
     End Sub
 
     ''' <summary>
