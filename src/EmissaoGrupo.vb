@@ -340,7 +340,7 @@ Public Class EmissaoGrupo
 
     Private Sub Relatorio()
 
-        Dim Rel As New PrintPreviewDialog
+        Dim Rel As PrintPreviewDialog
         Dim imp As New PrintDocument
 
         'Zera variáveis
@@ -357,6 +357,9 @@ Public Class EmissaoGrupo
             .Text = "Relatório de Grupos"
             .ShowDialog()
         End With
+
+        Rel.Dispose()
+        imp.Dispose()
 
     End Sub
 
