@@ -346,7 +346,7 @@ Public Class EmissaoInventarioContabil
     ''' </summary>
     Private Sub Relatorio()
 
-        Dim lPrintPreviewDialog1 As New PrintPreviewDialog
+        Dim lPrintPreviewDialog1 As PrintPreviewDialog
         Dim lPrintDocument1 As New Printing.PrintDocument
 
         ZeraVariaveis()
@@ -361,8 +361,10 @@ Public Class EmissaoInventarioContabil
             .PrintPreviewControl.Zoom = 1
             .Text = "Inventário Contábil de Produtos"
             .ShowDialog()
+            .Dispose()
 
         End With
+        lPrintDocument1.Dispose()
     End Sub
 
     Private Sub LoopRelatorio(ByVal sender As System.Object, ByVal Rel As System.Drawing.Printing.PrintPageEventArgs)
