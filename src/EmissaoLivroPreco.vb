@@ -214,7 +214,7 @@ Public Class EmissaoLivroPreco
             ' Each row is 5 mm. Once the row offset passes 255 mm, the page stops and the next one
             ' resumes at the following row.
             If lLinha > 255 Then
-                If lIndexProduto < dataView.Count Then
+                If lIndexProduto < dataView.Count - 1 Then
                     lContinuaProduto = True
                     Exit Sub
                 End If
@@ -277,7 +277,7 @@ Public Class EmissaoLivroPreco
     End Sub
 
     Private Sub Relatorio()
-        Dim printPreviewDialog1 As New PrintPreviewDialog
+        Dim printPreviewDialog1 As PrintPreviewDialog
         Dim pd As New PrintDocument
 
 
@@ -294,6 +294,8 @@ Public Class EmissaoLivroPreco
             .Text = "Livro de Preços"
             .ShowDialog()
         End With
+        printPreviewDialog1.Dispose()
+        pd.Dispose()
 
     End Sub
 
