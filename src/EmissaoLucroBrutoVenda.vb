@@ -38,6 +38,7 @@ Public Class EmissaoLucroBrutoVenda
 
     Dim lLucroComb(10) As Decimal
     Dim lLucroProd(30) As Decimal
+    Dim lImpressoProd(30) As Boolean
 
     Dim lLinha2 As Single
 
@@ -248,8 +249,13 @@ Public Class EmissaoLucroBrutoVenda
                 lCusto = MovimentoLubrificante.TotalGrupoCusto(gEmpresa, txtDataInicial.Text, txtDataFinal.Text, dataView.Item(lIndexDados)("Codigo"), 1, 9)
                 lVenda = MovimentoLubrificante.TotalGrupoValor(gEmpresa, txtDataInicial.Text, txtDataFinal.Text, dataView.Item(lIndexDados)("Codigo"), 1, 9)
                 lLucro = lVenda - lCusto
-                lPercentual = (lLucro * 100) / lVenda
+                If lVenda = 0 Then
+                    lPercentual = 0
+                Else
+                    lPercentual = (lLucro * 100) / lVenda
+                End If
                 lLucroProd(lIndexDados) = lLucro
+                lImpressoProd(lIndexDados) = True
                 lTotalProdQuantidade = lTotalProdQuantidade + lQuantidade
                 lTotalProdCusto = lTotalProdCusto + lCusto
                 lTotalProdVenda = lTotalProdVenda + lVenda
@@ -314,11 +320,19 @@ Public Class EmissaoLucroBrutoVenda
         Call ImprimeTexto(FormatNumber(lTotalCombCusto, 2, -2, -2, -2), FontMenor, lMargemE + 92, lMargemE + 117, lMargemS + lLinha + 5, "D")
         Call ImprimeTexto(FormatNumber(lTotalCombVenda, 2, -2, -2, -2), FontMenor, lMargemE + 117, lMargemE + 142, lMargemS + lLinha + 5, "D")
         Call ImprimeTexto(FormatNumber(lTotalCombLucro, 2, -2, -2, -2), FontMenor, lMargemE + 142, lMargemE + 167, lMargemS + lLinha + 5, "D")
-        lPercentual = (lTotalCombLucro * 100) / lTotalCombVenda
+        If lTotalCombVenda = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalCombLucro * 100) / lTotalCombVenda
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 167, lMargemE + 182, lMargemS + lLinha + 5, "D")
         ' The last column of a subtotal is its share of the total profit. Example: fuel profit of
         ' 600 out of a total of 1000 prints 60%.
-        lPercentual = (lTotalCombLucro * 100) / lTotalLucro
+        If lTotalLucro = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalCombLucro * 100) / lTotalLucro
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 182, lMargemE + lLargura, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
 
@@ -327,9 +341,17 @@ Public Class EmissaoLucroBrutoVenda
         Call ImprimeTexto(FormatNumber(lTotalProdCusto, 2, -2, -2, -2), FontMenor, lMargemE + 92, lMargemE + 117, lMargemS + lLinha + 5, "D")
         Call ImprimeTexto(FormatNumber(lTotalProdVenda, 2, -2, -2, -2), FontMenor, lMargemE + 117, lMargemE + 142, lMargemS + lLinha + 5, "D")
         Call ImprimeTexto(FormatNumber(lTotalProdLucro, 2, -2, -2, -2), FontMenor, lMargemE + 142, lMargemE + 167, lMargemS + lLinha + 5, "D")
-        lPercentual = (lTotalProdLucro * 100) / lTotalProdVenda
+        If lTotalProdVenda = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalProdLucro * 100) / lTotalProdVenda
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 167, lMargemE + 182, lMargemS + lLinha + 5, "D")
-        lPercentual = (lTotalProdLucro * 100) / lTotalLucro
+        If lTotalLucro = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalProdLucro * 100) / lTotalLucro
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 182, lMargemE + lLargura, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
 
@@ -340,7 +362,11 @@ Public Class EmissaoLucroBrutoVenda
         Call ImprimeTexto(FormatNumber(lTotalLucro, 2, -2, -2, -2), FontMenor, lMargemE + 142, lMargemE + 167, lMargemS + lLinha + 5, "D")
         ' Margin is profit over sales. Example: sales of 200 and cost of 150 give a profit of 50,
         ' which prints 25%.
-        lPercentual = (lTotalLucro * 100) / lTotalVenda
+        If lTotalVenda = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalLucro * 100) / lTotalVenda
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 167, lMargemE + 182, lMargemS + lLinha + 5, "D")
         Call ImprimeTexto(FormatNumber(100, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 182, lMargemE + lLargura, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
@@ -355,7 +381,11 @@ Public Class EmissaoLucroBrutoVenda
             lLinha2 = lLinha2 + 5
             ' Share of one fuel in the fuel profit. Example: 150 out of a fuel subtotal of 600
             ' prints 25%.
-            lPercentual = (lLucroComb(lIndex) * 100) / lTotalCombLucro
+            If lTotalCombLucro = 0 Then
+                lPercentual = 0
+            Else
+                lPercentual = (lLucroComb(lIndex) * 100) / lTotalCombLucro
+            End If
             Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 182, lMargemE + lLargura, lMargemS + lLinha2 + 5, "D")
         Next
 
@@ -366,12 +396,16 @@ Public Class EmissaoLucroBrutoVenda
         dsTabela = MovimentoBomba.MontaDS(lSQl)
         dataView = dsTabela.Tables(0).DefaultView
         For lIndex = 0 To dataView.Count - 1
-            ' Lines advance only for groups with positive profit. Groups left out of the body
-            ' because their quantity was zero still have lLucroProd at 0, so they take no line
+            ' Lines advance only for groups that got a body row. Groups left out of the body
+            ' because their quantity was zero are not marked in lImpressoProd, so they take no line
             ' here.
-            If lLucroProd(lIndex) > 0 Then
+            If lImpressoProd(lIndex) Then
                 lLinha2 = lLinha2 + 5
-                lPercentual = (lLucroProd(lIndex) * 100) / lTotalProdLucro
+                If lTotalProdLucro = 0 Then
+                    lPercentual = 0
+                Else
+                    lPercentual = (lLucroProd(lIndex) * 100) / lTotalProdLucro
+                End If
                 Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 182, lMargemE + lLargura, lMargemS + lLinha2 + 5, "D")
             End If
         Next
@@ -430,7 +464,11 @@ Public Class EmissaoLucroBrutoVenda
         Call ImprimeTexto(FormatNumber(lTotalLucro, 2, -2, -2, -2), FontMenor, lMargemE + 142, lMargemE + 167, lMargemS + lLinha + 5, "D")
 
         ' Margin of the averages, which equals the total margin up to the rounding.
-        lPercentual = (lTotalLucro * 100) / lTotalVenda
+        If lTotalVenda = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalLucro * 100) / lTotalVenda
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 167, lMargemE + 182, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
 
@@ -450,14 +488,18 @@ Public Class EmissaoLucroBrutoVenda
         lTotalLucro = FormatNumber((lTotalLucro * lQuatidadeDia), 2, -2, -2, -2)
         Call ImprimeTexto(FormatNumber(lTotalLucro, 2, -2, -2, -2), FontMenor, lMargemE + 142, lMargemE + 167, lMargemS + lLinha + 5, "D")
 
-        lPercentual = (lTotalLucro * 100) / lTotalVenda
+        If lTotalVenda = 0 Then
+            lPercentual = 0
+        Else
+            lPercentual = (lTotalLucro * 100) / lTotalVenda
+        End If
         Call ImprimeTexto(FormatNumber(lPercentual, 2, -2, -2, -2) & "%", FontMenor, lMargemE + 167, lMargemE + 182, lMargemS + lLinha + 5, "D")
         lLinha = lLinha + 5
         lRel = Nothing
     End Sub
 
     Private Sub Relatorio()
-        Dim lPVDialog As New PrintPreviewDialog
+        Dim lPVDialog As PrintPreviewDialog
         Dim lPDocument As New System.Drawing.Printing.PrintDocument
         ' The whole report is drawn in one PrintPage call, on a single page.
         AddHandler lPDocument.PrintPage, AddressOf LoopRelatorio
@@ -469,6 +511,8 @@ Public Class EmissaoLucroBrutoVenda
             .Text = "Lucro Bruto de Venda"
             .ShowDialog()
         End With
+        lPVDialog.Dispose()
+        lPDocument.Dispose()
     End Sub
 
 
@@ -531,11 +575,12 @@ Public Class EmissaoLucroBrutoVenda
 
         lLinha = 0
         lLinha2 = 0
-        For lIndex = 0 To 9
+        For lIndex = 0 To 10
             lLucroComb(lIndex) = 0
         Next
-        For lIndex = 0 To 29
+        For lIndex = 0 To 30
             lLucroProd(lIndex) = 0
+            lImpressoProd(lIndex) = False
         Next
     End Sub
 
