@@ -33,7 +33,7 @@ Partial Class EmissaoNotaAbastecimentoBaixada
     Friend WithEvents cboCliente As System.Windows.Forms.ComboBox
     Friend WithEvents rbtDataBaixa As System.Windows.Forms.RadioButton
     Friend WithEvents rbtDataAbastecimento As System.Windows.Forms.RadioButton
-    Friend WithEvents rbtNotaConferida As System.Windows.Forms.RadioButton
+    Friend WithEvents rbtNotaConferida As System.Windows.Forms.CheckBox
 
     'Required by the Windows Form Designer
     Private components As System.ComponentModel.IContainer
@@ -41,7 +41,7 @@ Partial Class EmissaoNotaAbastecimentoBaixada
     <System.Diagnostics.DebuggerStepThrough()> Private Sub InitializeComponent()
         Dim resources As System.Resources.ResourceManager = New System.Resources.ResourceManager(GetType(EmissaoNotaAbastecimentoBaixada))
         Me.grpDados = New System.Windows.Forms.GroupBox
-        Me.rbtNotaConferida = New System.Windows.Forms.RadioButton
+        Me.rbtNotaConferida = New System.Windows.Forms.CheckBox
         Me.cboPeriodoFinal = New System.Windows.Forms.ComboBox
         Me.Label3 = New System.Windows.Forms.Label
         Me.cboPeriodoInicial = New System.Windows.Forms.ComboBox
