@@ -286,15 +286,15 @@ Public Class EmissaoNotaAbastecimentoBaixada
                 ' lLinha is measured below lMargemS in millimetres, so 255 puts the page break
                 ' near 275 mm from the top. The last row drawn ends at most 5 mm lower.
                 If lLinha > 255 Then
-                    If lIndexDados < dataView.Count Then
+                    If lIndexDados < dataView.Count - 1 Then
                         lMaisPagina = True
                         Exit Sub
                     End If
                 End If
             Next
 
-            ' Data printing stops only once the last row has been printed. A page that breaks on
-            ' the final row therefore still passes here on the next page.
+            ' Data printing stops only once the last row has been printed. A page that fills on
+            ' the final row still passes here, and a total with no room left is deferred below.
             If lIndexDados = dataView.Count - 1 Then
                 lImprimeDados = False
             End If
@@ -405,7 +405,7 @@ Public Class EmissaoNotaAbastecimentoBaixada
     End Sub
 
     Private Sub Relatorio()
-        Dim lPreview As New PrintPreviewDialog
+        Dim lPreview As PrintPreviewDialog
         Dim Rel As New PrintDocument
 
         ' A new PrintDocument is made on each call, so the handler is never attached twice to the
@@ -420,6 +420,9 @@ Public Class EmissaoNotaAbastecimentoBaixada
             .Text = "RELAÇÃO DE NOTAS DE ABASTECIMENTO BAIXADA"
             .ShowDialog() 'Trecho que mostra a tela com Print Preview
         End With
+
+        lPreview.Dispose()
+        Rel.Dispose()
     End Sub
 
     Private Function ValidaCampos() As Boolean
