@@ -739,7 +739,7 @@ Public Class EmissaoPlanilhaCaixa
     Private Sub Relatorio()
 
         ' GERANDO RELATÓRIO
-        Dim Preview As New PrintPreviewDialog
+        Dim Preview As PrintPreviewDialog
         Dim pDocumento As PrintDocument
 
         pDocumento = New PrintDocument
@@ -760,6 +760,9 @@ Public Class EmissaoPlanilhaCaixa
             .ShowDialog()
 
         End With
+
+        Preview.Dispose()
+        pDocumento.Dispose()
 
     End Sub
 
