@@ -251,7 +251,7 @@ Public Class EmissaoValeAbastRecebido
                 ' column header adds 10, so rows start at 25 and each adds 5. The break fires once
                 ' lLinha passes 255, which is after 47 rows (25 + 47 × 5 = 260).
                 If lLinha > 255 Then
-                    If lIndexDados < dataView.Count Then
+                    If lIndexDados < dataView.Count - 1 Then
                         lMaisPagina = True
                         Exit Sub
                     End If
@@ -356,7 +356,7 @@ Public Class EmissaoValeAbastRecebido
 
     Private Sub Relatorio()
 
-        Dim Preview As New PrintPreviewDialog
+        Dim Preview As PrintPreviewDialog
         Dim PrintDoc As New PrintDocument
 
         AddHandler PrintDoc.PrintPage, AddressOf LoopRelatorio
@@ -368,6 +368,8 @@ Public Class EmissaoValeAbastRecebido
             .Text = "RELAÇÃO DE VALE ABASTECIMENTO RECEBIDO"
             .ShowDialog()
         End With
+        Preview.Dispose()
+        PrintDoc.Dispose()
 
     End Sub
 
@@ -438,13 +440,16 @@ Public Class EmissaoValeAbastRecebido
             End If
 
             Dim lDatabase As String
+            Dim lPeriodoBase As String
 
             If rbtDataEmissao.Checked Then
                 lDatabase = "Data"
+                lPeriodoBase = "Periodo"
                 lTipoData = "EMISSÃO"
             Else
                 ' The column name has spaces, so it needs brackets here and in ORDER BY.
                 lDatabase = "[Data do Recebimento]"
+                lPeriodoBase = "[Periodo do Recebimento]"
                 lTipoData = "RECEBIMENTO"
             End If
 
@@ -460,11 +465,11 @@ Public Class EmissaoValeAbastRecebido
             If lCodigoFuncionario > 0 Then
                 lSQl = lSQl & "   AND [Codigo do Funcionario] = " & lCodigoFuncionario
             End If
-            ' The shift filter always uses Periodo, even when the range is on the receipt date.
+            ' The shift filter uses the shift column that matches the chosen date.
             ' Shifts are single digits 1 to 5, so comparing them as text gives the same order as
             ' comparing numbers.
-            lSQl = lSQl & "   AND Periodo >= " & sgp_variaveis_globais.preparaTexto(cboPeriodoInicial.Text)
-            lSQl = lSQl & "   AND Periodo <= " & sgp_variaveis_globais.preparaTexto(cboPeriodoFinal.Text)
+            lSQl = lSQl & "   AND " & lPeriodoBase & " >= " & sgp_variaveis_globais.preparaTexto(cboPeriodoInicial.Text)
+            lSQl = lSQl & "   AND " & lPeriodoBase & " <= " & sgp_variaveis_globais.preparaTexto(cboPeriodoFinal.Text)
             lSQl = lSQl & " ORDER BY " & lDatabase & ", [Codigo do Funcionario]"
 
             ' This replaces the employee list that PreencheCboFuncionario left in dataView. The
