@@ -269,15 +269,14 @@ Public Class EmissaoValeAbastecimento
                 ' titles, so a page holds 47 rows. 25 + 5 × 47 = 260 is the first value past 255,
                 ' and the lowest line then sits at 20 + 260 = 280 mm.
                 If Me.lLinha > 255 Then 'Se chegar no final da página finaliza até aqui.
-                    If Me.lIndexDados < dataView.Count Then
+                    If Me.lIndexDados < dataView.Count - 1 Then
                         Me.lMaisPagina = True
                         Exit Sub
                     End If
                 End If
             Next X
-            ' When the last row fills a page, the loop exits before reaching this line. The next
-            ' page then runs the loop zero times, reaches this line, and carries only the headings
-            ' and the total.
+            ' When the last row fills a page, the loop still ends here, and the total below is
+            ' deferred to the next page.
             If Me.lIndexDados = dataView.Count - 1 Then Me.lImprimeDados = False
         End If
 
@@ -347,7 +346,7 @@ Public Class EmissaoValeAbastecimento
         Me.cboPeriodoFinal.SelectedIndex = 4
     End Sub
     Private Sub Relatorio()
-        Dim PrintDialog As New PrintPreviewDialog
+        Dim PrintDialog As PrintPreviewDialog
         Dim Rel As New Printing.PrintDocument
         ' PrintPage fires once per page until HasMorePages comes back False.
         AddHandler Rel.PrintPage, AddressOf LoopRelatorio
@@ -359,6 +358,8 @@ Public Class EmissaoValeAbastecimento
             .Text = "RELAÇÃO DE VALE ABASTECIMENTO EMITIDO"
             .ShowDialog()
         End With
+        PrintDialog.Dispose()
+        Rel.Dispose()
     End Sub
     ''' <summary>
     ''' Checks run in order and stop at the first failure, which shows a message and focuses that
