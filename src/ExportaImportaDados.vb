@@ -30,6 +30,7 @@ Public Class ExportaImportaDados
         Dim xOper As String
         Dim DT As DataTable
         Try
+            Me.lCondicao = ""
             xcampo = Me.cboCampo.Text
             If Mid(xcampo, 1, 1) = "[" Then
                 xcampo = Mid(xcampo, 2, Len(xcampo) - 2)
@@ -118,22 +119,24 @@ Public Class ExportaImportaDados
         Dim ds As New DataSet()
         Dim xArquivoXml As String = Mid(cboUnidade.Text, 1, 2) & "\Bradeza.Net\" & cboTabela.Text & ".XML"
         Dim xArquivoXsd As String = Mid(cboUnidade.Text, 1, 2) & "\Bradeza.Net\" & cboTabela.Text & ".XSD"
+        Dim xReader As FiltroDateTimeXml = Nothing
         Try
             GeraArquivoXML = False
             ds = Conectar.MontaDS(Me.lSQL, cboTabela.Text)
-            Dim xReader As FiltroDateTimeXml
             Dim xCampos(1) As String
             xCampos(0) = "Data"
             xCampos(1) = "Data da Entrada"
             xReader = New FiltroDateTimeXml(xArquivoXml, xCampos)
             ds.WriteXml(xReader)
             xReader.Close()
+            xReader = Nothing
             ds.WriteXmlSchema(xArquivoXsd)
             ds.Dispose()
             GeraArquivoXML = True
         Catch
             MessageBox.Show(ErrorToString(), "Erro: GeraArquivoXML.", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
+            If xReader IsNot Nothing Then xReader.Close()
         End Try
     End Function
     Private Sub ImportaDados()
@@ -147,6 +150,7 @@ Public Class ExportaImportaDados
         Dim Ds As New DataSet
         Dim DT As DataTable
         Dim xImagem As Byte()
+        Dim xFalhas As Integer = 0
         Try
             Ds.ReadXmlSchema(Mid(cboUnidade.Text, 1, 2) & "\Bradeza.Net\" & cboTabela.Text & ".XSD")
             Ds.ReadXml(Mid(cboUnidade.Text, 1, 2) & "\Bradeza.Net\" & cboTabela.Text & ".XML")
@@ -178,6 +182,7 @@ Public Class ExportaImportaDados
                 campos.Append(" ) VALUES ( ")
             End If
             conn = New OleDbConnection(gConnectionString)
+            Try
             conn.Open()
             If DT.Rows.Count > 0 Then
                 consultaSelect.Append("SELECT COUNT(1) FROM ")
@@ -209,9 +214,11 @@ Public Class ExportaImportaDados
                         If File.Exists(.NomeArquivo) Then
                             If Not .Incluir Then
                                 MessageBox.Show("Não foi possível incluir registro MovimentoNFeXml!", "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                                xFalhas += 1
                             End If
                         Else
                             MessageBox.Show("Arquivo XML Não encontrado!" & ControlChars.NewLine & "Arquivo: " & .NomeArquivo, "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            xFalhas += 1
                         End If
                     End With
                 Else
@@ -234,24 +241,37 @@ Public Class ExportaImportaDados
                     Catch ex As Exception
                         MessageBox.Show("Sequencia i=" & i & ControlChars.NewLine & Err.Description & ControlChars.NewLine _
                         & consultaInsert.ToString, "ImportaDados: Erro ao preparar dados.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        xFalhas += 1
+                        Continue For
                     End Try
                     Try
                         cmd = New OleDb.OleDbCommand(consultaInsert.ToString, conn)
                         If cmd.ExecuteNonQuery = 0 Then
                             MessageBox.Show("Registro não foi incluído.", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                            xFalhas += 1
                         End If
                     Catch
                         MessageBox.Show(Err.Description & ControlChars.NewLine & consultaInsert.ToString, "ImportaDados: Erro ao incluir registro.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        xFalhas += 1
                     End Try
                 End If
             Next
-            cmd.Dispose()
-            conn.Close()
-            conn.Dispose()
+            Catch
+                MessageBox.Show(ErrorToString(), "Erro: ImportaDados.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                xFalhas += 1
+            Finally
+                If cmd IsNot Nothing Then cmd.Dispose()
+                conn.Close()
+                conn.Dispose()
+            End Try
+        End If
+        If DT.Rows.Count > 0 And xFalhas = 0 Then
+            MessageBox.Show("Importação de dados concluída com sucesso!", "Operação Concluída!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+        Else
+            MessageBox.Show("Importação de dados não concluída!", "Operação Não Concluída!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         End If
         DT.Dispose()
         Ds.Dispose()
-        MessageBox.Show("Importação de dados concluída com sucesso!", "Operação Concluída!", MessageBoxButtons.OK, MessageBoxIcon.Information)
     End Sub
     Private Sub MontaGrid()
         Try
@@ -292,6 +312,7 @@ Public Class ExportaImportaDados
             Dim schemaTable As DataTable
             connSGP.Open()
             schemaTable = connSGP.GetOleDbSchemaTable(OleDb.OleDbSchemaGuid.Tables, New Object() {Nothing, Nothing, Nothing, "TABLE"})
+            schemaTable.Columns("TABLE_NAME").ColumnName = "Nome"
             cboTabela.DataSource = schemaTable.DefaultView
             dtgDados.DataSource = schemaTable.DefaultView
         End If
@@ -338,7 +359,7 @@ Public Class ExportaImportaDados
         Me.cboOperador.Items.Add("Semelhante")
     End Sub
     Private Function PreparaDados(ByVal xDados As String, ByVal xTipo As String) As String
-        If xTipo = "System.Int16" Or xTipo = "System.Int32" Or xTipo = "System.Int64" Then
+        If xTipo = "System.Int16" Or xTipo = "System.Int32" Or xTipo = "System.Int64" Or xTipo = "System.Byte" Then
             PreparaDados = xDados
         ElseIf xTipo = "System.String" Then
             PreparaDados = "'" & VerificaCaracterEspecial(xDados) & "'"
@@ -368,6 +389,8 @@ Public Class ExportaImportaDados
                 PreparaDados = VB6.Format(CDec(xDados), "0000000000.0000;-000000000.0000")
                 Mid(PreparaDados, 11, 1) = "."
             End If
+        ElseIf xTipo = "System.Double" Or xTipo = "System.Single" Then
+            PreparaDados = CDbl(xDados).ToString(System.Globalization.CultureInfo.InvariantCulture)
         ElseIf xTipo = "System.Boolean" Then
             If bdAccess Then
                 PreparaDados = xDados
@@ -412,14 +435,16 @@ Public Class ExportaImportaDados
     Private Sub btnExporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnExporta.Click
         If ValidaCampos() Then
             If ValidaDrive("para Destino.") Then
-                Call ExportaDados()
+                Call AtualizaGrid()
+                If Me.lCondicao <> "" Then Call ExportaDados()
             End If
         End If
     End Sub
     Private Sub btnImporta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnImporta.Click
         If ValidaCampos() Then
             If ValidaDrive("de Origem.") Then
-                Call ImportaDados()
+                Call AtualizaGrid()
+                If Me.lCondicao <> "" Then Call ImportaDados()
             End If
         End If
     End Sub
