@@ -559,6 +559,8 @@ Public Class ImportaDadosPista
                         lMensagem += "Mas tem registro na data: " & dt.Rows(lIndiceRegistro).Item(pNomeCampoData) & vbCrLf
                         GravaAuditoria(1, Me.Name, 22, lMensagem)
                         MessageBox.Show(lMensagem, "Dados fora do contexto!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        conn.Close()
+                        conn.Dispose()
                         Exit Function
                     End If
                 Next
@@ -573,17 +575,19 @@ Public Class ImportaDadosPista
                     lMensagem = lMensagem & "Existe(m) " & lIndiceRegistro & " registro(s) existente no período informado." & vbLf
                     lMensagem = lMensagem & "Deseja excluílos?"
                     GravaAuditoria(1, Me.Name, 22, lMensagem)
+
+                    ' Must run before the DELETE, because it reads the Movimento_Lubrificante
+                    ' rows now in the range to reverse their effect on stock and sub-stock.
+                    ' It also runs when deletion is declined, because after the inserts the
+                    ' same call with the opposite flag applies every row in the range.
+                    If pNomeTabela = "Movimento_Lubrificante" Then
+                        'Exclui o estoque de lubrificância e Sub-estoqueVendido
+                        Call CalculaEstoqueVenda(pEmpresa, CType(pDataInicial, Date), CType(pDataFinal, Date), True)
+                    End If
+
                     ' If the answer is No, the existing rows stay and the inserts below still run.
                     If MessageBox.Show(lMensagem, "Exclusão de Registros!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button1) = Windows.Forms.DialogResult.Yes Then
 
-                        ' Must run before the DELETE, because it reads the Movimento_Lubrificante
-                        ' rows now in the range to reverse their effect on stock and sub-stock.
-                        ' After the inserts, the same call with the opposite flag applies the new
-                        ' rows.
-                        If pNomeTabela = "Movimento_Lubrificante" Then
-                            'Exclui o estoque de lubrificância e Sub-estoqueVendido
-                            Call CalculaEstoqueVenda(pEmpresa, CType(pDataInicial, Date), CType(pDataFinal, Date), True)
-                        End If
 
                         sbu1.Append("DELETE FROM ")
                         sbu1.Append(pNomeTabela)
@@ -796,13 +800,13 @@ Public Class ImportaDadosPista
             If dtgDados.Item(lIndice, 0) = True Then
                 If Not IsDate(dtgDados.Item(lIndice, 2)) Then
                     MessageBox.Show("Informe uma data inicial válida para " & dtgDados.Item(lIndice, 1), "Data Inválida!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit For
+                    Return False
                 ElseIf Not IsDate(dtgDados.Item(lIndice, 3)) Then
                     MessageBox.Show("Informe uma data final válida para " & dtgDados.Item(lIndice, 1), "Data Inválida!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit For
+                    Return False
                 ElseIf CDate(dtgDados.Item(lIndice, 2)) > CDate(dtgDados.Item(lIndice, 3)) Then
                     MessageBox.Show("A data final para " & dtgDados.Item(lIndice, 1) & " deve ser maior ou igual a " & dtgDados.Item(lIndice, 2) & ".", "Data Inválida!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-                    Exit For
+                    Return False
                 End If
                 lBolRetorno = True
             End If
@@ -1125,6 +1129,7 @@ Public Class ImportaDadosPista
         lNomeEmpresa = ""
         For lIndiceEmpresa = 0 To lQtdGridEmpresas - 1
             lConectado = False
+            lString = ""
 
             If dtgEmpresas.Item(lIndiceEmpresa, lColEmp_Processa) = True And dtgEmpresas.Item(lIndiceEmpresa, lColEmp_Processado) = False Then
                 lblCodigoEmpresa.Text = dtgEmpresas.Item(lIndiceEmpresa, lColEmp_Empresa)
@@ -1273,11 +1278,12 @@ Public Class ImportaDadosPista
             lSB.Append(pEmpresa)
         End If
 
-        ' AcertoVendaECF is fetched from today's date onward with no upper bound, whatever the
-        ' chosen range.
+        ' AcertoVendaECF is fetched on its Data column within the chosen range.
         If pNomeTabela = "AcertoVendaECF" Then
             lSB.Append(" AND Data >= ")
-            lSB.Append(preparaData(Now.Date))
+            lSB.Append(preparaData(pDataInicial))
+            lSB.Append(" AND Data <= ")
+            lSB.Append(preparaData(pDataFinal))
         Else
             lSB.Append(" AND [" & pNomeCampoData & "] >= ")
             lSB.Append(preparaData(pDataInicial))
