@@ -122,7 +122,7 @@ Friend Class InformaLancamentoFinanceiro
 	Private Sub MarcaCelulas()
 		gString = ""
 		' Val gives 0 for an empty or non-numeric cell, and then nothing is copied.
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 		
 			txtCodigo.Text = Val(dgDados.Item(dgDados.CurrentRowIndex, 0))
             ' The grid and the combo are loaded into separate datasets, so a row is matched to a
