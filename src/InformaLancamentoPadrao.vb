@@ -188,7 +188,7 @@ Friend Class InformaLancamentoPadrao
         gString = ""
         ' Column 0 holds Codigo. A row whose code is zero or non-numeric leaves both fields
         ' unchanged.
-        If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
             Me.txtCodigo.Text = CStr(Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
             Me.cboPadrao.SelectedValue = CShort(Val(txtCodigo.Text))
         End If
@@ -330,7 +330,7 @@ Friend Class InformaLancamentoPadrao
         
         ' An empty or zero code skips the lookup and hands over to the name box.
         If Val(txtCodigo.Text) > 0 Then
-            If LancamentoPadrao.LocalizarCodigo(lEmpresa, CShort(Val(txtCodigo.Text))) = True Then
+            If Val(txtCodigo.Text) <= Short.MaxValue AndAlso LancamentoPadrao.LocalizarCodigo(lEmpresa, CShort(Val(txtCodigo.Text))) = True Then
 				cboPadrao.SelectedValue = CShort(Val(txtCodigo.Text))
 			Else
                 MessageBox.Show("Lançamento Padrão não cadastrado.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
