@@ -135,7 +135,7 @@ Friend Class InformaPortadorFinanceiro
 		
 		' Column 0 is Codigo. A value that is not positive leaves the previous selection in place,
 		' and Confirma judges that.
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			txtCodigo.Text = CStr(Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
 			cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
 		End If
@@ -238,7 +238,7 @@ Friend Class InformaPortadorFinanceiro
 	Private Sub txtCodigo_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCodigo.Leave
         ' An empty or zero code skips the lookup and moves on to the name.
         If Val(txtCodigo.Text) > 0 Then
-            If PortadorFinanceiro.LocalizarCodigo(CShort(Val(txtCodigo.Text))) Then
+            If Val(txtCodigo.Text) <= Short.MaxValue AndAlso PortadorFinanceiro.LocalizarCodigo(CShort(Val(txtCodigo.Text))) Then
                 cboFinanceiro.SelectedValue = CShort(Val(txtCodigo.Text))
             Else
                 MessageBox.Show("Portador financeiro não cadastrado.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
