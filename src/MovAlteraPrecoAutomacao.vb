@@ -411,7 +411,7 @@ Partial Friend Class MovAlteraPrecoAutomacao
 	''' <summary>
 	''' Sends a command through the request table and waits in two phases: up to 10 s for the
 	''' request to enter analysis, then up to lTempoEspera s for approval. It returns True only when
-	''' an approval time is set and the operation is one of the two known commands.
+	''' an approval time is set and the operation is one of the known commands.
 	''' </summary>
 	Private Function ComunicaAutomacaoBradeza(ByVal pComando As String, ByVal pParametro As String) As Boolean
 		
@@ -454,7 +454,7 @@ Partial Friend Class MovAlteraPrecoAutomacao
                 If SolicitacaoFuncaoAutomacao.HoraAprovacao <> CDate("00:00:00") Then
                     If SolicitacaoFuncaoAutomacao.TipoOperacao = "AUTOMACAO LEITURA ENCERRANTE" Then
                         Resp = True
-                    ElseIf SolicitacaoFuncaoAutomacao.TipoOperacao = "AUTOMACAO ALTERA PRECO" Then
+                    ElseIf SolicitacaoFuncaoAutomacao.TipoOperacao = "AUTOMACAO ALTERA PRECO" Or SolicitacaoFuncaoAutomacao.TipoOperacao = "AUTOMACAO ALTERA PRECO COMBUSTIVEL" Then
                         Resp = True
                     Else
                         MessageBox.Show("Operação desconhecida!" & vbCrLf & "TipoOperação=" & SolicitacaoFuncaoAutomacao.TipoOperacao, "Erro de Comando!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
