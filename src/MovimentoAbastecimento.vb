@@ -503,7 +503,7 @@ Friend Class MovimentoAbastecimento
                     End If
                 ElseIf lOpcao = 2 Then
                     GravaAuditoria(1, Me.Name, 10, "De: Dt:" & fMascaraData(lData) & _
-                                                   " Hora:" & fMascaraData(lHora) & _
+                                                   " Hora:" & fMascaraHora(lHora) & _
                                                    " Comb:" & MovAbastecimento.Bico & _
                                                    " Vlr:" & MovAbastecimento.ValorTotal & _
                                                    " Qtd:" & MovAbastecimento.Quantidade)
@@ -621,6 +621,7 @@ Friend Class MovimentoAbastecimento
                 End If
             Else
                 If Bomba.LocalizarCodigo(gEmpresa, CShort(Mid(cboBomba.Text, 1, 2))) Then
+                    lCodigoProduto = Bomba.CodigoProduto
                     txtValor.Text = FormatNumber(Bomba.PrecoVenda, 4)
                 End If
             End If
@@ -703,7 +704,9 @@ Friend Class MovimentoAbastecimento
         If txtValorTotal.Text.Trim = "" Then
         Else
             txtValorTotal.Text = FormatNumber(txtValorTotal.Text, 2)
-            txtQuantidade.Text = FormatNumber(fValidaValor(txtValorTotal.Text) / fValidaValor(txtValor.Text), 3)
+            If fValidaValor(txtValor.Text) <> 0 Then
+                txtQuantidade.Text = FormatNumber(fValidaValor(txtValorTotal.Text) / fValidaValor(txtValor.Text), 3)
+            End If
         End If
     End Sub
 
