@@ -81,6 +81,7 @@ Friend Class MovimentoAcertoVendaECF
         ' A company change forces a full reload, even when the flag says to skip it.
         If gEmpresa <> lEmpresa Then
             lFlagMovimento = 0
+            PreencheCboTipoCombustivel()
         End If
 
         If lFlagMovimento = 0 Then
@@ -172,7 +173,7 @@ Friend Class MovimentoAcertoVendaECF
 
     ''' <summary>
     ''' Copies the screen into AcertoVenda. CDate throws on an invalid date, so call this only after
-    ''' ValidaCampos passes. The stored total is the label text, not a fresh product.
+    ''' ValidaCampos passes. The total label is recomputed from price and quantity before it is stored.
     ''' </summary>
     Private Sub AtualizaTabela()
         AcertoVenda.Empresa = gEmpresa
@@ -182,6 +183,7 @@ Friend Class MovimentoAcertoVendaECF
         AcertoVenda.Operacao = cboOperacao.Text
         AcertoVenda.PrecoVenda = fValidaValor(txtValor.Text)
         AcertoVenda.Quantidade = fValidaValor(txtQuantidade.Text)
+        lblValorTotal.Text = FormatNumber(fValidaValor(txtValor.Text) * fValidaValor(txtQuantidade.Text), 2)
         AcertoVenda.ValorTotal = fValidaValor(lblValorTotal.Text)
         AcertoVenda.Observacao = txtObservacao.Text
     End Sub
@@ -475,8 +477,6 @@ Friend Class MovimentoAcertoVendaECF
         ' Under Option Strict Off the Short result converts to Boolean: -1 is True and 0 is False.
         If ValidaCampos() Then
             Try
-                ' Buttons go back to browse mode before saving, whether or not the save succeeds.
-                AtivaBotoes()
                 If (lOpcao = 1) Then
                     GravaAuditoria(1, Me.Name, 10, "Dt:" & txtData.Text & " Comb:" & Mid(cboTipoCombustivel.Text, 1, 2) & " Operacao:" & cboOperacao.Text & " Vlr:" & txtValor.Text & " Qtd:" & txtQuantidade.Text)
                     AtualizaTabela()
@@ -506,6 +506,8 @@ Friend Class MovimentoAcertoVendaECF
                 End If
                 ' This line is reached only without an exception. After an exception lOpcao keeps
                 ' 1 or 2, so Finally skips the reload and the typed values stay on screen.
+                ' Buttons go back to browse mode only here, whether or not the save succeeded.
+                AtivaBotoes()
                 lOpcao = 0
             Catch
                 MessageBox.Show(ErrorToString(), "Erro na Atualizaçao dos Dados!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -729,8 +731,8 @@ Friend Class MovimentoAcertoVendaECF
         If txtQuantidade.Text.Trim <> "" Then
             txtQuantidade.Text = FormatNumber(txtQuantidade.Text, 2)
             ' The total is recomputed only when leaving quantity. Example: 5.1234 × 10.00 =
-            ' 51.234, shown as 51.23. Changing the price afterwards does not update the total, and
-            ' the label value is what gets saved.
+            ' 51.234, shown as 51.23. Changing the price afterwards does not update the label until
+            ' the save, which recomputes it.
             lblValorTotal.Text = FormatNumber(fValidaValor(txtValor.Text) * fValidaValor(txtQuantidade.Text), 2)
         End If
     End Sub
