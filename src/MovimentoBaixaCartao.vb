@@ -118,7 +118,7 @@ Public Class MovimentoBaixaCartao
                     btnNovo.Focus()
                 Else
                     btnNovo.Enabled = True
-                    btnNovo.Enabled = True
+                    btnSair.Enabled = True
                 End If
             End If
         Else
@@ -496,6 +496,8 @@ Public Class MovimentoBaixaCartao
 
         lNumeroMovimento = MovimentoFinanceiro.NumeroMovimento
         lDataBaixa = MovimentoFinanceiro.Data
+        lCxDataDigitacao = MovimentoFinanceiro.DataDigitacao
+        lCxHoraDigitacao = MovimentoFinanceiro.HoraDigitacao
         lNumeroMovRec = 0
 
         cboCartao.SelectedValue = lCodigoCartao
@@ -557,7 +559,7 @@ Public Class MovimentoBaixaCartao
 
             ' Editing (lOpcao 2) replaces the settlement. The old financial entry, receipt entry
             ' and card settlements are removed first, then everything is written again. A failure
-            ' here is only reported; the new entries are still written.
+            ' here is reported and no new entries are written.
             If lOpcao = 2 Then
                 GravaAuditoria(1, Me.Name, 10, "De: Cartao:" & lCodigoCartao & " " & MovimentoFinanceiro.NumeroDocumento & " " & MovimentoFinanceiro.Complemento)
 
@@ -566,12 +568,15 @@ Public Class MovimentoBaixaCartao
                         If EstornaBaixa(lDataBaixa, lCodigoCartao, lNumeroMovimento) Then
                         Else
                             MessageBox.Show("Não foi possível estornar as baixas de cartão!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
                         End If
                     Else
                         MessageBox.Show("Não foi possível excluir o registro de recebimento!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
                     End If
                 Else
                     MessageBox.Show("Não foi possível excluir o registro financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End If
             End If
 
@@ -662,7 +667,7 @@ Public Class MovimentoBaixaCartao
             Next
 
             ' These overwrite any amounts typed into txtTotalAdm or txtTotalAntecipacao.
-            lblTotalQtd.Text = FormatNumber(lQtd, 0)
+            lblTotalQtd.Text = FormatNumber(lQtd, 0, , , TriState.False)
             lblTotalBruto.Text = FormatNumber(lVlrBruto, 2)
             txtTotalAdm.Text = FormatNumber(lVlrAdm, 2)
             txtTotalAntecipacao.Text = FormatNumber(lVlrIntermediacao, 2)
@@ -1319,6 +1324,18 @@ Public Class MovimentoBaixaCartao
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
+
+        If Not ValidaCampos() Then Exit Sub
+        If Not IsDate(txtDataAntecipacao.Text) Then
+            MessageBox.Show("Informe uma data de antecipação válida!", "Data Inválida!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            If txtDataAntecipacao.Enabled Then txtDataAntecipacao.Focus()
+            Exit Sub
+        End If
+        If Not ValidaCamposGrid() Then
+            MessageBox.Show("Selecione ao menos um cartão para baixar.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            dtgDados.Focus()
+            Exit Sub
+        End If
 
         If MessageBox.Show("Deseja realmente baixar os cartões selecionados?", "Baixa de Cartão", System.Windows.Forms.MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             ' Buttons are restored and the mode reset whether or not BaixaCartaoCredito succeeded.
