@@ -606,23 +606,22 @@ Friend Class MovimentoBancario
                 ElseIf lOpcao = 2 Then
 
 
-                    ' The old ledger entry is removed first, using lData and
-                    ' lNumeroMovimentoFinanceiro from the loaded record. This must run before
-                    ' those fields are overwritten below. A new ledger entry is posted after the
-                    ' bank row is altered.
-                    If gNomeEmpresa Like "*N. Ex*" Or gNomeEmpresa Like "*NEX*" Or gNomeEmpresa Like "*ALFA*" Or gNomeEmpresa Like "*BETA*" Then
-
-                    Else
-                        If Not MovimentoFinanceiro.Excluir(gEmpresa, lData, lNumeroMovimentoFinanceiro) Then
-                            MessageBox.Show("Não foi possível excluir o movimento financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                        End If
-
-                    End If
+                    ' The old ledger entry is removed once the bank row is altered, using lData
+                    ' and lNumeroMovimentoFinanceiro from the loaded record. This must run before
+                    ' those fields are overwritten below. A new ledger entry is posted after that.
                     AtualizaTabela()
 
                     ' Alterar is keyed by the values cached when the record was loaded. The l*
                     ' fields take the new key only after it succeeds.
                     If MovBancario.Alterar(gEmpresa, lPortador, lData, lNumero) Then
+                        If gNomeEmpresa Like "*N. Ex*" Or gNomeEmpresa Like "*NEX*" Or gNomeEmpresa Like "*ALFA*" Or gNomeEmpresa Like "*BETA*" Then
+
+                        Else
+                            If Not MovimentoFinanceiro.Excluir(gEmpresa, lData, lNumeroMovimentoFinanceiro) Then
+                                MessageBox.Show("Não foi possível excluir o movimento financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            End If
+
+                        End If
                         lPortador = MovBancario.CodigoPortador
                         lData = MovBancario.Data
                         lNumero = MovBancario.NumeroMovimento
@@ -877,6 +876,8 @@ Friend Class MovimentoBancario
         End If
 
         ValidaValor(KeyAscii)
+
+        eventArgs.KeyChar = Chr(KeyAscii)
 
         If KeyAscii = 0 Then
             eventArgs.Handled = True
