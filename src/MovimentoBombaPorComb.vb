@@ -393,19 +393,20 @@ Friend Class MovimentoBombaPorComb
         If Not lEcf Then Exit Sub
 
         If MovimentoBombaEscritorio.LocalizarUltimoMovimentoBico(gEmpresa, MovimentoBomba.CodigoBomba) Then
-            ' On include, mirrors when the new date, period or sub-till is greater than the
-            ' office's latest. On alteration or delete, mirrors only when the office's latest
-            ' record has this same date, period and sub-till.
+            ' On include, mirrors when the new date, period and sub-till come after the office's
+            ' latest. On alteration or delete, mirrors only when the office's latest record has
+            ' the held date, period and sub-till, the old key during an alteration.
             If lOpcao = 1 Then
                 ' Incluindo, apenas os movimentos apos o que esta no escritório
                 If MovimentoBomba.Data > MovimentoBombaEscritorio.Data _
-                    Or MovimentoBomba.Periodo > MovimentoBombaEscritorio.Periodo _
-                    Or MovimentoBomba.SubCaixa > MovimentoBombaEscritorio.SubCaixa Then lInclui = True
+                    Or (MovimentoBomba.Data = MovimentoBombaEscritorio.Data And MovimentoBomba.Periodo > MovimentoBombaEscritorio.Periodo) _
+                    Or (MovimentoBomba.Data = MovimentoBombaEscritorio.Data And MovimentoBomba.Periodo = MovimentoBombaEscritorio.Periodo _
+                        And MovimentoBomba.SubCaixa > MovimentoBombaEscritorio.SubCaixa) Then lInclui = True
             Else
                 ' Neste caso existe este combustível na data selecionada
-                If (MovimentoBombaEscritorio.Data = MovimentoBomba.Data _
-                    And MovimentoBombaEscritorio.Periodo = MovimentoBomba.Periodo _
-                    And MovimentoBombaEscritorio.SubCaixa = MovimentoBomba.SubCaixa) Then lInclui = True
+                If (MovimentoBombaEscritorio.Data = lData _
+                    And MovimentoBombaEscritorio.Periodo = lPeriodo _
+                    And MovimentoBombaEscritorio.SubCaixa = lNumeroSubCaixa) Then lInclui = True
             End If
         Else
             lInclui = True
@@ -414,7 +415,7 @@ Friend Class MovimentoBombaPorComb
 
         ' Apagando os movimentos caso a opção é de exclusão ou alteração
         If lOpcao = 2 Or lOpcao = 3 Then
-            If Not MovimentoBombaEscritorio.ExcluirMovimento(gEmpresa, CDate(txtData.Text), Val(cboPeriodo.Text), Val(cboIlha.Text), Val(txtNumeroSubCaixa.Text)) Then
+            If Not MovimentoBombaEscritorio.ExcluirMovimentoCombustivel(gEmpresa, lData, lPeriodo, lIlha, lNumeroSubCaixa, lTipoCombustivel) Then
                 MessageBox.Show("Não foi possível excluir MovimentoBombaEscritorio!", "Registro Inexistente!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             End If
         End If
@@ -1408,19 +1409,19 @@ ErroCalculo:
     End Sub
 
     ''' <summary>
-    ''' Runs in this order: validate, check the date permission, recalculate, then write. Validation
-    ''' reads litres as last computed by the cell-change handler. The recalculation here runs only
-    ''' after validation.
+    ''' Runs in this order: recalculate, validate, check the date permission, then write. Validation
+    ''' reads litres as just recalculated here. The recalculation here runs before
+    ''' validation.
     ''' </summary>
     Private Sub btnOk_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnOk.Click
 
+        Call CalculaColunasGrid()
         If ValidaCampos() Then
             If VerificaLiberacaoDigitacao2() Then
                 Try
                     AtivaBotoes()
                     txtData.Text = fMascaraData(txtData.Text)
                     gString = ""
-                    Call CalculaColunasGrid()
 
                     If lOpcao = 1 Then
                         Call GravaAuditoria(1, Me.Name, 10, "Data:" & txtData.Text & _
@@ -1462,9 +1463,9 @@ ErroCalculo:
                         Call GeraLogAlteracao()
 
                         ' The delete uses the held key, so a changed date, period, island or
-                        ' sub-till moves the record. The fuel is not passed to this call. The
+                        ' sub-till moves the record. The held fuel is passed to this call. The
                         ' caixa entries of the old key are removed before the new rows are posted.
-                        If MovimentoBomba.ExcluirMovimento(gEmpresa, lData, lPeriodo, lIlha, lNumeroSubCaixa) Then
+                        If MovimentoBomba.ExcluirMovimentoCombustivel(gEmpresa, lData, lPeriodo, lIlha, lNumeroSubCaixa, lTipoCombustivel) Then
                             If Not (gNomeUsuario = "L.M.C.") Then
                                 Call ExcluiMovimentoCaixa()
                             End If
@@ -1675,7 +1676,7 @@ ErroCalculo:
 
     Private Sub cboPeriodo_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboPeriodo.Leave
         ' Verificando se já não existe o caixa neste período/ilha/Cx
-        If Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
+        If lOpcao = 1 AndAlso Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
     End Sub
 
     Private Sub cboIlha_KeyPress(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyPressEventArgs) Handles cboIlha.KeyPress
@@ -1691,7 +1692,7 @@ ErroCalculo:
 
     Private Sub cboIlha_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles cboIlha.Leave
         ' Verificando se já não existe o caixa neste período/ilha/Cx
-        If Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
+        If lOpcao = 1 AndAlso Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
     End Sub
 
 
@@ -1757,7 +1758,7 @@ ErroCalculo:
     Private Sub txtData_Leave(ByVal sender As Object, ByVal e As System.EventArgs) Handles txtData.Leave
         txtData.Text = fMascaraData(txtData.Text)
         ' Verificando se já não existe o caixa neste período/ilha/Cx
-        If Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
+        If lOpcao = 1 AndAlso Not VerificaExisteCaixa() Then AtualizaDataGridInclusao()
     End Sub
 
     ''' <summary>
