@@ -987,7 +987,9 @@ Friend Class MovimentoCaixaPista
 
         Dim Doc As String = ""
         Dim Valor As String
-        If dgDados.Item(dgDados.CurrentRowIndex, 2) > 0 Then
+        If IsDBNull(dgDados.Item(dgDados.CurrentRowIndex, 2)) Then
+            Valor = ""
+        ElseIf dgDados.Item(dgDados.CurrentRowIndex, 2) > 0 Then
             Valor = Format(dgDados.Item(dgDados.CurrentRowIndex, 2), "###,###,##0.00")
         Else
             Valor = Format(dgDados.Item(dgDados.CurrentRowIndex, 3), "###,###,##0.00")
@@ -1229,6 +1231,9 @@ Friend Class MovimentoCaixaPista
                 If AberturaCaixa.Alterar(gEmpresa, lDataAbertura, lTipoCaixa, CShort(lPeriodo), CShort(lIlha), CShort(lFuncionario), lTipoMovimento) Then
                     lFuncionario = Funcionario.Codigo
                 Else
+                    AberturaCaixa.CodigoFuncionario = lFuncionario
+                    Me.cboFuncionario.SelectedValue = AberturaCaixa.CodigoFuncionario
+                    MessageBox.Show("Não foi possível alterar o funcionário do caixa atual!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
             End If
             Me.dgDados.Focus()
@@ -1271,7 +1276,7 @@ Friend Class MovimentoCaixaPista
     End Sub
 
     Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
-        If Me.dgDados.Focus Then
+        If Me.dgDados.ContainsFocus Then
             ' Enter over the grid opens the selected entry for change, like a double-click, before
             ' the key goes on to normal processing.
             If msg.WParam.ToInt32 = Keys.Enter Then
@@ -1281,6 +1286,7 @@ Friend Class MovimentoCaixaPista
             End If
             Return MyBase.ProcessCmdKey(msg, keyData)
         Else
+            Return MyBase.ProcessCmdKey(msg, keyData)
         End If
     End Function
 
