@@ -214,9 +214,9 @@ Partial Friend Class MovimentoCaixaPistaDiverso
 
         AtivaBotoes(False)
 
-        ' lNumeroMovimento stays zero after this until MarcaCelulas takes a number from the grid's
-        ' current row.
-        lNumeroMovimento = 0
+        ' The shown record's number is kept here and restored after the grid is bound, because
+        ' binding lets MarcaCelulas take a number from the grid's current row.
+        Dim lNumeroAtual As Integer = lNumeroMovimento
 
 
         lSQl = "SELECT MovimentoCaixaPista.[Numero do Movimento], MovimentoCaixaPista.[Codigo do Lancamento Padrao], MovimentoCaixaPista.Valor,"
@@ -226,8 +226,8 @@ Partial Friend Class MovimentoCaixaPistaDiverso
         lSQl = lSQl & " AND MovimentoCaixaPista.Data = " & preparaData(lData)
         lSQl = lSQl & " AND MovimentoCaixaPista.Periodo = " & CStr(lPeriodo)
         lSQl = lSQl & " AND MovimentoCaixaPista.[Numero da Ilha] = " & CStr(lIlha)
-        ' Filters on lCxCodigoLancamentoPadrao, which is set only in AjustaCaixaPista.
-        lSQl = lSQl & " AND MovimentoCaixaPista.[Codigo do Lancamento Padrao] = " & CStr(lCxCodigoLancamentoPadrao)
+        ' Filters on lCodigoLancamentoPadrao, which AjustaCaixaPista and AtualizaTela set.
+        lSQl = lSQl & " AND MovimentoCaixaPista.[Codigo do Lancamento Padrao] = " & CStr(lCodigoLancamentoPadrao)
         lSQl = lSQl & " AND LancamentoPadrao.Empresa = " & CStr(gEmpresa)
         lSQl = lSQl & " AND LancamentoPadrao.Codigo = MovimentoCaixaPista.[Codigo do Lancamento Padrao]"
         ' With individual tills each operator sees only the entries of the user received from the
@@ -294,6 +294,11 @@ Partial Friend Class MovimentoCaixaPistaDiverso
                 .DataSource = Ds
                 .DataMember = "MovimentoCaixaPista"
             End With
+
+            lNumeroMovimento = lNumeroAtual
+            If lNumeroAtual > 0 Then
+                MovCaixaPista.LocalizarCodigo(gEmpresa, lData, lNumeroAtual)
+            End If
 
         Catch ex As Exception
             MessageBox.Show(ErrorToString(), "Erro: AtualizaDataGrid!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -547,7 +552,7 @@ Partial Friend Class MovimentoCaixaPistaDiverso
 
         ' Val of an empty cell is 0, so a row without a movement number loads nothing. Movement
         ' numbers are looked up together with the date shown in lblData.
-        If VB.Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso VB.Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
             lData = CDate(lblData.Text)
             lNumeroMovimento = CInt(VB.Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
             If MovCaixaPista.LocalizarCodigo(gEmpresa, lData, lNumeroMovimento) = True Then
@@ -836,7 +841,7 @@ Partial Friend Class MovimentoCaixaPistaDiverso
 
                 GravaAuditoria(2, Me.Name, 10, "Dt:" & lblData.Text & " Per:" & lblPeriodo.Text & " Ilha:" & lblIlha.Text & " Vlr:" & txtValor.Text)
 
-                If MovCaixaPista.Incluir Then
+                If IntegracaoCaixa.LocalizarNome(gEmpresa, lblNomeLancPadrao.Text) = True AndAlso MovCaixaPista.Incluir Then
                     ' These fields must hold the saved record's key before IncluiTrocoProximoCaixa
                     ' runs, because that routine locates the original record through lData and
                     ' lNumeroMovimento.
@@ -870,14 +875,15 @@ Partial Friend Class MovimentoCaixaPistaDiverso
 
             ElseIf lOpcao = 2 Then 'Altera Registro Selecionado
                 'Se for Troco para Próximo Caixa, exclui o registro TROCO
+                Dim lTrocoData As Date
+                Dim lTrocoNumero As Short
                 If lHabilitaTrocoProximoCaixa = True Then
-                    ' The linked entry must be deleted before AtualizaTabela, because
-                    ' AtualizaTabela overwrites MovCaixaPista.Complemento with txtComplemento, and
-                    ' that loses the date and number needed to find it. A fresh linked entry is
-                    ' created after Alterar succeeds.
-                    If Not MovCaixaPista.Excluir(gEmpresa, CDate(VB.Mid(CStr(MovCaixaPista.Complemento), 4, 10)), CShort(VB.Val(VB.Mid(CStr(MovCaixaPista.Complemento), 25, 4)))) Then
-                        MessageBox.Show("Não foi possível excluir TROCO RECEBIDO!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    End If
+                    ' The linked entry's date and number must be read before AtualizaTabela,
+                    ' because AtualizaTabela overwrites MovCaixaPista.Complemento with
+                    ' txtComplemento. The linked entry is deleted and a fresh one created after
+                    ' Alterar succeeds.
+                    lTrocoData = CDate(VB.Mid(CStr(MovCaixaPista.Complemento), 4, 10))
+                    lTrocoNumero = CShort(VB.Val(VB.Mid(CStr(MovCaixaPista.Complemento), 25, 4)))
                 End If
 
                 AtualizaTabela()
@@ -893,6 +899,9 @@ Partial Friend Class MovimentoCaixaPistaDiverso
                     lNumeroMovimento = MovCaixaPista.NumeroMovimento
 
                     If lHabilitaTrocoProximoCaixa = True Then
+                        If Not MovCaixaPista.Excluir(gEmpresa, lTrocoData, lTrocoNumero) Then
+                            MessageBox.Show("Não foi possível excluir TROCO RECEBIDO!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
                         IncluiTrocoProximoCaixa()
                     End If
                 Else
