@@ -155,7 +155,7 @@ Public Class MovimentoCartaFrete
 
         ElseIf lStr2 = "Excluir" Then
             lCxCodigoUsuario = Val(RetiraString(8, lStr))
-            lCxNumero = CLng(RetiraString(9, lStr))
+            lCxNumero = Val(RetiraString(9, lStr))
             If d.LocalizarCodigo(gEmpresa, lCxData, lCxPeriodo, lCxTipoMovimento, lCxNumero) Then
                 AtualTela()
             Else
@@ -701,6 +701,8 @@ Public Class MovimentoCartaFrete
                     MessageBox.Show("Não foi possível incluir este registro no Caixa!", _
                         "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
                 End If
+                d.NumeroMovimentoCaixaInicial = lNumeroMovimentoCaixa
+                d.NumeroMovimentoCaixaFinal = lNumeroMovimentoCaixa
                 GravaAuditoria(2, Me.Name, 10, "Para: Data:" & txtData.Text & " Nr:" & txtNumero.Text & " Per:" & cboPeriodo.Text & _
                                " Vlr:" & txtValorCarta.Text)
                 ' lData, lPeriodo, lTipoMovimento and lNumero still hold the key loaded by
