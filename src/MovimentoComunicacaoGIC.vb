@@ -62,7 +62,7 @@ Partial Public Class MovimentoComunicacaoGIC
                 gpbDados.Controls.Item(Indice).Text = ""
                 gpbDados.Controls.Item(Indice).Text = ""
             ElseIf (gpbDados.Controls.Item(Indice).GetType.Name = "CheckBox") Then
-                gpbDados.Controls.Item(Indice).Text = ""
+                CType(gpbDados.Controls.Item(Indice), CheckBox).Checked = False
             End If
         Next Indice
     End Sub
@@ -332,7 +332,7 @@ Partial Public Class MovimentoComunicacaoGIC
         ' 0 Codigo, 2 sender, 3 subject, 4 text, 5 modality, 6 date, 7 priority, 8 email, 9 SMS.
         ' Reordering those styles changes what each label shows. A row whose Codigo is not
         ' positive is ignored.
-        If Val(dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 0)) > 0 Then
+        If dtgComunicacao.CurrentRowIndex >= 0 AndAlso Val(dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 0)) > 0 Then
             lblModalidade.Text = dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 5)
             txtMensagem.Text = dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 4)
             lblRemetente.Text = dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 2)
@@ -347,10 +347,10 @@ Partial Public Class MovimentoComunicacaoGIC
             lblAcompanhamento.Text = ""
             ' If both flags are set, the label reads "Por E-Mail e por SMS". If neither is set, it
             ' stays empty.
-            If dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 8) = True Then
+            If Not IsDBNull(dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 8)) AndAlso dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 8) = True Then
                 lblAcompanhamento.Text = "Por E-Mail"
             End If
-            If dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 9) = True Then
+            If Not IsDBNull(dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 9)) AndAlso dtgComunicacao.Item(dtgComunicacao.CurrentRowIndex, 9) = True Then
                 If lblAcompanhamento.Text = "" Then
                     lblAcompanhamento.Text = "Por SMS"
                 Else
@@ -370,6 +370,8 @@ Partial Public Class MovimentoComunicacaoGIC
         '            : no grid já entrou no aplicativo e tomou ciência de que tem comunicação a tratar.
         ' *****************************************************************************************
         Dim Indice As Int16 = 0
+
+        If dsDadosComunicacao Is Nothing Then Exit Sub
 
         MovimentoOcorrencia = New cMovimentoOcorrencia
         UsuarioComunicacao = New cUsuarioComunicacao
