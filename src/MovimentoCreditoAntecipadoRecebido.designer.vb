@@ -462,7 +462,7 @@
         Me.Label7.Name = "Label7"
         Me.Label7.RightToLeft = System.Windows.Forms.RightToLeft.No
         Me.Label7.Size = New System.Drawing.Size(80, 18)
-        Me.Label7.TabIndex = 1
+        Me.Label7.TabIndex = 17
         Me.Label7.Text = "&Valor"
         '
         'txtValor
