@@ -24,6 +24,7 @@ Friend Class MovimentoCreditoAntecipadoRecebido
 	Private lCodigoCliente As Integer
 	Private lNumeroDocumento As Integer
 	Private lValor As Decimal
+	Private lDataRecebimento As Date
 	
 	''' <summary>
 	''' Company the screen was last set up for.
@@ -213,6 +214,7 @@ Friend Class MovimentoCreditoAntecipadoRecebido
         lNumeroDocumento = MovimentoDocumentoEmissao.NumeroDocumento
         lNumeroMovimentoCaixa = MovimentoDocumentoEmissao.NumeroMovimentoCaixa
         lValor = MovimentoDocumentoEmissao.ValorRecebimento
+        lDataRecebimento = MovimentoDocumentoEmissao.DataRecebimento
 
         lblData.Text = Microsoft.VisualBasic.Compatibility.VB6.Support.Format(MovimentoDocumentoEmissao.Data, "dd/mm/yyyy")
         txtNumero.Text = FormatNumber(MovimentoDocumentoEmissao.NumeroDocumento, 0, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault)
@@ -285,11 +287,11 @@ Friend Class MovimentoCreditoAntecipadoRecebido
 	''' </summary>
 	Private Function ExcluiMovimentoCaixa() As Boolean
 		ExcluiMovimentoCaixa = False
-		If MovCaixaPista.LocalizarCodigo(gEmpresa, lCxData, CShort(lNumeroMovimentoCaixa)) Then
+		If MovCaixaPista.LocalizarCodigo(gEmpresa, lDataRecebimento, CShort(lNumeroMovimentoCaixa)) Then
 			lCxDataDigitacao = MovCaixaPista.DataDigitacao
 			lCxHoraDigitacao = MovCaixaPista.HoraDigitacao
 		End If
-		If MovCaixaPista.Excluir(gEmpresa, lCxData, CShort(lNumeroMovimentoCaixa)) Then
+		If MovCaixaPista.Excluir(gEmpresa, lDataRecebimento, CShort(lNumeroMovimentoCaixa)) Then
 			ExcluiMovimentoCaixa = True
 		Else
 			MessageBox.Show("Não foi excluído o movimento do caixa!", "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -526,7 +528,7 @@ Friend Class MovimentoCreditoAntecipadoRecebido
 		
 		Call GravaAuditoria(1, Me.Name, 4, "")
 		
-		If CInt(txtNumero.Text) > 0 Then
+		If Val(txtNumero.Text) > 0 Then
             If MessageBox.Show("Deseja excluir este registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
                 Call GravaAuditoria(1, Me.Name, 10, "Dt:" & txtDataRecebimento.Text & " Per:" & CStr(Val(cboPeriodoRecebimento.Text)) & " Ilha:" & CStr(Val(cboIlhaRecebimento.Text)) & " N.:" & txtNumero.Text & " Vlr:" & txtValor.Text)
                 MovimentoDocumentoEmissao.DataRecebimento = CDate("00:00:00")
@@ -616,9 +618,10 @@ Friend Class MovimentoCreditoAntecipadoRecebido
                     ' An alteration deletes and reinserts the cash entry. ExcluiMovimentoCaixa
                     ' first saves the original typing stamps so IncluiMovimentoCaixa can keep
                     ' them.
-                    Call ExcluiMovimentoCaixa()
-                    If Not IncluiMovimentoCaixa() Then
-                        MessageBox.Show("Não foi possível incluir este registro no Caixa!", "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    If ExcluiMovimentoCaixa() Then
+                        If Not IncluiMovimentoCaixa() Then
+                            MessageBox.Show("Não foi possível incluir este registro no Caixa!", "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
                     End If
                     Call AtualizaTabela()
                     If MovimentoDocumentoEmissao.Alterar(gEmpresa, lData, CShort(lCodigoCliente), lNumeroDocumento) Then
