@@ -247,7 +247,7 @@ Public Class MovimentoCustodiaCheque
             .NullText = ""
             .Format = "dd/MM/yyyy"
             .Alignment = HorizontalAlignment.Center
-            .ReadOnly = False
+            .ReadOnly = True
         End With
         lTableStyle.GridColumnStyles.Add(TableColumn)
 
