@@ -34,6 +34,7 @@ Friend Class MovimentoDespesa
     Private lPeriodoAnterior As Short
     Private lValorAnterior As Decimal
     Private lFornecedorAnterior As Decimal
+    Private lTipoMovimentoAnterior As Short
     Private lCxData As Date
     Private lCxPeriodo As String
     Private lCxTipoMovimento As Short
@@ -213,6 +214,7 @@ Friend Class MovimentoDespesa
         If IsDBNull(BaixaPagar.NumeroMovimentoCaixa) Then
             BaixaPagar.NumeroMovimentoCaixa = 0
         End If
+        BaixaPagar.NumeroMovimentoCaixaBaixa = 0
         If IsDBNull(BaixaPagar.NumeroMovimentoCaixaBaixa) Then
             BaixaPagar.NumeroMovimentoCaixaBaixa = 0
         End If
@@ -230,6 +232,7 @@ Friend Class MovimentoDespesa
         lPeriodoAnterior = MovDespesaCaixa.Periodo
         lValorAnterior = MovDespesaCaixa.Valor
         lFornecedorAnterior = MovDespesaCaixa.CodigoFornecedor
+        lTipoMovimentoAnterior = MovDespesaCaixa.TipoMovimento
         txt_registro.Text = MovDespesaCaixa.Registro
         lbl_data_digitacao.Text = VB6.Format(MovDespesaCaixa.DataDigitacao, "dd/mm/yyyy")
         txtData.Text = fMascaraData(MovDespesaCaixa.DataMovimento)
@@ -306,7 +309,7 @@ Friend Class MovimentoDespesa
     ''' keeps them. Failures are only shown, and the caller carries on.
     ''' </summary>
     Private Sub ExcluiMovimentoCaixa()
-        If (cboTipoMovimento.SelectedValue = 4) Then
+        If (lTipoMovimentoAnterior = 4) Then
             If MovimentoFinanceiro.LocalizarCodigo(gEmpresa, lData, lNumeroMovimentoCaixa) Then
                 lCxDataDigitacao = MovimentoFinanceiro.DataDigitacao
                 lCxHoraDigitacao = MovimentoFinanceiro.HoraDigitacao
@@ -470,7 +473,7 @@ Friend Class MovimentoDespesa
             cboTipoMovimento.SelectedValue = -1
             cboTipoMovimento.SelectedValue = -1
         End If
-        cboFornecedor.SelectedItem = 0
+        cboFornecedor.SelectedIndex = -1
         txt_valor.Text = ""
         txt_numero_documento.Text = ""
         cbo_conta.SelectedValue = 0
@@ -1106,6 +1109,7 @@ Friend Class MovimentoDespesa
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 46 Then
             KeyAscii = 44
+            eventArgs.KeyChar = Chr(KeyAscii)
         ElseIf KeyAscii = 13 Then
             KeyAscii = 0
             txt_numero_documento.Focus()
