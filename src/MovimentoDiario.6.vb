@@ -550,9 +550,19 @@ Partial Public Class MovimentoDiario
                     End If
                 Else 'Alteração
 
+                    ' The stored fuel type, cost and island are this row's own, read under its
+                    ' current key, so the stored values of another row are not compared or saved.
+                    Dim lMovLinha As New CadastroDLL.cMovimentoBomba With {.NomeTabela = MovBomba.NomeTabela}
+                    If CType(lMovLinha, CadastroDLL.cTabela).LocalizarCodigo(gEmpresa, lBombaData, lBombaPeriodo, lBombaNumeroSubCaixa, MovBomba.CodigoBomba) Then
+                        MovBomba.TipoCombustivel = lMovLinha.TipoCombustivel
+                        MovBomba.PrecoCusto = lMovLinha.PrecoCusto
+                        MovBomba.NumeroIlha = lMovLinha.NumeroIlha
+                    End If
+
                     ' On an edit the user chooses whether a differing fuel type in Bomba replaces
                     ' the one stored in the movement; No keeps the stored type.
-                    If MovBomba.TipoCombustivel = Bomba.TipoCombustivel Then
+                    If Not Bomba.LocalizarCodigo(gEmpresa, MovBomba.CodigoBomba) OrElse _
+                            MovBomba.TipoCombustivel = Bomba.TipoCombustivel Then
                     Else
                         If MessageBox.Show("O tipo de combustível do bico " & _
                                 MovBomba.CodigoBomba & " mudou!" & Chr(10) & _
@@ -571,7 +581,7 @@ Partial Public Class MovimentoDiario
 
                     ' Alterar locates the row by lBombaData, lBombaPeriodo and
                     ' lBombaNumeroSubCaixa, so these are overwritten with the screen values only
-                    ' after it succeeds.
+                    ' after the last row, when any row was saved.
                     If MovBomba.Alterar(gEmpresa, _
                                     lBombaData, _
                                     lBombaPeriodo, _
@@ -579,13 +589,15 @@ Partial Public Class MovimentoDiario
                                     MovBomba.CodigoBomba) Then
 
                         lRetorno = True
-                        lBombaData = CDate(txtBombaData.Text)
-                        lBombaPeriodo = Val(cboBombaPeriodo.Text)
-                        lBombaNumeroSubCaixa = Val(txtBombaNumeroSubCaixa.Text)
 
                     End If
                 End If
             Next lIndice
+            If lRetorno Then
+                lBombaData = CDate(txtBombaData.Text)
+                lBombaPeriodo = Val(cboBombaPeriodo.Text)
+                lBombaNumeroSubCaixa = Val(txtBombaNumeroSubCaixa.Text)
+            End If
         End If
         Return lRetorno
 
@@ -654,6 +666,10 @@ Partial Public Class MovimentoDiario
         ' The data member is the table name, so it changes with the LMC, ECF or plain table chosen
         ' on load.
         dtgBomba.SetDataBinding(MovBomba.MontaDS(lSQl), MovBomba.NomeTabela)
+        RemoveHandler dtgBomba.Controls(4).KeyPress, AddressOf dtgBomba_Preco_KeyPress
+        RemoveHandler dtgBomba.Controls(5).KeyPress, AddressOf dtgBomba_Abertura_KeyPress
+        RemoveHandler dtgBomba.Controls(6).KeyPress, AddressOf dtgBomba_Encerrante_KeyPress
+        RemoveHandler dtgBomba.Controls(6).Leave, AddressOf dtgBomba_Encerrante_Leave
         AddHandler dtgBomba.Controls(4).KeyPress, AddressOf dtgBomba_Preco_KeyPress
         AddHandler dtgBomba.Controls(5).KeyPress, AddressOf dtgBomba_Abertura_KeyPress
         AddHandler dtgBomba.Controls(6).KeyPress, AddressOf dtgBomba_Encerrante_KeyPress
