@@ -116,7 +116,7 @@ Partial Public Class MovimentoDiario
 			For i = 0 To lQtdTotal - 1
 				dtgBomba.CurrentRowIndex = i
 				BombaValidaCampos2 = False
-				If CShort(dtgBomba.Item(dtgBomba.CurrentRowIndex, 0)) <= 0 Then
+				If Val(dtgBomba.Item(dtgBomba.CurrentRowIndex, 0).ToString()) <= 0 Then
 					dtgBomba.CurrentCell = New DataGridCell(i, 0)
 					MessageBox.Show("Informe o código da bomba.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Exit For
@@ -132,7 +132,7 @@ Partial Public Class MovimentoDiario
 					dtgBomba.CurrentCell = New DataGridCell(i, 4)
 					MessageBox.Show("Informe o número do encerrante.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Exit For
-				ElseIf CShort(dtgBomba.Item(dtgBomba.CurrentRowIndex, 7)) <= 0 Then
+				ElseIf Val(dtgBomba.Item(dtgBomba.CurrentRowIndex, 7).ToString()) <= 0 Then
 					dtgBomba.CurrentCell = New DataGridCell(i, 7)
 					MessageBox.Show("Informe o número do tanque.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 					Exit For
@@ -160,7 +160,7 @@ Partial Public Class MovimentoDiario
 			Next i
 		End If
 		
-		If Not lExisteMovimento Then
+		If Not lExisteMovimento And lQtdTotal = 0 Then
 			BombaValidaCampos2 = True
 		End If
 	End Function
@@ -417,6 +417,7 @@ Partial Public Class MovimentoDiario
 			Next i
 		End If
 
+		RemoveHandler dtgTransferencia.CurrentCellChanged, AddressOf dtgTransferencia_CurCellChange
 		AddHandler dtgTransferencia.CurrentCellChanged, AddressOf dtgTransferencia_CurCellChange
 	End Sub
 
@@ -426,7 +427,6 @@ Partial Public Class MovimentoDiario
 	''' </summary>
 	Private Sub TransferenciaCriaColunasGrid(ByVal pNomeTabela As String)
 		Dim cmbcol1 As DataGridCombobox.DataGridComboBoxColumn
-		Dim lEstiloTabela As New DataGridTableStyle
 		lTableStyle = New DataGridTableStyle
 		lTableStyle.MappingName = pNomeTabela
 
@@ -452,7 +452,7 @@ Partial Public Class MovimentoDiario
 			.ColumnComboBox.DataSource = Produto.MontaDS("SELECT Codigo, Nome FROM Produto WHERE Inativo = " & preparaBooleano(False) & " ORDER BY Nome").Tables("Produto").DefaultView
 			.ColumnComboBox.DisplayMember = "Nome"
 			.ColumnComboBox.ValueMember = "Codigo"
-			lEstiloTabela.PreferredRowHeight = .ColumnComboBox.Height
+			lTableStyle.PreferredRowHeight = .ColumnComboBox.Height
 		End With
 		lTableStyle.GridColumnStyles.Add(cmbcol1)
 
