@@ -216,8 +216,8 @@ Partial Public Class MovimentoDiario
                 ' grid on the last row it checked.
                 dtgTransferencia.CurrentRowIndex = lI
                 bExiste = False
-                ' CShort of an empty or DBNull cell throws instead of failing the check.
-                If CShort(dtgTransferencia.Item(dtgTransferencia.CurrentRowIndex, 0)) <= 0 Then
+                ' An empty or DBNull cell reads as 0 and fails the check.
+                If Val(dtgTransferencia.Item(dtgTransferencia.CurrentRowIndex, 0).ToString()) <= 0 Then
                     dtgTransferencia.CurrentCell = New DataGridCell(lI, 0)
                     MessageBox.Show("Informe o código do produto.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     bOK = False
@@ -228,6 +228,7 @@ Partial Public Class MovimentoDiario
                     bOK = False
                     Exit For
                 ElseIf Not TransferenciaValidaCampos3(lI) Then
+                    bOK = False
                     dtgTransferencia.CurrentCell = New DataGridCell(lI, 2)
                     dtgTransferencia.Focus()
                     Exit For
@@ -402,6 +403,7 @@ Partial Public Class MovimentoDiario
             .DataSource = SuprimentoCaixa.MontaDS(lSQl).Tables("SuprimentoCaixa").DefaultView
             lTotal = SuprimentoCaixa.MontaDS(lSQl).Tables("SuprimentoCaixa").Rows.Count
         End With
+        RemoveHandler dtgSuprimentoCaixa.CurrentCellChanged, AddressOf dtgSuprimentoCaixa_CurCellChange
         AddHandler dtgSuprimentoCaixa.CurrentCellChanged, AddressOf dtgSuprimentoCaixa_CurCellChange
     End Sub
 
