@@ -425,7 +425,7 @@ Partial Public Class MovimentoDiario
         ' WParam holds the key code without modifier bits, so Enter combined with Shift or Ctrl
         ' also matches.
         If msg.WParam.ToInt32() = System.Windows.Forms.Keys.Enter Then
-            If dtgBomba.Focus Then
+            If dtgBomba.ContainsFocus Then
                 currentCell = dtgBomba.CurrentCell
                 ' In column 4, Enter is passed on as NumPad8 instead of Enter. All other keys and
                 ' cells keep their own keyData.
