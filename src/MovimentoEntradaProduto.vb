@@ -227,6 +227,15 @@ Public Class MovimentoEntradaProduto
             'Inicia gravação, caso seja alteração exclui registros anteriores e depois grava
             If lOpcao = 2 Then
                 GravaAuditoria(1, Me.Name, 10, " De: Data:" & fMascaraData(EntradaProdutoCabecalho.DataEntrada) & " Documento:" & EntradaProdutoCabecalho.NumeroDocumento)
+                If CDate(txtDataEntrada.Text) <> lDataEntrada Or Trim(txtNumeroDocumento.Text) <> Trim(lNumeroDocumento) Then
+                    If EntradaProdutoCabecalho.LocalizarCodigo(gEmpresa, txtDataEntrada.Text, txtNumeroDocumento.Text) Then
+                        MessageBox.Show("Documento de entrada existente!", "Duplicidade de Registro!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+                        If EntradaProdutoCabecalho.LocalizarCodigo(gEmpresa, lDataEntrada, lNumeroDocumento) Then
+                            AtualizaTela()
+                        End If
+                        Exit Function
+                    End If
+                End If
                 'Exclui cabeçalho, devolve quantidade ao saldo, exclui itens de entrada
                 If EntradaProdutoCabecalho.Excluir(gEmpresa, lDataEntrada, lNumeroDocumento) Then
                     If EstornaEstoque() Then
@@ -1013,7 +1022,7 @@ Public Class MovimentoEntradaProduto
             For Lp = 0 To lQtdLinhas - 1
                 dtgDados.CurrentRowIndex = Lp
                 mFlagGravar = False
-                If CShort(dtgDados.Item(dtgDados.CurrentRowIndex, 0)) <= 0 Then
+                If IsDBNull(dtgDados.Item(dtgDados.CurrentRowIndex, 0)) OrElse CShort(dtgDados.Item(dtgDados.CurrentRowIndex, 0)) <= 0 Then
                     dtgDados.CurrentCell = New DataGridCell(Lp, 0)
                     MessageBox.Show("Informe o código do produto.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     mFlagOk = False
