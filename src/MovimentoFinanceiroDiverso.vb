@@ -213,7 +213,7 @@ Friend Class MovimentoFinanceiroDiverso
         lSQl = lSQl & " FROM MovimentoFinanceiro, LancamentoFinanceiro"
         lSQl = lSQl & " WHERE MovimentoFinanceiro.Empresa = " & gEmpresa
         lSQl = lSQl & " AND MovimentoFinanceiro.Data = " & preparaData(lData)
-        lSQl = lSQl & " AND MovimentoFinanceiro.[Codigo do Lancamento Financeiro] = " & lCxCodigoLancamentoFinanceiro
+        If lCxCodigoPortadorFinanceiro > 0 Then lSQl = lSQl & " AND MovimentoFinanceiro.[Codigo do Lancamento Financeiro] = " & lCxCodigoLancamentoFinanceiro
         ' The join is written in the WHERE clause, so movements whose launch code has no
         ' LancamentoFinanceiro row are left out of the grid.
         lSQl = lSQl & " AND LancamentoFinanceiro.Codigo = MovimentoFinanceiro.[Codigo do Lancamento Financeiro]"
@@ -496,6 +496,7 @@ Friend Class MovimentoFinanceiroDiverso
         Call GravaAuditoria(1, Me.Name, 9, "")
         If lCxCodigoPortadorFinanceiro > 0 Then
             call btnSair_Click(btnSair, new System.EventArgs())
+            Exit Sub
         End If
         lOpcao = 0
         LimpaTela()
@@ -651,6 +652,7 @@ Friend Class MovimentoFinanceiroDiverso
                 If lOpcao = 1 Then ' inclusao
 
                     AtualizaTabela()
+                    If Not LancamentoFinanceiro.LocalizarCodigo(lCxCodigoLancamentoFinanceiro) Then Exit Sub
                     ' Logged before Incluir, so failed attempts are recorded too.
                     GravaAuditoria(2, Me.Name, 10, "Dt:" & lblData.Text & " Vlr:" & txtValor.Text)
 
@@ -674,6 +676,7 @@ Friend Class MovimentoFinanceiroDiverso
                 ElseIf lOpcao = 2 Then ' alteracao
 
                     AtualizaTabela()
+                    If Not LancamentoFinanceiro.LocalizarCodigo(lCxCodigoLancamentoFinanceiro) Then Exit Sub
                     ' The old and new values are logged as a "De:"/"Para:" pair, both before
                     ' Alterar runs.
                     GravaAuditoria(1, Me.Name, 10, "De: Dt:" & CStr(lData) & " Vlr:" & Format(lValorAnterior, "###,###,##0.00"))
