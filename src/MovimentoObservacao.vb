@@ -145,8 +145,8 @@ Friend Class MovimentoObservacao
         btnCancelar.Visible = True
     End Sub
     Private Sub LimpaTela()
-        cboTipoObservacao.SelectedValue = -1
-        cboTipoObservacao.SelectedValue = -1
+        cboTipoObservacao.SelectedIndex = -1
+        cboCadastro.SelectedIndex = -1
         txtObservacao.Text = ""
     End Sub
     Private Sub PreencheCboTipoObservacao()
@@ -238,8 +238,8 @@ Friend Class MovimentoObservacao
         If MessageBox.Show("Deseja excluir este registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
             ' Only the first 30 characters of the note go into the audit text.
             gravaauditoria(1, Me.Name, 10, "Tipo:" & cboTipoObservacao.Text & " Item Tabela:" & cboCadastro.Text & " Obs:" & VB.Mid(txtObservacao.Text, 1, 30))
-            ' The delete key is read from the combos as they stand, not from the remembered key.
-            If h.Excluir(gEmpresa, Val(VB.Mid(cboTipoObservacao.Text, 1, 1)), Val(cboCadastro.SelectedValue)) = True Then
+            ' The delete key is the remembered key of the displayed record, not the combos as they stand.
+            If h.Excluir(gEmpresa, lCodigoObservacao, lCodigoTabela) = True Then
                 Call LimpaTela()
                 ' After a delete, jump to the last record of the remembered type. If none is left,
                 ' only New and Exit stay available.
