@@ -323,7 +323,7 @@ Partial Public Class MovimentoOrdemCompra
         ValidaCampos = 0
         If txtNumeroOrdem.Text = "" Then
             MessageBox.Show("Informe o número da ordem de compra.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            txtData.Focus()
+            txtNumeroOrdem.Focus()
             Exit Function
         End If
         If Not IsDate(txtData.Text) Then
@@ -378,6 +378,7 @@ Partial Public Class MovimentoOrdemCompra
 
         ' Printed in bold; the font is set back to regular at the end, so later printing is not
         ' left in bold.
+        If FontNormal IsNot Nothing Then FontNormal.Dispose()
         FontNormal = New Font("Verdana", 10, FontStyle.Bold)
 
         ImprimeTexto(txtData.Text, FontNormal, lMargemE + 35, lMargemE + 65, lMargemS + 15, "C")
@@ -420,6 +421,7 @@ Partial Public Class MovimentoOrdemCompra
         ImprimeTexto(txtTaxas.Text, FontNormal, lMargemE + 121, lMargemE + lLargura, lMargemS + 146, "D")
         ImprimeTexto(txtObservacaoPagamento.Text, FontNormal, lMargemE + 10, lMargemE + lLargura, lMargemS + 151, "E")
 
+        FontNormal.Dispose()
         FontNormal = New Font("Verdana", 10, FontStyle.Regular)
     End Sub
 
