@@ -154,6 +154,7 @@ Partial Public Class MovimentoOrdemCompra
         'Retira o tamanho reduzido da tela do PrintPreview
         PViewer.WindowState = FormWindowState.Maximized
         PViewer.ShowDialog()
+        PViewer.Dispose()
     End Sub
 
     Private Sub btnNovo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNovo.Click
