@@ -91,6 +91,9 @@ Partial Public Class MovimentoOrdemCompra : Inherits System.Windows.Forms.Form
             If Not (components Is Nothing) Then
                 components.Dispose()
             End If
+            FontTitulo.Dispose()
+            FontNormal.Dispose()
+            lPenaDesenho.Dispose()
         End If
         ' The base call runs on both paths so the form's own handle and child controls are always
         ' released.
