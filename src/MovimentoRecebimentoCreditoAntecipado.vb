@@ -33,6 +33,9 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 	Private lCxHoraDigitacao As Date
 	Private lCxFinanceiro As Boolean
 	Private lCxPortadorFinanceiro As Short = 1
+	Private lDataDocumentoEmissao As Date
+	Private lDocumentoInicialEmissao As Integer
+	Private lDocumentoFinalEmissao As Integer
 
 	Private Cliente As New CadastroDLL.cCliente
 	Private Configuracao As New CadastroDLL.cConfiguracao
@@ -196,6 +199,9 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 		lCodigoCliente = MovimentoCreditoAntecipado.CodigoCliente
 		lNumeroDocumento = MovimentoCreditoAntecipado.NumeroDocumento
 		lValor = MovimentoCreditoAntecipado.Valor
+		lDataDocumentoEmissao = MovimentoCreditoAntecipado.Data
+		lDocumentoInicialEmissao = CInt(MovimentoCreditoAntecipado.NumeroInicialDocumentoFracionado)
+		lDocumentoFinalEmissao = CInt(MovimentoCreditoAntecipado.NumeroFinalDocumentoFracionado)
 
 		txtDataRecebimento.Text = Format(MovimentoCreditoAntecipado.Data, "dd/MM/yyyy")
 		txtCliente.Text = CStr(MovimentoCreditoAntecipado.CodigoCliente)
@@ -242,16 +248,16 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 	End Sub
 
 	''' <summary>
-	''' Only the client is passed in. The date and the voucher range are read from the text boxes as
-	''' they stand at call time, so callers must run this before LimpaTela.
+	''' Only the client is passed in. The date and the voucher range are those of the record last
+	''' shown by AtualizaTela.
 	''' </summary>
 	Private Sub DeletaMovimentoDocumentoEmissao(ByVal pCodigoCliente As Short)
 		Dim lNumeroDocumento As Integer
 
 		' Inclusive range; nothing is deleted when the final number is below the initial one. A
 		' failed delete only shows a message and the loop carries on.
-		For lNumeroDocumento = CInt(txtDocumentoInicial.Text) To CInt(txtDocumentoFinal.Text)
-			If Not MovimentoDocumentoEmissao.Excluir(gEmpresa, txtDataRecebimento.Text, pCodigoCliente, lNumeroDocumento) Then
+		For lNumeroDocumento = lDocumentoInicialEmissao To lDocumentoFinalEmissao
+			If Not MovimentoDocumentoEmissao.Excluir(gEmpresa, lDataDocumentoEmissao, pCodigoCliente, lNumeroDocumento) Then
 				MessageBox.Show("Erro ao excluir", "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
 			End If
 		Next 
@@ -462,7 +468,7 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 	Private Sub cmd_excluir_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_excluir.Click
 		Call GravaAuditoria(1, Me.Name, 4, "")
 
-		If CInt(txtNumero.Text) > 0 Then
+		If Val(txtNumero.Text) > 0 Then
 			If MessageBox.Show("Deseja excluir este registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 				Call GravaAuditoria(1, Me.Name, 10, "Dt:" & txtDataRecebimento.Text & " Cli:" & txtCliente.Text & " N.Doc:" & txtNumero.Text & " Vlr:" & txtValor.Text)
 				If MovimentoCreditoAntecipado.Excluir(gEmpresa, txtDataRecebimento.Text, txtCliente.Text, txtNumero.Text) Then
@@ -472,8 +478,8 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
                     Else
                         MessageBox.Show("Não foi possível excluir o registro financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
-                    ' This must run before LimpaTela, because it reads the voucher range and date
-                    ' from the text boxes. It runs even when the financial delete failed.
+                    ' This runs before LimpaTela and uses the voucher range and date of the shown
+                    ' record. It runs even when the financial delete failed.
                     DeletaMovimentoDocumentoEmissao(CShort(txtCliente.Text))
                     LimpaTela()
                     If MovimentoCreditoAntecipado.LocalizarUltimo(gEmpresa) Then
@@ -502,17 +508,16 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 		LimpaTela()
 		Call Inclui()
 		frmDados2.Enabled = True
-		' Outside cash mode lCxData is never assigned, so this fills in the Date default,
-		' 01/01/0001.
-		txtDataRecebimento.Text = Format(lCxData, "dd/MM/yyyy")
+		' Outside cash mode lCxData is never assigned, so today's date is filled in instead.
+		txtDataRecebimento.Text = Format(IIf(lCxFinanceiro, lCxData, Today), "dd/MM/yyyy")
 		txtCliente.Focus()
 
 	End Sub
 
 	''' <summary>
-	''' Saves the form. On insert the financial entry is written first, then the credit record, then
-	''' the vouchers. A failed financial insert only shows a warning, and the credit record is still
-	''' written. The Finally block always runs. It reloads by lData, lCodigoCliente and
+	''' Saves the form. On insert the credit record is written first, then the financial entry, then
+	''' the vouchers. A failed financial insert only shows a warning, and the credit record is
+	''' kept. The Finally block always runs. It reloads by lData, lCodigoCliente and
 	''' lNumeroDocumento. If that record is found, the window closes whether this was an insert or a
 	''' change.
 	''' </summary>
@@ -524,12 +529,12 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
                 Call AtivaBotoes()
                 If lOpcao = 1 Then
                     Call GravaAuditoria(1, Me.Name, 10, "Dt:" & txtDataRecebimento.Text & " Cli:" & txtCliente.Text & " N.Doc:" & txtNumero.Text & " Vlr:" & txtValor.Text)
-                    If Not IncluiMovimentoFinanceiro() Then
-                        MessageBox.Show("Não foi possível incluir este registro no Caixa!", "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                    End If
 
                     AtualizaTabela()
                     If MovimentoCreditoAntecipado.Incluir() Then
+                        If Not IncluiMovimentoFinanceiro() Then
+                            MessageBox.Show("Não foi possível incluir este registro no Caixa!", "Erro de Integridade.", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
                         ' The keys are updated only after a successful insert. On failure the
                         ' Finally lookup still uses the previous keys.
                         lData = txtDataRecebimento.Text
@@ -594,6 +599,7 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 
         Dim MovimentoCreditoAntecipadoPesquisa As New consulta_vale_abastecimento_recebido
         MovimentoCreditoAntecipadoPesquisa.ShowDialog()
+        MovimentoCreditoAntecipadoPesquisa.Dispose()
 
         ' The search dialog hands back date, client and number in gString fields 1 to 3. An empty
         ' gString means nothing was picked.
