@@ -394,7 +394,7 @@ Public Class RecebeDadosEmail
         vDtTabela = vDs.Tables(0)
         If vDtTabela.Rows.Count > 0 Then
             vSbSqlCabecalho.Append("INSERT INTO ")
-            vSbSqlCabecalho.Append(vDtTabela.TableName)
+            vSbSqlCabecalho.Append(pNomeTabela)
             vSbSqlCabecalho.Append(" ( ")
 
             For vColuna = 0 To vDtTabela.Columns.Count - 1
@@ -436,6 +436,8 @@ Public Class RecebeDadosEmail
                         Else
                         End If
                         MessageBox.Show(lMensagem, "Dados fora do contexto!", MessageBoxButtons.OK, MessageBoxIcon.Stop)
+                        conn.Close()
+                        conn.Dispose()
                         Exit Function
                     End If
                 Next
@@ -461,6 +463,11 @@ Public Class RecebeDadosEmail
                             GravaAuditoria(1, Me.Name, 22, lMensagem)
                             MessageBox.Show(Me.lMensagem, "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Warning)
                         End If
+                    Else
+                        conn.Close()
+                        conn.Dispose()
+                        vDs.Dispose()
+                        Exit Function
                     End If
                 End If
             End If
