@@ -402,10 +402,19 @@ Public Class RecebimentoCaixa
             MovimentoFinanceiro.DataAlteracao = CDate("00:00:00")
             MovimentoFinanceiro.HoraAlteracao = CDate("00:00:00")
 
-            ' Only the shift's main entry is inside this transaction. The audit record and the
-            ' "received by finance" flag are written after the commit, outside it.
+            ' The shift's main entry and the "received by finance" flag are inside this
+            ' transaction. The audit record is written after the commit, outside it.
             Conectar.IniciaTransacao()
             If MovimentoFinanceiro.Incluir() Then
+                ' This flags the shift as received before the main entry is committed. Arguments
+                ' are passed as company, date, "NF", Periodo, Ilha, employee, movement type, True,
+                ' with Periodo before Ilha. If this fails, the entry is rolled back and the
+                ' function returns False.
+                If Not AberturaCaixa.RecebeCaixaFinanceiro(Val(dtgDados(pLinha, 8)), dtgDados(pLinha, 1), "NF", Val(dtgDados(pLinha, 3)), Val(dtgDados(pLinha, 2)), Val(dtgDados(pLinha, 9)), Val(dtgDados(pLinha, 4)), True) Then
+                    Conectar.DesfazTransacao()
+                    MessageBox.Show("Não foi possível alterar a Abertura de Caixa para Recebido Pelo Financeiro", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Function
+                End If
                 Conectar.ConfirmaTransacao()
                 GravaAuditoria(1, Me.Name, 10, "Dt:" & MovimentoFinanceiro.Data & " Portador:" & _
                                                        MovimentoFinanceiro.CodigoPortador & " Per:" & _
@@ -413,14 +422,6 @@ Public Class RecebimentoCaixa
                                                        MovimentoFinanceiro.NumeroDocumento & " Vlr:" & _
                                                        MovimentoFinanceiro.Valor)
                 IncluiMovimentoFinanceiro = True
-                ' This flags the shift as received once its main entry is committed. Arguments are
-                ' passed as company, date, "NF", Periodo, Ilha, employee, movement type, True,
-                ' with Periodo before Ilha. If this fails, only a message is shown. The function
-                ' still returns True, so the caller still posts the extra entries and counts the
-                ' shift.
-                If Not AberturaCaixa.RecebeCaixaFinanceiro(Val(dtgDados(pLinha, 8)), dtgDados(pLinha, 1), "NF", Val(dtgDados(pLinha, 3)), Val(dtgDados(pLinha, 2)), Val(dtgDados(pLinha, 9)), Val(dtgDados(pLinha, 4)), True) Then
-                    MessageBox.Show("Não foi possível alterar a Abertura de Caixa para Recebido Pelo Financeiro", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                End If
 
             Else
                 Conectar.DesfazTransacao()
@@ -536,6 +537,9 @@ Public Class RecebimentoCaixa
         Dim a As Int16
         Dim l_linha As String
         Dim lHistorico As String
+        Dim lContaDebitoPadrao As String
+        Dim lContaCreditoPadrao As String
+        Dim lCodigoHistoricoPadrao As Int16
 
         IncluiMovimentoFinanceiroFaltaCaixa = False
 
@@ -567,8 +571,14 @@ Public Class RecebimentoCaixa
 
             lDsSobraFalta = AberturaCaixa.MontaDS(lSQL)
             lDvSobraFalta = lDsSobraFalta.Tables(0).DefaultView
+            lContaDebitoPadrao = lContaDebito
+            lContaCreditoPadrao = lContaCredito
+            lCodigoHistoricoPadrao = lCodigoHistorico
 
             For a = 0 To lDvSobraFalta.Count - 1
+                lContaDebito = lContaDebitoPadrao
+                lContaCredito = lContaCreditoPadrao
+                lCodigoHistorico = lCodigoHistoricoPadrao
 
                 MovimentoFinanceiro.Empresa = Val(dtgDados(pLinha, 8))
                 MovimentoFinanceiro.Data = lDvSobraFalta.Item(a)("Data")
@@ -580,8 +590,8 @@ Public Class RecebimentoCaixa
                 End If
                 lHistorico = lDvSobraFalta.Item(a)("Observacao")
                 ' Within the loop, each row can switch accounts again by its own type: "F" uses
-                ' the "FALTA DE CAIXA" setting and "V" uses "DESPESAS C/ PESSOAL". Either lookup
-                ' changes nothing when the setting is absent.
+                ' the "FALTA DE CAIXA" setting and "V" uses "DESPESAS C/ PESSOAL". When the
+                ' setting is absent, the row uses the accounts set before the loop.
                 If lDvSobraFalta.Item(a)("Tipo de Movimento") = "F" Then
                     If IntegracaoCaixa.LocalizarNome(gEmpresa, "FALTA DE CAIXA") Then
                         lContaDebito = IntegracaoCaixa.ContaDebito
