@@ -465,7 +465,7 @@ Public Class TefEmissaoExtratoCliente
     Private Sub Relatorio()
 
         ' Cria o objeto para pre-visualização da impressao.
-        Dim prnPreview As New PrintPreviewDialog
+        Dim prnPreview As PrintPreviewDialog
         Dim prn As New System.Drawing.Printing.PrintDocument
 
         ' The preview renders every page by raising PrintPage, so LoopRelatorio runs once per
@@ -482,6 +482,8 @@ Public Class TefEmissaoExtratoCliente
             .Text = "RELAÇÃO DE CARTÃO DE CRÉDITO"
             .ShowDialog()
         End With
+        prnPreview.Dispose()
+        prn.Dispose()
 
     End Sub
 
@@ -575,6 +577,9 @@ Public Class TefEmissaoExtratoCliente
                 ' Both date bounds are inclusive.
                 lSQl &= "   AND MovimentoAutorizacao.[Data da Autorizacao] >= " & preparaData(CDate(txtDataInicial.Text))
                 lSQl &= "   AND MovimentoAutorizacao.[Data da Autorizacao] <= " & preparaData(CDate(txtDataFinal.Text))
+                If cboCliente.SelectedIndex > 0 Then
+                    lSQl &= "   AND MovimentoAutorizacao.[Codigo do Cliente] = " & CStr(CType(cboCliente.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem).ItemData)
+                End If
                 lSQl &= " GROUP BY [Data da Autorizacao], [Codigo do Cliente]"
                 lSQl &= " ORDER BY [Data da Autorizacao], [Codigo do Cliente]"
             Else
@@ -593,6 +598,9 @@ Public Class TefEmissaoExtratoCliente
                 lSQl &= "   AND MovimentoAutorizacao.Aprovado = " & preparaTexto("CRT-APROVADO")
                 lSQl &= "   AND MovimentoAutorizacao.[Data da Autorizacao] >= " & preparaData(CDate(txtDataInicial.Text))
                 lSQl &= "   AND MovimentoAutorizacao.[Data da Autorizacao] <= " & preparaData(CDate(txtDataFinal.Text))
+                If cboCliente.SelectedIndex > 0 Then
+                    lSQl &= "   AND MovimentoAutorizacao.[Codigo do Cliente] = " & CStr(CType(cboCliente.SelectedItem, Microsoft.VisualBasic.Compatibility.VB6.ListBoxItem).ItemData)
+                End If
                 ' The client and card breaks in LoopDados depend on this ordering keeping each
                 ' client's rows, and each card holder's rows, together.
                 lSQl &= " ORDER BY Cliente.[Nome Fantasia], UsuarioCartao.Nome, MovimentoAutorizacao.[Data da Autorizacao]"
