@@ -8,6 +8,7 @@ Partial Friend Class bradeza_calendario
     Private l_data_i As Date
     Private l_data_f As Date
     Private l_qtd_click As Short
+    Private l_icones As New System.Collections.Generic.Dictionary(Of String, Image)
 
     ''' <summary>
     ''' Selects the combo items whose ItemData matches. When nothing matches, the previous
@@ -52,6 +53,13 @@ Partial Friend Class bradeza_calendario
         Next l_cont
     End Sub
 
+    Private Function CarregaIcone(ByVal x_caminho As String) As Image
+        If Not l_icones.ContainsKey(x_caminho) Then
+            l_icones.Add(x_caminho, Image.FromFile(x_caminho))
+        End If
+        Return l_icones(x_caminho)
+    End Function
+
     ''' <summary>
     ''' Lays out the month on 42 buttons (6 rows of 7). Indexes 1, 8, 15… fall in the Dom column
     ''' and get the red icon; 7, 14, 21… fall in the Sab column and get the blue one. These icon
@@ -70,10 +78,10 @@ Partial Friend Class bradeza_calendario
             cmd_dia(l_cont).Visible = True
             cmd_dia(l_cont).Image = Nothing
             If (l_cont = 1 Or l_cont = 8 Or l_cont = 15 Or l_cont = 22 Or l_cont = 29 Or l_cont = 36) Then
-                cmd_dia(l_cont).Image = Image.FromFile("\vb5\sgp\icons\dia_vermelho.bmp")
+                cmd_dia(l_cont).Image = CarregaIcone("\vb5\sgp\icons\dia_vermelho.bmp")
             End If
             If (l_cont = 7 Or l_cont = 14 Or l_cont = 21 Or l_cont = 28 Or l_cont = 35 Or l_cont = 42) Then
-                cmd_dia(l_cont).Image = Image.FromFile("\vb5\sgp\icons\dia_azul.bmp")
+                cmd_dia(l_cont).Image = CarregaIcone("\vb5\sgp\icons\dia_azul.bmp")
             End If
         Next l_cont
         ' Format "w" gives 1 for Sunday, so a month starting on a Wednesday gives 4 - 1 = 3,
@@ -94,13 +102,13 @@ Partial Friend Class bradeza_calendario
             If (Val(VB6.Format(cmd_data_inicial.Text, "mm")) = VB6.GetItemData(cbo_mes, cbo_mes.SelectedIndex) And _
                 Val(VB6.Format(cmd_data_inicial.Text, "yyyy")) = VB6.GetItemData(cbo_ano, cbo_ano.SelectedIndex)) Then
                 If Val(cmd_dia(l_cont).Text) = Val(VB6.Format(cmd_data_inicial.Text, "dd")) Then
-                    cmd_dia(l_cont).Image = Image.FromFile("\vb5\sgp\icons\dia_inicial.bmp")
+                    cmd_dia(l_cont).Image = CarregaIcone("\vb5\sgp\icons\dia_inicial.bmp")
                 End If
             End If
             If (Val(VB6.Format(cmd_data_final.Text, "mm")) = VB6.GetItemData(cbo_mes, cbo_mes.SelectedIndex) And _
                 Val(VB6.Format(cmd_data_final.Text, "yyyy")) = VB6.GetItemData(cbo_ano, cbo_ano.SelectedIndex)) Then
                 If Val(cmd_dia(l_cont).Text) = Val(VB6.Format(cmd_data_final.Text, "dd")) Then
-                    cmd_dia(l_cont).Image = Image.FromFile("\vb5\sgp\icons\dia_final.bmp")
+                    cmd_dia(l_cont).Image = CarregaIcone("\vb5\sgp\icons\dia_final.bmp")
                 End If
             End If
         Next l_cont
