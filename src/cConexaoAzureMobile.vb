@@ -121,6 +121,7 @@ Public Class cConexaoAzureMobile
         Catch
 
             MessageBox.Show(Err.Description, "Erro: ExecutaComandoSQL", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            lRetorno = -1
 
         Finally
 
