@@ -13,7 +13,7 @@ Public Class cEnviaEmail
     Dim lMensagem As String
     Dim strResponse As String
     Dim myThread As Thread
-    Dim myTcpClient As New TcpClient
+    Dim myTcpClient As TcpClient
     Dim myNetworkStream As NetworkStream
     Dim lStringRetorno As String = ""
 
@@ -52,15 +52,16 @@ Public Class cEnviaEmail
 
             Try
                 'Connect the tcp client, 587 is the SMTP port.
+                myTcpClient = New TcpClient
                 myTcpClient.Connect(lServidorPOP3, 587)
                 'Set the network stream.
                 myNetworkStream = myTcpClient.GetStream()
 
                 Dim NumberOfBytes As Long = myTcpClient.ReceiveBufferSize
                 Dim bytesToSend(NumberOfBytes) As Byte
-                myNetworkStream.Read(bytesToSend, 0, NumberOfBytes)
+                Dim lidos As Integer = myNetworkStream.Read(bytesToSend, 0, NumberOfBytes)
 
-                strResponse = strResponse + Encoding.UTF8.GetString(bytesToSend) & _
+                strResponse = Encoding.UTF8.GetString(bytesToSend, 0, lidos) & _
                               vbCrLf
                 lStringRetorno = lStringRetorno & strResponse
 
@@ -132,12 +133,12 @@ Public Class cEnviaEmail
 
             Dim NumberOfBytes As Long = myTcpClient.ReceiveBufferSize
             bytesToSend = New Byte(NumberOfBytes) {}
-            myNetworkStream.Read(bytesToSend, 0, bytesToSend.Length)
+            Dim lidos As Integer = myNetworkStream.Read(bytesToSend, 0, bytesToSend.Length)
 
-            lStringRetorno = lStringRetorno & Encoding.UTF8.GetString(bytesToSend) & _
+            lStringRetorno = lStringRetorno & Encoding.UTF8.GetString(bytesToSend, 0, lidos) & _
                           vbCrLf
         Catch ex As Exception
-
+            Throw
         End Try
 
     End Sub
