@@ -77,8 +77,8 @@ Public Class cRecebeEmail
             MessageBox.Show("Não foi possível gravar o arquivo em anexo no disco!", "Erro de Gravação.", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End Try
 
-        lLeitor.Close()
-        lConexao.Close()
+        If lLeitor IsNot Nothing Then lLeitor.Close()
+        If lConexao IsNot Nothing Then lConexao.Close()
 
     End Function
 
@@ -119,9 +119,9 @@ Public Class cRecebeEmail
                     Me.FinalizaEmail()
                     GoTo NoEmails
                 End If
+                Me.FinalizaEmail()
+                VerificaEmailNovo = True
             End If
-            Me.FinalizaEmail()
-            VerificaEmailNovo = True
         End If
 NoEmails:
     End Function
@@ -169,10 +169,12 @@ NoEmails:
             lConnect.Open()
             lCommand.ExecuteNonQuery()
             lConnect.Close()
+            GravaImagem = True
         Catch ex As Exception
             MessageBox.Show(ex.ToString, "Erro", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
             lFile.Close()
+            lConnect.Close()
         End Try
 
     End Function
@@ -227,6 +229,7 @@ NoEmails:
         Me.lSR = New IO.StreamReader(Me.lNS)
         Me.lSW = New IO.StreamWriter(Me.lNS)
 
+        Try
         If Me.lSR.ReadLine().StartsWith("-ERR") Then
             Throw New Exception("Conexão inválida!")
         End If
@@ -242,6 +245,10 @@ NoEmails:
         End If
 
         ConectaUsuario = True
+        Catch ex As Exception
+            MessageBox.Show(ex.Message, "Erro na Conexão!", MessageBoxButtons.OK)
+            Me.lClienteTCP.Close()
+        End Try
 Fim:
     End Function
 
@@ -307,6 +314,7 @@ Fim:
                             Me.EmailRecebido.EmailRemetente = Trim(lLinhas(2))
                         Else
                             lLinhas = lLinha.Split(New Char() {"<"c})
+                            If lLinhas.Length < 2 Then lLinhas = New String() {"", Strings.Mid(lLinha, 6)}
                             lLinhas(1) = lLinhas(1).Replace(">", "")
                             Me.EmailRecebido.Remetente = "NAO IDENTIFICADO"
                             Me.EmailRecebido.EmailRemetente = Trim(lLinhas(1))
@@ -344,12 +352,14 @@ Fim:
                             'Verifica se tem o ")" e colchetes, nas versões de GoDaddy, pode conter um "[" ou ")"
                             lLinhas = lLinha.Split(New Char() {")"c})
 
-                            If lLinhas(1).Length > 0 Then
+                            If lLinhas.Length < 2 Then
+                                'Linha sem ")", não traz o IP do remetente
+                            ElseIf lLinhas(1).Length > 0 Then
                                 'Retira a última parte da String
                                 lLinha = Strings.Mid(Strings.Trim(lLinhas(1)), 2, Len(Strings.Trim(lLinhas(1))) - 1)
                                 If Len(lLinha) > 15 Then
                                     lLinhas = lLinha.Split(New Char() {"@"c})
-                                    Me.EmailRecebido.IPRemetente = lLinhas(2)
+                                    Me.EmailRecebido.IPRemetente = lLinhas(Math.Min(2, lLinhas.Length - 1))
                                 Else
                                     Me.EmailRecebido.IPRemetente = lLinha
                                 End If
@@ -422,7 +432,7 @@ Fim:
 
                             lParteArquivo = "4"
 
-                            lArquivoBinário = New FileStream("c:\" & lNomeArquivo, FileMode.OpenOrCreate, FileAccess.Write)
+                            lArquivoBinário = New FileStream("c:\" & lNomeArquivo, FileMode.Create, FileAccess.Write)
 
                             If (lTipoArquivo = "texto") Then
                                 lArquivoTexto = New StreamWriter(lArquivoBinário)
@@ -464,7 +474,7 @@ Fim:
 
             End While
 
-            If lParteArquivo = "6" Then
+            If lParteArquivo = "4" OrElse lParteArquivo = "5" OrElse lParteArquivo = "6" Then
                 If (lTipoArquivo = "texto") Then
                     lArquivoTexto.Flush()
                     lArquivoTexto.Close()
@@ -499,8 +509,9 @@ Fim:
 
             'Gravar Imagem e inclui o e-mail!
             If Me.EmailRecebido.Incluir() Then
-                Me.GravaImagem(lCodigoEmail, "c:\" & lNomeArquivo)
-                Call Me.DeletaEmail(pNumEmail)
+                If lNomeArquivo = "" OrElse CBool(Me.GravaImagem(lCodigoEmail, "c:\" & lNomeArquivo)) Then
+                    Call Me.DeletaEmail(pNumEmail)
+                End If
                 lMensagem = "cRecebeEmail: Email Recebido:" & Me.EmailRecebido.Remetente & "-" & lLinha
                 GravaAuditoria(1, "RecebeDadosEmail", 26, lMensagem)
                 lRecebido = True
@@ -603,6 +614,7 @@ Fim:
         Catch ex As Exception
 
         End Try
+        Me.lClienteTCP.Close()
         Me.lClienteTCP = Nothing
         Me.lNS = Nothing
         Me.lSR = Nothing
