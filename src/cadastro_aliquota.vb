@@ -278,6 +278,7 @@ Partial Friend Class cadastro_aliquota
                         AtualizaTela()
                         AtualizaDataGrid()
                     Else
+                        AtualizaDataGrid()
                         DesativaBotoes()
                         btnNovo.Enabled = True
                         btnSair.Enabled = True
@@ -308,9 +309,12 @@ Partial Friend Class cadastro_aliquota
             KeyAscii = 0
             If MessageBox.Show("Deseja realmente cadastrar esta alíquota na ECF?", "Cadastro de Alíquota na ECF", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 lBematechFiscal.AbrirPorta()
-                ' This sends txtAliquota as it stands, whether or not the record was saved.
-                lBematechFiscal.Inicializacao.ProgramarAliquota(fValidaValor(txtAliquota.Text), Bematech.Fiscal.ECF.Informacoes.Aliquota.TipoAliquota.ICMS)
-                lBematechFiscal.FecharPorta()
+                Try
+                    ' This sends txtAliquota as it stands, whether or not the record was saved.
+                    lBematechFiscal.Inicializacao.ProgramarAliquota(fValidaValor(txtAliquota.Text), Bematech.Fiscal.ECF.Informacoes.Aliquota.TipoAliquota.ICMS)
+                Finally
+                    lBematechFiscal.FecharPorta()
+                End Try
             End If
         End If
         If KeyAscii = 0 Then
