@@ -136,6 +136,7 @@ Friend Class cadastro_banco
                         Call AtualTela()
                         Call AtualizaMSFlexGrid()
                     Else
+                        Call AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
@@ -164,7 +165,7 @@ Friend Class cadastro_banco
             AtivaBotoes()
             If lOpcao = 1 Then 'Inclui
                 ' Prefixing "" keeps a Nothing value from reaching CShort. Conversion errors jump
-                ' to Erro_Cmd_OK and only show the message.
+                ' to Erro_Cmd_OK, which shows the message and returns to browse mode.
                 Banco.Codigo = CShort("" & txt_codigo.Text)
                 Banco.Nome = "" & txt_nome.Text
 
@@ -192,6 +193,15 @@ Friend Class cadastro_banco
         Exit Sub
 Erro_Cmd_OK:
         MsgBox(ErrorToString)
+        lOpcao = 0
+        If Banco.LocalizarCodigo(lCodigo) Then
+            Call AtualTela()
+        Else
+            LimpaTela()
+            DesativaBotoes()
+            cmd_novo.Enabled = True
+            cmd_sair.Enabled = True
+        End If
     End Sub
 
     ''' <summary>
