@@ -367,6 +367,11 @@ Partial Friend Class cadastro_cliente
 
             MessageBox.Show(ErrorToString())
 
+        Finally
+
+            If sArquivoStr IsNot Nothing Then sArquivoStr.Close()
+            If fsArquivo IsNot Nothing Then fsArquivo.Close()
+
         End Try
 
     End Sub
@@ -460,7 +465,7 @@ Partial Friend Class cadastro_cliente
                 ' When the trimmed phone has 11 characters, its first character is dropped and
                 ' characters 2-11 fill the field.
                 If Len(Trim(dvDados(lContdor).Item("Telefone"))) = 11 Then Mid(sLst_linha, 158, 10) = Mid(dvDados(lContdor).Item("Telefone"), 2, 10)
-                If Len(Trim(dvDados(lContdor).Item("Telefone"))) = 10 And Mid(dvDados(lContdor).Item("Telefone"), 1, 1) = "0" Then Mid(sLst_linha, 158, 9) = Mid(dvDados(lContdor).Item("Telefone"), 2, 9)
+                If Len(Trim(dvDados(lContdor).Item("Telefone"))) = 10 And Mid(dvDados(lContdor).Item("Telefone"), 1, 1) = "0" Then Mid(sLst_linha, 158, 10) = Mid(dvDados(lContdor).Item("Telefone"), 2, 9) & " "
                 ' A phone of two characters or fewer, empty included, becomes ten zeros.
                 If Len(Trim(dvDados(lContdor).Item("Telefone"))) <= 2 Then Mid(sLst_linha, 158, 10) = StrDup(10, "0") 'telefone
                 Mid(sLst_linha, 168, 8) = StrDup(8, "0")    'Limite de Crédito
@@ -492,6 +497,11 @@ Partial Friend Class cadastro_cliente
         Catch exError As Exception
 
             MessageBox.Show(ErrorToString())
+
+        Finally
+
+            If sArquivoStr IsNot Nothing Then sArquivoStr.Close()
+            If fsArquivo IsNot Nothing Then fsArquivo.Close()
 
         End Try
 
