@@ -493,10 +493,10 @@ Partial Friend Class cadastro_cliente
         frmCliente.ShowDialog()
 
         ' The search dialog returns its selection through gString, and an empty value means
-        ' nothing was chosen. CShort throws an OverflowException for codes above 32767.
+        ' nothing was chosen. The code is read as an Integer.
         If Len(gString) > 0 Then
 
-            lCodigo = CShort(RetiraGString(1))
+            lCodigo = CInt(RetiraGString(1))
 
             Cliente.LocalizarCodigo(lCodigo)
 
