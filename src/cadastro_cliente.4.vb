@@ -319,6 +319,7 @@ Partial Friend Class cadastro_cliente
 		
 		' Encoding.Default reads the file in the system ANSI code page.
 		sr = New IO.StreamReader(strArquivo, System.Text.Encoding.Default)
+		Try
 		
 		Do Until sr.Peek = -1
 			lTexto = sr.ReadLine
@@ -397,7 +398,9 @@ Partial Friend Class cadastro_cliente
 			End If
 		Loop
 		
-		sr.Close()
+		Finally
+			sr.Close()
+		End Try
 	End Sub
 	
 	''' <summary>
@@ -417,6 +420,7 @@ Partial Friend Class cadastro_cliente
 		End If
 		
 		sr = New IO.StreamReader(strArquivo, System.Text.Encoding.Default)
+		Try
 		
 		Do Until sr.Peek = -1
 			lTexto = sr.ReadLine
@@ -487,7 +491,9 @@ Partial Friend Class cadastro_cliente
 			End If
 		Loop
 		
-		sr.Close()
+		Finally
+			sr.Close()
+		End Try
 	End Sub
 	
 	''' <summary>
