@@ -78,8 +78,8 @@ End Sub
     End Sub
     Private Sub AtualizaTabela()
 
-        ' Errors here are only reported, not rethrown, so the caller goes on to Incluir or Alterar
-        ' with whatever was set.
+        ' Errors here are reported and then rethrown, so the caller does not go on to Incluir or
+        ' Alterar with whatever was set.
         Try
             If (lOpcao = 1) Then
                 ClienteConveniado.CodigoConveniado = txtCodigo.Text
@@ -89,6 +89,7 @@ End Sub
             ClienteConveniado.Nome = txtNome.Text
         Catch ex As Exception
             MessageBox.Show(ErrorToString(), "Erro na atualizaçao da tabela!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Throw
         End Try
     End Sub
     Private Sub AtualizaTela()
@@ -269,9 +270,10 @@ End Sub
                     Call AtualizaTabela()
                     ' Alterar gets the key saved before editing, so the stored row can be found
                     ' even when the screen values differ.
-                    If ClienteConveniado.Alterar(lCodigoConvenio, lCodigoConveniado) = False Then
+                    If ClienteConveniado.Alterar(lCodigoConvenio, lCodigoConveniado) Then
                         lCodigoConvenio = Val(cboConvenio.SelectedValue)
                         lCodigoConveniado = Val(txtCodigo.Text)
+                    Else
                         MessageBox.Show("Não foi possível alterar este registro!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
                     End If
                 End If
