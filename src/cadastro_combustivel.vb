@@ -165,6 +165,9 @@ Friend Class cadastro_combustivel
            If Bomba.LocalizarTipoCombustivel(gEmpresa, txt_codigo.Text) Then
                lPrecoCusto = Bomba.PrecoCusto
                lPrecoVenda = Bomba.PrecoVenda
+           Else
+               ValidaPrecoMedio = True
+               Exit Function
            End If
 
            If fValidaValor(txt_preco_medio.Text) < lPrecoCusto Then
@@ -239,6 +242,7 @@ Friend Class cadastro_combustivel
                            Call AtualizaTela()
                            Call AtualizaMSFlexGrid()
                        Else
+                           Call AtualizaMSFlexGrid()
                            Call DesativaBotoes()
                            cmd_novo.Enabled = True
                            cmd_sair.Enabled = True
@@ -302,6 +306,7 @@ Friend Class cadastro_combustivel
            Exit Sub
 trata_erro:
            MessageBox.Show(ErrorToString(), "Erro ao Atualizar", MessageBoxButtons.OK, MessageBoxIcon.Error)
+           If Not cmd_ok.Visible Then lOpcao = 0
        End Sub
 
        Private Sub cmd_primeiro_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_primeiro.Click
