@@ -199,6 +199,7 @@ Friend Class cadastro_composicao_caixa
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
@@ -264,6 +265,10 @@ Friend Class cadastro_composicao_caixa
 TrataErro:
 
         MsgBox(ErrorToString())
+        DesativaBotoes()
+        cmd_ok.Visible = True
+        cmd_cancelar.Visible = True
+        txt_codigo.Enabled = (lOpcao <> 2)
 
     End Sub
     Private Sub cmd_primeiro_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_primeiro.Click
