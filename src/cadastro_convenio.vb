@@ -213,6 +213,8 @@ Friend Class cadastro_convenio
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
+                        lCodigo = 0
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
