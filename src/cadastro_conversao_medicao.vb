@@ -37,12 +37,20 @@ Partial Friend Class cadastro_conversao_medicao
 	
 	Private Sub AtualizaTabela()
 		ConversaoMedicaoCombustivel.Empresa = gEmpresa
-		ConversaoMedicaoCombustivel.Medida = Val(txt_medida.Text)
+		ConversaoMedicaoCombustivel.Medida = ValorMedida()
 		ConversaoMedicaoCombustivel.MedicaoTanque10 = fValidaValor(txt_medicao_tanque_10.Text)
 		ConversaoMedicaoCombustivel.MedicaoTanque15 = fValidaValor(txt_medicao_tanque_15.Text)
 		ConversaoMedicaoCombustivel.MedicaoTanque20 = fValidaValor(txt_medicao_tanque_20.Text)
 		ConversaoMedicaoCombustivel.MedicaoTanque30 = fValidaValor(txt_medicao_tanque_30.Text)
 	End Sub
+	
+	Private Function ValorMedida() As Double
+		Dim valor As Double
+		If Double.TryParse(txt_medida.Text, Globalization.NumberStyles.Number, Globalization.CultureInfo.CurrentCulture, valor) Then
+			Return valor
+		End If
+		Return Val(txt_medida.Text)
+	End Function
 	
 	Private Sub AtualizaTela()
 		' Keeps lMedida in step with the displayed record so later cancel and alter use its key.
@@ -161,9 +169,9 @@ Partial Friend Class cadastro_conversao_medicao
 	Private Sub cmd_excluir_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_excluir.Click
         ' Nothing is deleted unless a positive measure number is on screen. The default answer of
         ' the prompt is No.
-        If Val(txt_medida.Text) > 0 Then
+        If ValorMedida() > 0 Then
             If MessageBox.Show("Deseja Realmente Excluir Este Registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.Yes Then
-                If ConversaoMedicaoCombustivel.Excluir(gEmpresa, Val(txt_medida.Text)) Then
+                If ConversaoMedicaoCombustivel.Excluir(gEmpresa, ValorMedida()) Then
                     LimpaTela()
                     ' After a delete the last record is shown. With no rows left the form falls
                     ' back to the Novo and Sair state.
@@ -200,15 +208,19 @@ Partial Friend Class cadastro_conversao_medicao
 		
 		If ValidaCampos() Then
 			' Buttons return to browse mode before the save is tried, so they stay that way even
-			' when Incluir or Alterar reports failure.
+			' when Alterar reports failure. A failed Incluir goes back to the edit state.
 			AtivaBotoes()
 			If lOpcao = 1 Then
 				AtualizaTabela()
 				If ConversaoMedicaoCombustivel.Incluir() Then
 					' lMedida follows the new key only when the insert succeeds.
-					lMedida = Val(txt_medida.Text)
+					lMedida = ValorMedida()
 				Else
 					MessageBox.Show("Não foi possível incluir este registro!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+					DesativaBotoes()
+					cmd_ok.Visible = True
+					cmd_cancelar.Visible = True
+					Exit Sub
 				End If
 			ElseIf lOpcao = 2 Then 
 				AtualizaTabela()
@@ -220,8 +232,8 @@ Partial Friend Class cadastro_conversao_medicao
 				End If
 			End If
 			lOpcao = 0
-			' Reloads by lMedida whatever the outcome. After a failed insert lMedida still holds
-			' the previous key, so the screen shows that record and the typed values are replaced.
+			' Reloads by lMedida after a successful insert or any alter. A failed insert returns
+			' earlier, keeping the typed values on screen.
 			ConversaoMedicaoCombustivel.LocalizarCodigo(gEmpresa, lMedida)
 			AtualizaTela()
 			cmd_novo.Focus()
@@ -407,7 +419,9 @@ Trata_Erro:
 	
 	Private Sub txt_medida_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txt_medida.Leave
 		' Shown without decimals, matching how AtualizaTela displays the measure.
-		txt_medida.Text = FormatNumber(txt_medida.Text, 0)
+		If IsNumeric(txt_medida.Text) Then
+			txt_medida.Text = FormatNumber(txt_medida.Text, 0)
+		End If
 	End Sub
 	
 	Public Sub New()
