@@ -505,6 +505,10 @@ TrataErro:
         If cboFuncionario.SelectedIndex <> -1 And lOpcao > 0 Then
             txt_funcionario.Text = cboFuncionario.SelectedValue
             txt_funcionario_Leave(txt_funcionario, New System.EventArgs())
+            If Funcionario.Situacao = "I" Then
+                cboFuncionario.SelectedIndex = -1
+                Exit Sub
+            End If
             txt_nome.Focus()
         End If
 
