@@ -401,6 +401,7 @@ Partial Friend Class cadastro_grupo
                         AtualizaDataGrid()
                     Else
                         'Se o Arquivo está vazio
+                        AtualizaDataGrid()
                         DesativaBotoes()
                         btnNovo.Enabled = True
                         btnSair.Enabled = True
@@ -477,10 +478,10 @@ Partial Friend Class cadastro_grupo
 
             Catch ex As Exception
                 MessageBox.Show(ErrorToString(), "Erro na Atualizaçao dos Dados!", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                lOpcao = 0
             Finally
-                ' If an exception is thrown before lOpcao is reset below, it stays 1 or 2 and this
-                ' reload is skipped. AtivaBotoes has already run, so the buttons are in browse
-                ' state either way.
+                ' lOpcao is also reset in the Catch block, so this reload runs after an exception
+                ' too. AtivaBotoes has already run, so the buttons are in browse state either way.
                 If lOpcao = 0 Then
                     If Grupo.LocalizarCodigo(lCodigo) Then
                         AtualizaTela()
@@ -536,6 +537,7 @@ Partial Friend Class cadastro_grupo
         ' The period key is passed to ValidaValor as a comma.
         If KeyAscii = 46 Then
             KeyAscii = 44
+            e.KeyChar = Chr(KeyAscii)
         ElseIf KeyAscii = 13 Then
             KeyAscii = 0
             txtCstPisEntrada.Focus()
@@ -543,8 +545,8 @@ Partial Friend Class cadastro_grupo
 
         ValidaValor(KeyAscii)
 
-        ' Only a final KeyAscii of 0 has an effect: it marks the key handled and the box ignores
-        ' it. Enter is zeroed above and moves focus to the next field.
+        ' A final KeyAscii of 0 marks the key handled and the box ignores it. Enter is zeroed
+        ' above and moves focus to the next field.
         If KeyAscii = 0 Then
             e.Handled = True
         End If
@@ -565,6 +567,7 @@ Partial Friend Class cadastro_grupo
 
         If KeyAscii = 46 Then
             KeyAscii = 44
+            e.KeyChar = Chr(KeyAscii)
         ElseIf KeyAscii = 13 Then
             KeyAscii = 0
             btnOk.Focus()
