@@ -162,6 +162,7 @@ Friend Class cadastro_local_cobranca
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
@@ -187,7 +188,7 @@ Friend Class cadastro_local_cobranca
 
 	Private Sub cmd_ok_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_ok.Click
 
-		' Any runtime error below only shows its message, and lOpcao keeps its value.
+		' Any runtime error below shows its message and returns to entry mode, and lOpcao keeps its value.
 		On Error GoTo trata_erro
 
 		' Nonzero means valid; see ValidaCampos for why this is not compared with True.
@@ -236,6 +237,13 @@ Friend Class cadastro_local_cobranca
 trata_erro:
 
         MsgBox(ErrorToString)
+
+        DesativaBotoes()
+        cmd_ok.Visible = True
+        cmd_cancelar.Visible = True
+        If lOpcao = 2 Then
+            txt_codigo.Enabled = False
+        End If
 
     End Sub
 
