@@ -430,11 +430,11 @@ Partial Friend Class cadastro_produto
                 EstoquePadrao.Quantidade = fValidaValor(dtgEstoque.Item(lContador, 2))
                 EstoquePadrao.Observacao = dtgEstoque.Item(lContador, 3)
 
-                ' The result reflects only the last row's Incluir. With no rows, or on an
+                ' The result is True only if every row's Incluir succeeds. With no rows, or on an
                 ' exception, it stays False.
                 If EstoquePadrao.Incluir Then
 
-                    AtualizaTabelaEstoquePadrao = True
+                    If lContador = 0 Then AtualizaTabelaEstoquePadrao = True
 
                 Else
 
@@ -446,6 +446,7 @@ Partial Friend Class cadastro_produto
 
         Catch
 
+            AtualizaTabelaEstoquePadrao = False
             MessageBox.Show(ErrorToString(), "Erro: AtualizaTabelaEstoquePadrao!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
 
         Finally
