@@ -137,7 +137,7 @@ Partial Friend Class cadastro_produto
 
             End If
         Catch Erro As Exception
-            PermiteExclusao = False
+            PermiteExclusao = Erro.Message & "|@|"
 
         End Try
     End Function
@@ -432,6 +432,7 @@ Partial Friend Class cadastro_produto
         Dim frmPesquisa As New consulta_produto
         Call GravaAuditoria(1, Me.Name, eAuditoria.CONSULTAR_diario, "")
         frmPesquisa.ShowDialog()
+        frmPesquisa.Dispose()
         'SE NA PESQUISA RETORNOU ALGUMA INFORMAÇÃO PARAMETRO ENTÃO LOCALIZA E MOSTRA
         If Len(gString) > 0 Then
             ' consulta_produto returns its selection in gString, with the code as the first field.
