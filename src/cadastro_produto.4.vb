@@ -34,6 +34,7 @@ Partial Friend Class cadastro_produto
             KeyAscii = 0
             txt_preco_venda.Focus()
         End If
+        eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -133,6 +134,7 @@ Partial Friend Class cadastro_produto
             KeyAscii = 0
             txt_margem_lucro_desejada.Focus()
         End If
+        eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -164,6 +166,7 @@ Partial Friend Class cadastro_produto
             KeyAscii = 0
             txtDescontoEspecial.Focus()
         End If
+        eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -183,6 +186,7 @@ Partial Friend Class cadastro_produto
             ' codes.
             btnOk.Focus()
         End If
+        eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -201,6 +205,7 @@ Partial Friend Class cadastro_produto
             KeyAscii = 0
             txt_quantidade_maxima.Focus()
         End If
+        eventArgs.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             eventArgs.Handled = True
         End If
@@ -366,6 +371,7 @@ Partial Friend Class cadastro_produto
             KeyAscii = 0
             chkExclusivoPosto.Focus()
         End If
+        e.KeyChar = Chr(KeyAscii)
         If KeyAscii = 0 Then
             e.Handled = True
         End If
@@ -465,6 +471,7 @@ Partial Friend Class cadastro_produto
 		Else
 			' The file is read with the system's default ANSI encoding, not UTF-8.
 			dLeitor = New System.IO.StreamReader(cArquivo, System.Text.Encoding.Default)
+			Try
 
 			' Peek returns -1 at end of file, so every line is processed, including a last line
 			' without a line break.
@@ -472,9 +479,13 @@ Partial Friend Class cadastro_produto
 
 				lLinha = dLeitor.ReadLine
 
-				' Columns 1 to 6 hold the product code. Lines whose code is 6 or less are skipped
-				' without any message.
-				lCodigoProduto = CLng(Mid(lLinha, 1, 6).Trim)
+				' Columns 1 to 6 hold the product code. Lines whose code is 6 or less, or not
+				' numeric, are skipped without any message.
+				If IsNumeric(Mid(lLinha, 1, 6).Trim) Then
+					lCodigoProduto = CLng(Mid(lLinha, 1, 6).Trim)
+				Else
+					lCodigoProduto = 0
+				End If
 				
 				If lCodigoProduto > 6 Then
 					' Produto is one shared instance. Every field is assigned on each line so
@@ -562,8 +573,10 @@ Partial Friend Class cadastro_produto
 				
 			Loop 
 
-			' The reader is closed only after the whole file has been read.
+			Finally
+			' The reader is closed once reading ends, even when a line fails.
 			dLeitor.Close()
+			End Try
 
 		End If
 
