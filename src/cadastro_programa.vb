@@ -238,6 +238,8 @@ Friend Class cadastro_programa
 					Call AtualTabe()
 					If Not Programa.Alterar(lNomeDisco) Then
 						MsgBox("Não foi possível alterar este registro!", MsgBoxStyle.Information, "Erro de Verificação!")
+					Else
+						lNomeDisco = txt_disco.Text
 					End If
 				End If
 			End If
@@ -287,6 +289,7 @@ ErroOK:
 		
 		Dim JanPrograma As New consulta_programa
 		JanPrograma.ShowDialog()
+		JanPrograma.Dispose()
 		' An empty gString means the search window closed without a choice.
 		If Len(gString) > 0 Then
 			lNomeDisco = RetiraGString(1)
