@@ -273,6 +273,7 @@ Friend Class cadastro_sub_grupo
                         AtualTela()
                         AtualizaDataGrid()
                     Else
+                        AtualizaDataGrid()
                         DesativaBotoes()
                         btnNovo.Enabled = True
                         btnSair.Enabled = True
@@ -326,11 +327,12 @@ Friend Class cadastro_sub_grupo
                 End If
             End If
 
-            ' Reached only without an exception. After an exception, lOpcao keeps 1 or 2 and the
-            ' Finally block does not reposition.
+            ' Reached only without an exception. After an exception, the Catch block resets lOpcao
+            ' so the Finally block still repositions.
             lOpcao = 0
 
         Catch ex As Exception ' Handle any type of exception with this code.
+            lOpcao = 0
             MessageBox.Show(ErrorToString(), "Erro na Atualizaçao dos Dados!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
         Finally ' Handler always gets called.
             If lOpcao = 0 Then
