@@ -133,7 +133,8 @@ Partial Friend Class cadastro_tabela_folha
 			' always lands in the following month, because months run 28 to 31 days. For example,
 			' "200412" gives 01/12/2004 + 35 = 05/01/2005, shown as "01/2005". The string is built
 			' day first, so CDate reads it this way only under a day/month/year culture.
-			Dim DtData As Date = Date.FromOADate(CDate("01/" & Mid(TabelaFolha.MesAno, 5, 2) & "/" & Mid(TabelaFolha.MesAno, 1, 4)).ToOADate + 35)
+			' A stored month above 12 is read as 12, so the default becomes January of the next year.
+			Dim DtData As Date = Date.FromOADate(CDate("01/" & VB6.Format(Math.Min(Val(Mid(TabelaFolha.MesAno, 5, 2)), 12), "00") & "/" & Mid(TabelaFolha.MesAno, 1, 4)).ToOADate + 35)
 			msk_data.defaultText = VB6.Format(DtData, "mm") & "/" & VB6.Format(DtData, "yyyy")
 		End If
 		
@@ -302,7 +303,7 @@ L0:
 	Public Function ValidaCampos() As Short
 		
 		ValidaCampos = False
-		If Val(Mid(msk_data.defaultText, 1, 2)) < 1 Or Val(Mid(msk_data.defaultText, 1, 2)) > 14 Then
+		If Val(Mid(msk_data.defaultText, 1, 2)) < 1 Or Val(Mid(msk_data.defaultText, 1, 2)) > 13 Then
 			MsgBox("Informe o mês entre 01 a 13.", MsgBoxStyle.Information, "Atenção!")
 			msk_data.Focus()
 		ElseIf Val(Mid(msk_data.defaultText, 4, 4)) < 1998 Or Val(Mid(msk_data.defaultText, 4, 4)) > 2500 Then 
@@ -466,6 +467,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_salario_familia_2.Focus()
@@ -489,6 +491,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_salario_familia_1.Focus()
@@ -549,6 +552,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_2_a.Focus()
@@ -570,6 +574,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_3_a.Focus()
@@ -591,6 +596,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_4_a.Focus()
@@ -612,6 +618,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_observacao_1.Focus()
@@ -633,6 +640,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_acima_de.Focus()
@@ -654,6 +662,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_1_a.Focus()
@@ -675,6 +684,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_cesta_basica.Focus()
@@ -696,6 +706,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_1_b.Focus()
@@ -717,6 +728,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_porcentagem_1.Focus()
@@ -738,6 +750,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_2_b.Focus()
@@ -759,6 +772,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_porcentagem_2.Focus()
@@ -780,6 +794,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_3_b.Focus()
@@ -801,6 +816,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_porcentagem_3.Focus()
@@ -822,6 +838,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_valor_4_b.Focus()
@@ -843,6 +860,7 @@ L0:
 		
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
 			KeyAscii = 0
 			txt_porcentagem_4.Focus()
