@@ -249,6 +249,7 @@ Friend Class cadastro_tabela_premiacao
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
