@@ -270,6 +270,8 @@ Friend Class cadastro_tanque_combustivel
 
                     Else
 
+                        AtualizaMSFlexGrid()
+
                         DesativaBotoes()
 
                         cmd_novo.Enabled = True
