@@ -116,6 +116,7 @@ Friend Class cadastro_tipo_documento
 			cmd_alterar.Focus()
 		Else
 			DesativaBotoes()
+			frm_dados.Enabled = False
 			cmd_novo.Enabled = True
 			cmd_sair.Enabled = True
 			cmd_novo.Focus()
@@ -143,6 +144,7 @@ Friend Class cadastro_tipo_documento
                         AtualTela()
                         AtualizaMSFlexGrid()
                     Else
+                        AtualizaMSFlexGrid()
                         DesativaBotoes()
                         cmd_novo.Enabled = True
                         cmd_sair.Enabled = True
@@ -170,9 +172,8 @@ Friend Class cadastro_tipo_documento
         On Error GoTo TrataErro
 
         If ValidaCampos() <> 0 Then
-            ' Buttons return to browsing state before saving, so they stay that way even when the
-            ' save fails.
-            AtivaBotoes()
+            ' Buttons return to browsing state only after a successful save, so a failed save can
+            ' be retried or cancelled.
             If lOpcao = 1 Then ' Incluir
                 TipoDocumento.Codigo = CShort("" & txt_codigo.Text)
                 TipoDocumento.Nome = "" & txt_nome.Text
@@ -182,15 +183,18 @@ Friend Class cadastro_tipo_documento
                     lCodigo = CShort(Val(txt_codigo.Text))
                 Else
                     MsgBox("Não foi possível incluir este registro!", MsgBoxStyle.OKOnly + 16, "Erro de Verificação!")
+                    Exit Sub
                 End If
 
             ElseIf lOpcao = 2 Then ' Alterar
                 TipoDocumento.Nome = "" & txt_nome.Text
                 If Not TipoDocumento.Alterar(CShort(txt_codigo.Text)) Then
                     MsgBox("Não foi possível alterar este registro!", MsgBoxStyle.OKOnly + 16, "Erro de Verificação!")
+                    Exit Sub
                 End If
 
             End If
+            AtivaBotoes()
             ' After an insert, lCodigo is updated only if Incluir succeeded. After an edit it
             ' still holds the edited record, so the screen reloads it.
             If TipoDocumento.LocalizarCodigo(lCodigo) Then ' Posiciona no registro atualizado
