@@ -281,6 +281,10 @@ Friend Class cadastro_usuario
 			lOpcao = 0
 		Catch 
 			MessageBox.Show(ErrorToString, "Erro na Atualizaçao dos Dados!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+			DesativaBotoes()
+			btnOk.Visible = True
+			btnCancelar.Visible = True
+			If lOpcao = 2 Then txtCodigo.Enabled = False
 		Finally
 			If lOpcao = 0 Then
 				If Usuario.LocalizarCodigo(lCodigo) Then
@@ -371,7 +375,7 @@ Friend Class cadastro_usuario
 	End Sub
 	
 	Private Sub txtCodigo_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtCodigo.Leave
-		If lOpcao = 1 And txtCodigo.Text <> "" Then
+		If lOpcao = 1 And txtCodigo.Text <> "" AndAlso Val(txtCodigo.Text) <= Short.MaxValue Then
 			If Usuario.LocalizarCodigo(CShort(txtCodigo.Text)) = True Then
 				MessageBox.Show("Já usuário cadastrado com este código." & vbLf & vbLf & "Mude o código informado.", "Duplicidade de Registro!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 				txtCodigo.Focus()
@@ -391,7 +395,7 @@ Friend Class cadastro_usuario
     Private Sub txtNome_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txtNome.Leave
         If lOpcao = 1 And txtNome.Text <> "" Then
             If Usuario.LocalizarNome(txtNome.Text) = True Then
-                If MessageBox.Show("Já existe usuário cadastrado com este nome." & vbLf & vbLf & "Deseja cadastrar assim mesmo?", "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
+                If MessageBox.Show("Já existe usuário cadastrado com este nome." & vbLf & vbLf & "Deseja cadastrar assim mesmo?", "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.No Then
                     txtNome.Focus()
                 End If
             End If
