@@ -53,6 +53,7 @@ Friend Class calc_litro
 		Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
 		If KeyAscii = 46 Then
 			KeyAscii = 44
+			eventArgs.KeyChar = Chr(KeyAscii)
 		ElseIf KeyAscii = 13 Then 
             KeyAscii = 0
             cmd_ok.Focus()
