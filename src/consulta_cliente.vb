@@ -73,9 +73,9 @@ Friend Class consulta_cliente
                     ' doubled, so O'Brien becomes '%O''Brien%'.
                     sCondicao = "'" & "%" & Replace(sCondicao, "'", "''") & "%" & "'"
                 ElseIf dtCliente.Columns(i).DataType.ToString = "System.String" And cbo_operador.Text <> "Semelhante" Then
-                    ' Other string comparisons are wrapped in double quotes, with embedded double
-                    ' quotes doubled, so ab"c becomes "ab""c".
-                    sCondicao = Chr(34) & Replace(sCondicao, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                    ' Other string comparisons are wrapped in single quotes, with embedded single
+                    ' quotes doubled, so O'Brien becomes 'O''Brien'.
+                    sCondicao = "'" & Replace(sCondicao, "'", "''") & "'"
                 ElseIf dtCliente.Columns(i).DataType.ToString = "System.DateTime" Then
                     If bdAccess = True Then
                         ' Access takes a date literal between # signs in month/day/year order.
@@ -218,7 +218,7 @@ Erro_Atualiza_Grid:
         gString = ""
         ' The code in column 0 is returned with a "|@|" suffix, so 42 becomes "42|@|". Val gives 0
         ' for text that is not a number, and then gString stays empty.
-        If Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then gString = dgDados(dgDados.CurrentRowIndex, 0) & "|@|"
+        If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then gString = dgDados(dgDados.CurrentRowIndex, 0) & "|@|"
     End Sub
 
     Private Sub MontaGrid()
