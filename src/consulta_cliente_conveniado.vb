@@ -46,11 +46,17 @@ Partial Friend Class consulta_cliente_conveniado
 					' D'Avila becomes '%D''Avila%'.
 					cCondicao = "'%" & Replace(cCondicao, "'", "''") & "%" & "'"
 				ElseIf oDt.Columns(I).DataType.ToString = "System.String" And cbo_operador.Text <> "Semelhante" Then 
-					cCondicao = Chr(34) & Replace(cCondicao, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+					cCondicao = "'" & Replace(cCondicao, "'", "''") & "'"
 				ElseIf oDt.Columns(I).DataType.ToString = "System.DateTime" Then 
+					If Not IsDate(cCondicao) Then
+						MsgBox("Informe uma data válida.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, "Atenção!")
+						txt_condicao.Focus()
+						oDt.Dispose()
+						Exit Sub
+					End If
 					If bdAccess Then
                         ' Access takes month-first dates between hashes, while SQL Server gets a
-                        ' day-first string. CDate throws if the text is not a date.
+                        ' day-first string. Text that is not a date was rejected above.
                         cCondicao = "#" & VB6.Format(CDate(cCondicao), "mm/dd/yyyy") & "#"
                     ElseIf bdSqlServer Then
                         cCondicao = "'" & VB6.Format(CDate(cCondicao), "dd/MM/yyyy") & "'"
@@ -60,8 +66,15 @@ Partial Friend Class consulta_cliente_conveniado
 					cCondicao = CStr(CInt(CBool(cCondicao)))
 				Else
 					' Every other type is treated as a number and parsed with the invariant
-					' culture, so the decimal separator is a dot. Text like "1,5" or "abc" throws.
-					cCondicao = Decimal.Parse(cCondicao, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture).ToString(System.Globalization.CultureInfo.InvariantCulture)
+					' culture, so the decimal separator is a dot. Text like "1,5" or "abc" is rejected.
+					Dim nValor As Decimal
+					If Not Decimal.TryParse(cCondicao, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, nValor) Then
+						MsgBox("Informe um número válido.", MsgBoxStyle.OKOnly + MsgBoxStyle.Information, "Atenção!")
+						txt_condicao.Focus()
+						oDt.Dispose()
+						Exit Sub
+					End If
+					cCondicao = nValor.ToString(System.Globalization.CultureInfo.InvariantCulture)
 				End If
 			End If
 		Next I
@@ -127,7 +140,7 @@ Partial Friend Class consulta_cliente_conveniado
 		
 		' Only a row whose first column is a positive code is returned. Otherwise gString stays
 		' empty and the caller receives nothing.
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			' Columns 0 and 2 are returned, each followed by "|@|", e.g. "12|@|345|@|".
 			gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
 			gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 2) & "|@|"
