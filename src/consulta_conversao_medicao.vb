@@ -67,7 +67,7 @@ Partial Friend Class consulta_conversao_medicao
                 If dtScheme.Columns(intCont).DataType.ToString = "System.String" And cbo_operador.Text = "Semelhante" Then
                     wCondicao = "'%" & Replace(wCondicao, "'", "''") & "%" & "'"
                 ElseIf dtScheme.Columns(intCont).DataType.ToString = "System.String" And cbo_operador.Text <> "Semelhante" Then
-                    wCondicao = """" & Replace(wCondicao, """", """""") & """"
+                    wCondicao = "'" & Replace(wCondicao, "'", "''") & "'"
                 ElseIf dtScheme.Columns(intCont).DataType.ToString = "System.DateTime" Then
                     If bdAccess = True Then
                         wCondicao = "#" & VB6.Format(CDate(wCondicao), "mm/dd/yyyy") & "#"
@@ -135,8 +135,13 @@ Erro:
 
     Private Sub MarcaCelulas()
         gString = ""
-        If Val(dgDados.Item(dgDados.CurrentRowIndex(), 0)) > 0 Then
-            gString = dgDados.Item(dgDados.CurrentRowIndex(), 0) & "|@|"
+        If dgDados.DataSource Is Nothing Then Exit Sub
+        Dim lLinha As Integer = dgDados.CurrentRowIndex()
+        If lLinha < 0 OrElse lLinha >= dgDados.BindingContext(dgDados.DataSource, dgDados.DataMember).Count Then Exit Sub
+        Dim lValor As Object = dgDados.Item(lLinha, 0)
+        If lValor Is Nothing OrElse IsDBNull(lValor) Then Exit Sub
+        If Val(lValor) > 0 Then
+            gString = lValor & "|@|"
         End If
     End Sub
 
