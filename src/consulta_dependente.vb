@@ -47,7 +47,7 @@ Friend Class consulta_dependente
                 If (rResultado.Columns.Item(i).DataType.ToString = "System.String") And (cbo_operador.Text = "Semelhante") Then
                     lCondicao = "'%" + Replace(lCondicao, "'", "''") + "%" + "'"
                 ElseIf (rResultado.Columns.Item(i).DataType.ToString = "System.String") And (cbo_operador.Text <> "Semelhante") Then
-                    lCondicao = """" + Replace(lCondicao, """", """""") + """"
+                    lCondicao = "'" + Replace(lCondicao, "'", "''") + "'"
 
                 ElseIf (rResultado.Columns.Item(i).DataType.ToString = "System.DateTime") Then
                     If (bdAccess) Then
@@ -113,7 +113,7 @@ TrataErro:
 	
 	Private Sub MarcaCelulas()
         gString = ""
-        If (Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0) Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso (Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0) Then
             gString = dgDados.Item(dgDados.CurrentRowIndex, 2) & "|@|"
             gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
         End If
