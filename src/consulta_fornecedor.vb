@@ -141,7 +141,7 @@ trataerro:
 		gString = ""
         ' gString is set to the first column (Codigo) plus "|@|", e.g. "15|@|", only when that
         ' value is above zero; otherwise the caller gets an empty string.
-        If Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then
             gString = dgDados(dgDados.CurrentRowIndex, 0) & "|@|"
         End If
 	End Sub
