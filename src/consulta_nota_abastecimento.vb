@@ -75,7 +75,7 @@ Friend Class consulta_nota_abastecimento
 					If lDT.Columns(Ix).DataType.ToString = "System.String" And cboOperador.Text = "Semelhante" Then
 						lValorPesquisa = "'%" & Replace(lValorPesquisa, "'", "''") & "%" & "'"
 					ElseIf lDT.Columns(Ix).DataType.ToString = "System.String" And cboOperador.Text <> "Semelhante" Then 
-						lValorPesquisa = """" & Replace(lValorPesquisa, """", """""") & """"
+						lValorPesquisa = "'" & Replace(lValorPesquisa, "'", "''") & "'"
 					ElseIf lDT.Columns(Ix).DataType.ToString = "System.DateTime" Then
                         If bdAccess = True Then
                             lValorPesquisa = "#" & VB6.Format(CDate(lValorPesquisa), "mm/dd/yyyy") & "#"
@@ -198,7 +198,7 @@ Friend Class consulta_nota_abastecimento
 
 	Private Sub MarcaCelulas()
 		gString = ""
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
 			gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 1) & "|@|"
 			gString = gString & dgDados.Item(dgDados.CurrentRowIndex, 7) & "|@|"
