@@ -24,13 +24,13 @@ Friend Class consulta_produto
         lISQL = "SELECT * FROM Produto WHERE Codigo = 0"
         PreencheCampos()
         PreencheOperador()
-        gString = ""
-        If gString.Length > 0 Then
+        If Len(gString) > 0 Then
             If RetiraGString(1) = "True" Then
                 gString = ""
                 lOcultar = True
             End If
         End If
+        gString = ""
         If lFlagConsulta = 0 Then
             Inicializa()
             MontaGrid()
@@ -155,7 +155,7 @@ Friend Class consulta_produto
 
     Private Sub MarcaCelulas()
         gString = ""
-        If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
             gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
         End If
     End Sub
