@@ -56,7 +56,7 @@ Friend Class consulta_programa
                     lCondicao = "'%" & Replace(lCondicao, "'", "''") & "%" & "'"
 
                 ElseIf mDataTable.Columns(mColuna).DataType.ToString = "System.String" And cbo_operador.Text <> "Semelhante" Then
-                    lCondicao = Chr(34) & Replace(lCondicao, Chr(34), Chr(34) & Chr(34)) & Chr(34)
+                    lCondicao = "'" & Replace(lCondicao, "'", "''") & "'"
                 ElseIf mDataTable.Columns(mColuna).DataType.ToString = "System.DateTime" Then
 
                     If bdAccess Then
@@ -162,7 +162,7 @@ Error_Handler:
 		' An empty gString means nothing was chosen.
 		gString = ""
 		If dgDados.CurrentRowIndex < 0 Then Exit Sub
-		If dgDados.Item(dgDados.CurrentRowIndex, 3) <> "" Then
+		If Not IsDBNull(dgDados.Item(dgDados.CurrentRowIndex, 3)) AndAlso dgDados.Item(dgDados.CurrentRowIndex, 3) <> "" Then
             ' Callers split gString on the "|@|" separator.
             gString = dgDados.Item(dgDados.CurrentRowIndex, 3) & "|@|"
         End If
@@ -310,7 +310,7 @@ Error_Handler:
 		Dim lOperador As String
 		
 		' These defaults apply when no saved search exists.
-		lTipoConsulta = "Nome para Menu"
+		lTipoConsulta = "[Nome para Menu]"
 		lOperador = "Semelhante"
 		
 		Me.txt_condicao.Text = "A"
