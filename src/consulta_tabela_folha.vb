@@ -142,6 +142,9 @@ Trata_erro:
 		gString = ""
 		' Column 0 is [Mes Ano] per the SELECT order; the caller gets it in gString ended by
 		' "|@|", and an empty gString means nothing was chosen.
+		If dgDados.DataSource Is Nothing OrElse dgDados.CurrentRowIndex < 0 OrElse dgDados.CurrentRowIndex >= Me.BindingContext(dgDados.DataSource, dgDados.DataMember).Count Then
+			Exit Sub
+		End If
 		If dgDados.Item(dgDados.CurrentRowIndex, 0) <> "" Then
 			gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
 		End If
