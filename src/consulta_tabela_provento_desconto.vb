@@ -47,7 +47,7 @@ Friend Class consulta_tabela_provento_desconto
                     ' ana becomes '%ana%'.
                     lCondicao = "'%" & Replace(lCondicao, "'", "''") & "%" & "'"
                 ElseIf lExemplo.Columns(i).DataType.ToString = "System.String" And cbo_operador.Text <> "Semelhante" Then
-                    lCondicao = """" & Replace(lCondicao, """", """""") & """"
+                    lCondicao = "'" & Replace(lCondicao, "'", "''") & "'"
                 ElseIf lExemplo.Columns(i).DataType.ToString = "System.DateTime" Then
                     If bdAccess Then
                         ' Access takes a #mm/dd/yyyy# literal and SQL Server a quoted dd/MM/yyyy
@@ -137,7 +137,7 @@ TrataErro:
 		gString = ""
 		' Only a first-column value above zero is returned, as the code followed by "|@|", e.g.
 		' 15|@|; otherwise gString stays empty.
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			gString = dgDados.Item(dgDados.CurrentRowIndex, 0) & "|@|"
 		End If
 		
