@@ -187,6 +187,11 @@ Partial Friend Class mov_nota_abastecimento
 
         ElseIf lAcao = "Excluir" Then
 
+            If RetiraString(9, lString) = "" Then
+                MessageBox.Show("O Movimento do caixa está sem ligação com a nota de abastecimento!" & vbCrLf & "Normalmente este erro é pelo código do cliente." & vbCrLf & "Entre em contato com o suporte técnico.", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                btnSair_Click(btnSair, New System.EventArgs())
+                Exit Sub
+            End If
             lCxCliente = CLng(RetiraString(9, lString))
             lCxProduto = CLng(RetiraString(10, lString))
             lCxNota = CLng(RetiraString(11, lString))
