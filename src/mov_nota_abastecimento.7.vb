@@ -81,7 +81,7 @@ Partial Friend Class mov_nota_abastecimento
 	End Sub
 
 	Private Sub txtNumeroCupom_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txtNumeroCupom.Leave
-		If txt_numero_nota.Text <> "" Then
+		If txtNumeroCupom.Text <> "" Then
 			txtNumeroCupom.Text = Format(fValidaValor(txtNumeroCupom.Text), "###,###,##0")
 		Else
 			txtNumeroCupom.Text = "0"
@@ -190,7 +190,7 @@ Partial Friend Class mov_nota_abastecimento
         ' Lookups run only for a positive code and when lOpcao is above zero.
         If Val(txt_produto.Text) > 0 And lOpcao > 0 Then
 
-            If Produto.LocalizarCodigo(CInt(txt_produto.Text)) Then
+            If Produto.LocalizarCodigo(CInt(Val(txt_produto.Text))) Then
                 ' The duplicate check runs before the inactive check, so an existing note is
                 ' reported even for an inactive product.
                 If ExisteNotaAbastecimento() Then
@@ -210,9 +210,9 @@ Partial Friend Class mov_nota_abastecimento
                 If Produto.CodigoGrupo = 4 And (lBloqueiaCombustivel Or lAutomacaoBico > 0) Then
                     Exit Sub
                 End If
-                cboProduto.SelectedValue = CInt(txt_produto.Text)
+                cboProduto.SelectedValue = CInt(Val(txt_produto.Text))
                 '- - - Atualizar Valores - - -
-                If Estoque.LocalizarCodigo(gEmpresa, CInt(txt_produto.Text)) Then
+                If Estoque.LocalizarCodigo(gEmpresa, CInt(Val(txt_produto.Text))) Then
                     ' The company's stock sale price wins. Only when it is zero does the product's
                     ' own price apply, shown with four decimals, e.g. 5.789 as 5.7890 with the
                     ' current culture's separators.
@@ -249,6 +249,7 @@ Partial Friend Class mov_nota_abastecimento
         ' formats use.
         If KeyAscii = 46 Then
             KeyAscii = 44
+            eventArgs.KeyChar = Chr(KeyAscii)
         ElseIf KeyAscii = 3 Then 'Calculadora
             ' Ctrl+C arrives as character 3 and is swallowed here instead of copying.
             KeyAscii = 0
@@ -291,6 +292,7 @@ Partial Friend Class mov_nota_abastecimento
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 46 Then
             KeyAscii = 44
+            eventArgs.KeyChar = Chr(KeyAscii)
         End If
         If KeyAscii = 13 Then
             KeyAscii = 0
@@ -314,6 +316,7 @@ Partial Friend Class mov_nota_abastecimento
         Dim KeyAscii As Short = Asc(eventArgs.KeyChar)
         If KeyAscii = 46 Then
             KeyAscii = 44
+            eventArgs.KeyChar = Chr(KeyAscii)
         End If
         If KeyAscii = 13 Then
             KeyAscii = 0
