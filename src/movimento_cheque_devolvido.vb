@@ -490,7 +490,7 @@ Friend Class movimento_cheque_devolvido
     End Function
 
     Private Sub VerificaLiberacaoDigitacao()
-        If True Then
+        If gNivelAcesso <= 4 Or (gEmpresa >= gCfgEmpresaI And gEmpresa <= gCfgEmpresaF) Then
             cmd_alterar.Enabled = True
             cmd_excluir.Enabled = True
         Else
@@ -544,9 +544,8 @@ Friend Class movimento_cheque_devolvido
 
     Private Sub cmd_cancelar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles cmd_cancelar.Click
         LimpaTela()
-        ' Returns to the record whose key was last saved. After a new entry begun from a settled
-        ' cheque, that key came from the settled cheque, so the lookup may find nothing and fall
-        ' back to the empty state.
+        ' Returns to the record whose key was last saved. If that record no longer exists, the
+        ' form falls back to the empty state.
         If MovChequeDevolvido.LocalizarRegistro(gEmpresa, lDataEmissao, lConta, lCheque) Then
             AtualTela()
             AtivaBotoes()
@@ -594,10 +593,10 @@ Friend Class movimento_cheque_devolvido
         Dim f As New ConsultaBaixaCheque
         f.ShowDialog()
         If Len(gString) > 0 Then
-            lDataEmissao = CDate(RetiraGString(1))
-            lConta = RetiraGString(2)
-            lCheque = RetiraGString(3)
-            If MovBaixaCheque.LocalizarRegistro(gEmpresa, lDataEmissao, lConta, lCheque) Then
+            Dim lBaixaEmissao As Date = CDate(RetiraGString(1))
+            Dim lBaixaConta As String = RetiraGString(2)
+            Dim lBaixaCheque As String = RetiraGString(3)
+            If MovBaixaCheque.LocalizarRegistro(gEmpresa, lBaixaEmissao, lBaixaConta, lBaixaCheque) Then
                 AtualTelaBaixa()
                 txtDataDevolucao.Focus()
                 ' Skips the final focus so the cursor lands on the return date, the first field
@@ -794,7 +793,7 @@ Daqui:
     End Sub
 
     Private Sub txt_cheque_Leave(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles txt_cheque.Leave
-        If lOpcao = 1 Then
+        If lOpcao = 1 AndAlso IsDate(txtDataEmissao.Text) Then
             ' The duplicate check uses the record key. It only warns and returns focus; it does
             ' not block OK.
             If MovChequeDevolvido.ExisteRegistro(gEmpresa, CType(txtDataEmissao.Text, Date), txt_conta.Text, txt_cheque.Text) Then
