@@ -573,10 +573,10 @@ Partial Friend Class movimento_vale_abastecimento_emitido
             .NumeroIlha = Val(cboIlha.Text)
             ' The internal data field joins a "VLABE" tag, the movement type and the voucher
             ' number, each followed by "|@|".
-            .DadosInterno = "VLABE|@|" & Val(cboTipoMovimento.Text) & "|@|" & txtNumero.Text & "|@|"
+            .DadosInterno = "VLABE|@|" & Val(cboTipoMovimento.SelectedValue) & "|@|" & txtNumero.Text & "|@|"
             .CodigoLancamentoPadrao = lCxCodigoLancamentoPadrao
 
-            If lOpcao = 1 Then
+            If lOpcao <> 2 Then
                 ' The round trip through text keeps only the date part here and only the time part
                 ' on the next line. It relies on the current culture reading dd/MM/yyyy.
                 .DataDigitacao = CDate(Format(Now, "dd/MM/yyyy"))
@@ -844,7 +844,7 @@ Partial Friend Class movimento_vale_abastecimento_emitido
     End Sub
     Private Sub btnExcluir_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnExcluir.Click
         Call GravaAuditoria(1, Me.Name, 4, "")
-        If CInt(txtNumero.Text) > 0 Then
+        If Val(txtNumero.Text) > 0 Then
             If MessageBox.Show("Deseja excluir este registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 Call GravaAuditoria(1, Me.Name, 10, "Dt:" & txtDataEmissao.Text & " Per:" & cboPeriodo.Text & " Ilha:" & cboIlha.Text & " Num:" & txtNumero.Text & " Vlr:" & txtValor.Text)
                 ' The voucher is deleted by the number and date shown on screen. Its till entry is
@@ -1275,11 +1275,7 @@ Partial Friend Class movimento_vale_abastecimento_emitido
                         lMens.Append(Chr(10))
                         lMens.Append(Chr(10))
                         lMens.Append("Deseja realmente incluir?")
-                        If MessageBox.Show(lMens.ToString, "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) <> System.Windows.Forms.DialogResult.No Then
-                            If ExisteValeAbastecimentoRecebido() Then
-                                txtNumero.Focus()
-                            End If
-                        Else
+                        If MessageBox.Show(lMens.ToString, "Duplicidade de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = System.Windows.Forms.DialogResult.No Then
                             txtNumero.Focus()
                         End If
                     End If
