@@ -235,9 +235,9 @@ Friend Class movimento_vale_abastecimento_recebido
 		' lNumero and lDataRecebimento form the key used to find this record again after Cancelar,
 		' Ok or a search.
 		lDataRecebimento = MovValeAbastecimentoRecebido.DataRecebimento
-		lPeriodoRecebimento = Val(Me.cboPeriodoRecebimento.Text)
-		lIlhaRecebimento = Val(Me.cboIlhaRecebimento.Text)
-		lValor = fValidaValor(Me.lblValor.Text)
+		lPeriodoRecebimento = MovValeAbastecimentoRecebido.PeriodoRecebimento
+		lIlhaRecebimento = MovValeAbastecimentoRecebido.NumeroIlhaRecebimento
+		lValor = MovValeAbastecimentoRecebido.Valor
 		lNumero = MovValeAbastecimentoRecebido.Numero
 		lNumeroMovimentoCaixa = MovValeAbastecimentoRecebido.NumeroMovimentoCaixa
 		lNumeroMovimentoCaixaRecebido = MovValeAbastecimentoRecebido.NumeroMovimentoCaixaRecebido
@@ -403,12 +403,12 @@ Friend Class movimento_vale_abastecimento_recebido
 		MovCaixaPista.Periodo = CShort(Val(Me.cboPeriodoRecebimento.Text))
 		MovCaixaPista.NumeroIlha = CShort(Val(Me.cboIlhaRecebimento.Text))
 		' DadosInterno uses the same "|@|" separator as gString.
-		MovCaixaPista.DadosInterno = "VLABR|@|" & Val(Me.cboTipoMovimento.Text) & "|@|" & Me.txtNumero.Text & "|@|"
+		MovCaixaPista.DadosInterno = "VLABR|@|" & Val(Me.cboTipoMovimento.SelectedValue) & "|@|" & Me.txtNumero.Text & "|@|"
 		MovCaixaPista.CodigoLancamentoPadrao = lCxCodigoLancamentoPadrao
 		
 		' A new entry gets the current timestamp and "00:00:00" placeholders for alteration.
 		' Otherwise the original entry timestamp is kept and the alteration time is set.
-		If lOpcao = 1 Then
+		If lOpcao <> 2 Then
 			MovCaixaPista.DataDigitacao = Format(Now, "dd/MM/yyyy")
 			MovCaixaPista.HoraDigitacao = Format(Now, "HH:mm:ss")
 			MovCaixaPista.DataAlteracao = "00:00:00"
@@ -459,7 +459,7 @@ Friend Class movimento_vale_abastecimento_recebido
 		MovCaixaPista.DadosInterno = "VALE ABASTECIMENTO RECEBIDO|@|" & Me.txtNumero.Text & "|@|"
 		MovCaixaPista.CodigoLancamentoPadrao = lCxCodigoLancamentoPadrao
 		
-		If lOpcao = 1 Then
+		If lOpcao <> 2 Then
 			MovCaixaPista.DataDigitacao = Format(Now, "dd/MM/yyyy")
 			MovCaixaPista.HoraDigitacao = Format(Now, "HH:mm:ss")
 			MovCaixaPista.DataAlteracao = "00:00:00"
@@ -545,7 +545,7 @@ Friend Class movimento_vale_abastecimento_recebido
 						MsgBox("Não foi possível incluir este registro no Caixa!", 64, "Erro de Integridade.")
 					Else
 						MovValeAbastecimentoRecebido.NumeroMovimentoCaixa = lNumeroMovimentoCaixaEmitido
-						MovValeAbastecimentoRecebido.NumeroMovimentoCaixaRecebido = lNumeroMovimentoCaixa
+						MovValeAbastecimentoRecebido.NumeroMovimentoCaixaRecebido = lNumeroMovimentoCaixaRecebido
 						
 						' The record is rewritten under the key AtualizaTela just loaded into
 						' lNumero and lDataRecebimento.
@@ -571,7 +571,7 @@ Friend Class movimento_vale_abastecimento_recebido
 							MsgBox("Não foi possível incluir este registro no Caixa!", 64, "Erro de Integridade.")
 						Else
 							MovValeAbastecimentoRecebido.NumeroMovimentoCaixa = lNumeroMovimentoCaixaEmitido
-							MovValeAbastecimentoRecebido.NumeroMovimentoCaixaRecebido = lNumeroMovimentoCaixa
+							MovValeAbastecimentoRecebido.NumeroMovimentoCaixaRecebido = lNumeroMovimentoCaixaRecebido
 							
 							If MovValeAbastecimentoRecebido.Alterar(gEmpresa, lNumero, lDataRecebimento) = False Then
 								MsgBox("Erro ao alterar vale troco recebido", 64, "Erro")
@@ -583,6 +583,9 @@ Friend Class movimento_vale_abastecimento_recebido
 		Else
 			MsgBox("Não há registros nesta empresa.", 64, "Erro de Verificação!")
 		End If
+		
+		' Reloads the received-side integration that IncluiMovimentoCaixaEmitido replaced.
+		Call IntegracaoCaixa.LocalizarNome(gEmpresa, "VALE ABASTECIMENTO-RECEBIDO")
 		
 		' Shown whether or not any record was processed.
 		MessageBox.Show("Processamento Concluído!")
