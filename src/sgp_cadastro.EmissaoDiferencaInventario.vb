@@ -255,7 +255,7 @@ Public Class EmissaoDiferencaInventario
 
         ' Column dividers sit at 15, 77, 96, 116, 136, 156 and 175 mm from the left margin. The
         ' text boxes below must use the same limits.
-        lGraphics.DrawRectangle(lPenaDesenho, lMargemE, lMargemS + lLinha, lLargura, 10)
+        lGraphics.DrawRectangle(lPenaDesenho, lMargemE, lMargemS + lLinha, lLargura, vAlturaLinha)
         lGraphics.DrawLine(lPenaDesenho, lMargemE + 15, lMargemS + lLinha, lMargemE + 15, lMargemS + lLinha + vAlturaLinha)
         lGraphics.DrawLine(lPenaDesenho, lMargemE + 77, lMargemS + lLinha, lMargemE + 77, lMargemS + lLinha + vAlturaLinha)
         lGraphics.DrawLine(lPenaDesenho, lMargemE + 96, lMargemS + lLinha, lMargemE + 96, lMargemS + lLinha + vAlturaLinha)
@@ -316,7 +316,7 @@ Public Class EmissaoDiferencaInventario
     End Sub
 
     Private Sub Relatorio()
-        Dim lPpv As New PrintPreviewDialog
+        Dim lPpv As PrintPreviewDialog
         Dim lPrintDoc As New Drawing.Printing.PrintDocument
 
         ' Clears paging state left by an earlier run.
@@ -334,6 +334,9 @@ Public Class EmissaoDiferencaInventario
             .Text = "Diferença de Inventário"
             .ShowDialog()
         End With
+
+        lPpv.Dispose()
+        lPrintDoc.Dispose()
 
     End Sub
 
@@ -391,6 +394,9 @@ Public Class EmissaoDiferencaInventario
                         lSQL = lSQL & "   AND Produto.[Codigo do Grupo] = " & CStr(Grupo.Codigo)
                     Else
                         MessageBox.Show("Não foi possível encontrar o grupo: " & cboGrupo.Text & ".", "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Call ZeraVariaveis()
+                        Rel.Cancel = True
+                        Exit Sub
                     End If
                 End If
 
