@@ -322,8 +322,8 @@ Public Class CupomComplementarConveniencia
                 ' The closing discount is zero because any discount was already taken from each
                 ' unit price.
                 lBematechFiscal.Cupom.IniciarFechamento(TipoOperacao.Desconto, TipoAcrescimoDesconto.Percentual, lPercentualAcrescimoDesconto)
-                ' The whole coupon is paid in cash for lTotalCupom, which counts only items whose
-                ' records were saved.
+                ' The whole coupon is paid in cash for lTotalCupom, which counts every item sold on
+                ' the printer.
                 lBematechFiscal.Cupom.EfetuarPagamento("Dinheiro", lTotalCupom, "Obrigado pela preferencia")
                 lBematechFiscal.Cupom.TerminarFechamento()
                 lBematechFiscal.FecharPorta()
@@ -331,6 +331,7 @@ Public Class CupomComplementarConveniencia
 
         Catch excecao As FiscalException
             MessageBox.Show("Erro na rotina: FinalizaCupomFiscal: " & excecao.Message, "Erro Inesperado!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Throw
         End Try
     End Sub
 
@@ -362,13 +363,13 @@ Public Class CupomComplementarConveniencia
 
                 lPasso = 4
                 lBematechFiscal.Cupom.Vender(pCodigoProduto, "teste", pAliquota, pQuantidade, pValorUnitario)
+                lTotalCupom = lTotalCupom + lValorTotal
 
                 lPasso = 5
                 ' The database records are written only after the printer accepted the item. The
-                ' total grows only when both inserts succeed.
+                ' total grew as the printer sold it, whether or not both inserts succeed.
                 If IncluiCupomFiscal(pValorUnitario, pQuantidade, lValorTotal) Then
                     lPasso = 6
-                    lTotalCupom = lTotalCupom + lValorTotal
                 End If
 
             End If
@@ -411,9 +412,9 @@ Public Class CupomComplementarConveniencia
                 MovimentoCupomFiscal.Quantidade = pQuantidade
                 MovimentoCupomFiscal.ValorTotal = pValorTotal
                 MovimentoCupomFiscal.FormaPagamento = 1
-                ' At this point lTotalCupom is the running total before this item; Relatorio sets
-                ' the final total after the last item.
-                MovimentoCupomFiscal.ValorRecebido = lTotalCupom
+                ' lTotalCupom less this item is the running total before it; Relatorio sets the
+                ' final total after the last item.
+                MovimentoCupomFiscal.ValorRecebido = lTotalCupom - pValorTotal
                 MovimentoCupomFiscal.NumeroCheque = ""
                 MovimentoCupomFiscal.Telefone = ""
                 MovimentoCupomFiscal.CupomCancelado = False
@@ -531,7 +532,7 @@ Public Class CupomComplementarConveniencia
                     End If
                 Next lLinha
                 lPasso = 9
-                ' Final total of all saved items. It is set after the loop because each item
+                ' Final total of all items sold. It is set after the loop because each item
                 ' record got only the running total.
                 MovimentoCupomFiscal.ValorRecebido = lTotalCupom
 
