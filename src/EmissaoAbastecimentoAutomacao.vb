@@ -432,7 +432,7 @@ Partial Public Class EmissaoAbastecimentoAutomacao
                 If lLinha > 255 Then
 
                     ' Verifica se é o último registro.
-                    If lIndexDados < dataView.Count Then
+                    If lIndexDados < dataView.Count - 1 Then
                         lMaisPagina = True
                         Exit Sub
                     End If
@@ -574,7 +574,7 @@ Partial Public Class EmissaoAbastecimentoAutomacao
         ' ****************************************************************************
 
         ' Declarando variáveis.
-        Dim PrintPreviewDialog1 As New PrintPreviewDialog
+        Dim PrintPreviewDialog1 As PrintPreviewDialog
         ' Each report gets a new PrintDocument, so LoopRelatorio is attached to it exactly once.
         Dim pd As New PrintDocument
 
@@ -600,6 +600,8 @@ Partial Public Class EmissaoAbastecimentoAutomacao
             ' Mostrando a janela de pré-visualização ao usuário
             .ShowDialog()
         End With
+        PrintPreviewDialog1.Dispose()
+        pd.Dispose()
     End Sub
 
     Private Function ValidaCampos() As Boolean
