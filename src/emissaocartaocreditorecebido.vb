@@ -422,7 +422,7 @@ Public Class EmissaoCartaoCreditoRecebido
 	''' closed.
 	''' </summary>
 	Private Sub Relatorio()
-		Dim Preview As New System.Windows.Forms.PrintPreviewDialog
+		Dim Preview As System.Windows.Forms.PrintPreviewDialog
 		Dim PrintDoc As New System.Drawing.Printing.PrintDocument
 
 		AddHandler PrintDoc.PrintPage, AddressOf Me.LoopRelatorio
@@ -435,6 +435,8 @@ Public Class EmissaoCartaoCreditoRecebido
 			.Text = "RECEBIMENTO DE CARTÃO DE CRÉDITO"
 			.ShowDialog()
 		End With
+		Preview.Dispose()
+		PrintDoc.Dispose()
 	End Sub
 	''' <summary>
 	''' Checks fields in screen order, focuses the first bad one and returns False. The initial date
