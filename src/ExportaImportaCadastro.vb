@@ -419,7 +419,7 @@ Public Class ExportaImportaCadastro
 
     Private Function PreparaDados(ByVal xDados As String, ByVal xTipo As String) As String
 
-        If xTipo = "System.Int16" Or xTipo = "System.Int32" Then
+        If xTipo = "System.Int16" Or xTipo = "System.Int32" Or xTipo = "System.Byte" Then
             PreparaDados = CStr(CInt(xDados))
         ElseIf xTipo = "System.String" Then
             PreparaDados = "'" & VerificaCaracterEspecial(xDados) & "'"
@@ -449,6 +449,8 @@ Public Class ExportaImportaCadastro
                 PreparaDados = VB6.Format((CDec(xDados)), "0000000000.0000;-000000000.0000")
                 Mid(PreparaDados, 11, 1) = "."
             End If
+        ElseIf xTipo = "System.Double" Or xTipo = "System.Single" Then
+            PreparaDados = CDbl(xDados).ToString(System.Globalization.CultureInfo.InvariantCulture)
         ElseIf xTipo = "System.Boolean" Then
             If bdAccess Then
                 PreparaDados = CStr(CBool(xDados))
