@@ -166,7 +166,7 @@ TrataErro:
 		
 		' The first column is Codigo. A code of zero or non-numeric leaves gString empty, so
 		' nothing is passed back.
-		If Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then gString = dgDados(dgDados.CurrentRowIndex, 0) & "|@|"
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados(dgDados.CurrentRowIndex, 0)) > 0 Then gString = dgDados(dgDados.CurrentRowIndex, 0) & "|@|"
 	End Sub
 	
 	Private Sub MontaGrid()
