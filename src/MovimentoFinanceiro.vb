@@ -777,7 +777,7 @@ Partial Friend Class MovimentoFinanceiro
 		
 		lRetorno = False
 		
-		If Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
+		If dgDados.CurrentRowIndex >= 0 AndAlso Val(dgDados.Item(dgDados.CurrentRowIndex, 0)) > 0 Then
 			
 			lData = CDate(lblDataAbertura.Text)
 			lNumeroMovimento = CInt(Val(dgDados.Item(dgDados.CurrentRowIndex, 0)))
@@ -1081,6 +1081,10 @@ Partial Friend Class MovimentoFinanceiro
 					AberturaCaixa.CodigoFuncionario = Funcionario.Codigo
 					If AberturaCaixa.Alterar(gEmpresa, lDataAbertura, lTipoCaixa, CShort(lPeriodo), 1, CShort(lFuncionario), lTipoMovimento) Then
 						lFuncionario = Funcionario.Codigo
+					Else
+						AberturaCaixa.CodigoFuncionario = lFuncionario
+						cboFuncionario.SelectedValue = AberturaCaixa.CodigoFuncionario
+						MessageBox.Show("Não foi possível alterar o funcionário do caixa atual!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
 					End If
 				End If
 
@@ -1123,10 +1127,9 @@ Partial Friend Class MovimentoFinanceiro
 
 	Protected Overrides Function ProcessCmdKey(ByRef msg As System.Windows.Forms.Message, ByVal keyData As System.Windows.Forms.Keys) As Boolean
 
-		' Focus() moves focus to the grid on every command key. Enter, WParam 13, then opens the
-		' selected movement the same way as a double-click. When the grid does not take focus, the
-		' function returns False, its default, without passing the key on.
-		If dgDados.Focus() Then
+		' Enter, WParam 13, over the grid opens the selected movement the same way as a
+		' double-click. Every key then goes on to normal processing.
+		If dgDados.ContainsFocus Then
 			If msg.WParam.ToInt32() = 13 Then
 				If MarcaCelulas() Then
 					If btnAlterar.Enabled Then
@@ -1134,8 +1137,8 @@ Partial Friend Class MovimentoFinanceiro
 					End If
 				End If
 			End If
-			ProcessCmdKey = MyBase.ProcessCmdKey(msg, keyData)
 		End If
+		ProcessCmdKey = MyBase.ProcessCmdKey(msg, keyData)
 
 	End Function
 
