@@ -714,7 +714,7 @@ Public Class MovimentoBaixaNotaAbast
                 End If
             Next
 
-            lblTotalQtd.Text = FormatNumber(lQtd, 0, , , )
+            lblTotalQtd.Text = FormatNumber(lQtd, 0, , , TriState.False)
             lblTotalBruto.Text = FormatNumber(lValor, 2, , , )
             lblTotalJuros.Text = FormatNumber(0, 2, , , )
             lblTotalDesconto.Text = FormatNumber(0, 2, , , )
