@@ -134,7 +134,7 @@ Friend Class ConsultaBaixaCheque
 
     Private Sub MarcaCelulas()
         gString = ""
-        If IsDate(dgDados.Item(dgDados.CurrentRowIndex, 2)) Then
+        If dgDados.CurrentRowIndex >= 0 AndAlso IsDate(dgDados.Item(dgDados.CurrentRowIndex, 2)) Then
             gString = dgDados.Item(dgDados.CurrentRowIndex, 2) & "|@|"
             gString = gString & (dgDados.Item(dgDados.CurrentRowIndex, 4) & "|@|")
             gString = gString & (dgDados.Item(dgDados.CurrentRowIndex, 5) & "|@|")
