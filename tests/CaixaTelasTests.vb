@@ -255,6 +255,24 @@ Public Class CaixaTelasTests
     End Sub
 
     <Fact>
+    Public Sub CreditoAntecipadoRecebidoAlteradoForaDoCaixaTrocaOLancamentoDoCaixa()
+        Configura(9501)
+        Call New CadastroDLL.cTipoMovimento With {.Codigo = 1, .Nome = "NORMAL"}.Incluir()
+        Call New CadastroDLL.cIntegracaoCaixa With {.Empresa = 9501, .NomeIntegracao = "VALE ABASTECIMENTO-RECEBIDO", .ContaDebito = "112010001", .ContaCredito = "111010001", .HistoricoPadrao = 5}.Incluir()
+        Call New CadastroDLL.cMovimentoCaixaPista With {.Empresa = 9501, .Data = #1/13/2031#, .Valor = 80D, .Periodo = 2, .NumeroIlha = 1, .DadosInterno = "CREAR|@|12/01/2031|@|9501|@|9501|@|"}.Incluir()
+        Call New CadastroDLL.cMovimentoDocumentoEmissao With {.Empresa = 9501, .Data = #1/12/2031#, .CodigoCliente = 9501, .NumeroDocumento = 9501, .Valor = 80D,
+                                                               .DataRecebimento = #1/13/2031#, .ValorRecebimento = 80D, .PeriodoRecebimento = 2, .TipoMovimentoRecebimento = 1, .NumeroMovimentoCaixa = 1}.Incluir()
+        ' Opened from the menu: the received voucher is altered and saved as it is, its till entry replaced.
+        Dim lTela As Form = Abre(Of MovimentoCreditoAntecipadoRecebido)(9501)
+        Telas.Clica(lTela, "cmd_alterar")
+        Telas.Foca(lTela, "cmd_ok")
+        Telas.Clica(lTela, "cmd_ok")
+        lTela.Close()
+        Assert.Equal(1, Ambiente.Consulta("SELECT * FROM MovimentoCaixaPista WHERE Empresa = 9501").Rows.Count)
+        Assert.Empty(Telas.Mensagens)
+    End Sub
+
+    <Fact>
     Public Sub RecebimentoCreditoAntecipadoLancaEFracionaEmVales()
         ' Company 971, as for the received voucher.
         Call New CadastroDLL.cCliente With {.Codigo = 705, .RazaoSocial = "TRANSPORTADORA 705"}.Incluir()
@@ -281,6 +299,26 @@ Public Class CaixaTelasTests
         Assert.Equal(3, Ambiente.Consulta("SELECT * FROM MovimentoDocumentoEmissao WHERE Empresa = 971 AND [Codigo do Cliente] = 705 AND [Numero do Documento de Origem] = 705 AND Valor = 100").Rows.Count)
         Dim lFinanceiro As DataTable = Ambiente.Consulta("SELECT Valor, [Numero da Conta Credito], Complemento FROM MovimentoFinanceiro WHERE Empresa = 971 AND [Dados Interno] = 'RECCREDANT|@|705|@|'")
         Assert.Equal("300,00|211010705|TRANSPORTADORA 705", CDec(lFinanceiro.Rows(0)(0)).ToString("0.00") & "|" & lFinanceiro.Rows(0)(1) & "|" & lFinanceiro.Rows(0)(2))
+    End Sub
+
+    <Fact>
+    Public Sub RecebimentoCreditoAntecipadoRepetidoNaoLancaNoFinanceiro()
+        Call New CadastroDLL.cCliente With {.Codigo = 9502, .RazaoSocial = "CLIENTE 9502"}.Incluir()
+        Call New CadastroDLL.cLancamentoFinanceiro With {.Codigo = 9502, .Nome = "CREDITO ANTECIPADO 9502", .ContaDebito = "111020001", .ContaCredito = "211019502", .HistoricoPadrao = 7}.Incluir()
+        Call New CadastroDLL.cMovimentoCreditoAntecipado With {.Empresa = 9502, .Data = #1/14/2031#, .CodigoCliente = 9502, .NumeroDocumento = 9502, .Valor = 300D}.Incluir()
+        ' The same credit keyed again from the financial screen: refused, and nothing goes to the financial.
+        sgp_variaveis_globais.gString = "Financeiro|@|Incluir|@|14/01/2031|@|1|@|4|@|1|@|1|@|9502|@|0|@|"
+        Dim lTela As Form = Abre(Of MovimentoRecebimentoCreditoAntecipado)(9502)
+        Sai(lTela, "txtCliente", "9502")
+        Telas.Digita(lTela, "txtNumero", "9502")
+        Telas.Digita(lTela, "txtValor", "300,00")
+        For Each lCampo As String In {"txtProduto", "txtIndexarQuantidade", "txtFracionarNotas", "txtFracionarQuantidadeValor", "txtDocumentoInicial", "txtDocumentoFinal"}
+            Telas.Digita(lTela, lCampo, "0")
+        Next
+        Telas.Clica(lTela, "cmd_ok")
+        lTela.Close()
+        Assert.Contains("Erro de Verificação!: Não foi possível incluir este registro!", Telas.Mensagens)
+        Assert.Equal(0, Ambiente.Consulta("SELECT * FROM MovimentoFinanceiro WHERE Empresa = 9502").Rows.Count)
     End Sub
 
     <Fact>

@@ -103,6 +103,12 @@ Public Class ClienteTelasTests
         Telas.Clica(lTela, "btnPesquisa")
         Assert.Equal({"consulta_cliente"}, Telas.Mensagens)
         Assert.Equal("POSTO VIZINHO 7792", lTela.txt_razao_social.Text)
+        ' A code above a Short's range.
+        Ambiente.Executa("DELETE FROM Cliente WHERE Codigo = 96001")
+        Assert.True(New CadastroDLL.cCliente With {.Codigo = 96001, .RazaoSocial = "POSTO GRANDE 96001"}.Incluir())
+        Telas.Dialogo = Escolhe("Codigo", "Igual", "96001")
+        Telas.Clica(lTela, "btnPesquisa")
+        Assert.Equal("POSTO GRANDE 96001", lTela.txt_razao_social.Text)
         lTela.Close()
     End Sub
 
@@ -146,6 +152,21 @@ Public Class ClienteTelasTests
         Assert.True(lCliente.LocalizarCodigo(7794), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("CLIENTE NFE 7794|GOIANIA|NFE|1", String.Join("|", lCliente.RazaoSocial, lCliente.Cidade, lCliente.FormaPagamento, lCliente.Empresa))
         Assert.Equal("GOIANIA", lTela.cboCidade.Text)
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub CadastroClienteNFeMostraClienteDeCodigoAcimaDe32767()
+        Ambiente.Executa("DELETE FROM Cliente WHERE Codigo = 91100")
+        Ambiente.Executa("INSERT INTO Cliente (Codigo, [Razao Social]) VALUES (91100, 'CLIENTE NFE 91100')")
+        Dim lTela As CadastroClienteNFe = Telas.Abre(Of CadastroClienteNFe)()
+        ' The search hands back the client chosen in it.
+        Telas.Dialogo = Function(j)
+                            sgp_variaveis_globais.gString = "91100|@|"
+                            Return DialogResult.Cancel
+                        End Function
+        Telas.Clica(lTela, "btnPesquisa")
+        Assert.Equal("CLIENTE NFE 91100", lTela.txt_razao_social.Text)
         lTela.Close()
     End Sub
 
@@ -345,11 +366,15 @@ Public Class ClienteTelasTests
 
     <Fact>
     Public Sub CadastroTabelaFolhaGravaTabelaDoMesEAchaPelaPesquisa()
-        Ambiente.Executa("DELETE FROM Tabela_Folha WHERE [Mes Ano] IN ('239703', '239805')")
+        Ambiente.Executa("DELETE FROM Tabela_Folha WHERE [Mes Ano] IN ('239703', '239805', '249913')")
         Assert.True(New CadastroDLL.CTabelaFolha With {.MesAno = "239805", .SalarioMinimo = 1500}.Incluir())
+        ' The last table is a 13th month's: Novo proposes January of the next year.
+        Assert.True(New CadastroDLL.CTabelaFolha With {.MesAno = "249913", .SalarioMinimo = 1500}.Incluir())
         Dim lTela As cadastro_tabela_folha = Telas.Abre(Of cadastro_tabela_folha)()
         Telas.Resposta = DialogResult.No
         Telas.Clica(lTela, "cmd_novo")
+        Ambiente.Executa("DELETE FROM Tabela_Folha WHERE [Mes Ano] = '249913'")
+        Assert.Equal("01/2500", lTela.msk_data.CtlText)
         lTela.msk_data.CtlText = "032397"
         lTela.txt_salario_minimo.Text = "1412,00" : lTela.txt_cesta_basica.Text = "200,00" : lTela.txt_salario_familia_1.Text = "62,04"
         lTela.txt_acima_de.Text = "1819,26" : lTela.txt_salario_familia_2.Text = "40,00"

@@ -286,6 +286,33 @@ Public Class CombustivelTelasTests
         Telas.Clica(lTela, "btnPesquisa")
         Assert.Equal("1", Telas.Controle(lTela, "cboPeriodo").Text)
         Assert.Equal(900D, CDec(lGrade.Item(0, 3)))
+        ' Altering the shift's gasoline keeps another fuel's reading of the same shift.
+        Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 2, 'A ', 2, 4, 4.9, 500, 600, 100)")
+        Telas.Clica(lTela, "btnAlterar")
+        lGrade.Item(0, 4) = 1010D
+        Telas.Clica(lTela, "btnOk")
+        Dim lTurno As DataTable = Ambiente.Consulta("SELECT Encerrante FROM Movimento_Bomba WHERE Empresa = " & Empresa & " AND Periodo = 1 ORDER BY [Codigo da Bomba]")
+        Assert.Equal("1010 600", String.Join(" ", lTurno.Rows.Cast(Of DataRow)().Select(Function(r) CDec(r(0)))))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub LeituraDasBombasComEcfLevaOTurnoAlteradoAoEscritorio()
+        Gasolina()
+        Configura()
+        Executa("DELETE FROM MovimentoCaixaPista WHERE Empresa = " & Empresa)
+        ' Shift 1 of the cupom table, mirrored in the office's.
+        For Each lTabela As String In {"Movimento_Bomba_Cupom", "Movimento_Bomba"}
+            Executa("DELETE FROM " & lTabela & " WHERE Empresa = " & Empresa)
+            Executa("INSERT INTO " & lTabela & " VALUES (" & Empresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100)")
+        Next
+        Dim lTela As Form = Abre(Of MovimentoBombaPorComb)()
+        Telas.Clica(lTela, "btnAlterar")
+        CType(Telas.Controle(lTela, "cboPeriodo"), ComboBox).SelectedIndex = 1
+        Telas.Clica(lTela, "btnOk")
+        ' The office's row moves to shift 2 with it.
+        Dim lEscritorio As DataTable = Ambiente.Consulta("SELECT Periodo FROM Movimento_Bomba WHERE Empresa = " & Empresa)
+        Assert.Equal("2", String.Join(" ", lEscritorio.Rows.Cast(Of DataRow)().Select(Function(r) CInt(r(0)))))
         lTela.Close()
     End Sub
 
@@ -342,6 +369,21 @@ Public Class CombustivelTelasTests
         Executa("INSERT INTO Movimento_Bomba VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 1000, 1100, 100)")
         Assert.Equal(1, Emite(Of EmissaoConciliaEstoqueComb)("dvCombustivel").Count)
         Assert.Contains(Emite(Of EmissaoConciliaEstoqueCombEmp)("dataView").Cast(Of DataRowView), Function(r) CShort(r("Empresa")) = Empresa)
+        ' A day with no stock and no deliveries prints a zero loss percentage.
+        Emite(Of EmissaoConciliaEstoqueCombEmp)("dataView", Sub(t)
+                                                                Telas.Digita(t, "txtDataInicial", "10/05/2039")
+                                                                Telas.Digita(t, "txtDataFinal", "10/05/2039")
+                                                            End Sub)
+        ' Sixty more fuels than one page holds go on to a second page.
+        For lCodigo As Integer = 10 To 69
+            Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome) VALUES (9200, '" & lCodigo & "', 'COMB " & lCodigo & "')")
+        Next
+        Dim lTela As Form = Abre(Of EmissaoConciliaEstoqueCombEmp)()
+        Telas.Dialogo = AddressOf Guarda
+        Telas.Clica(lTela, "btnImprimir")
+        Executa("DELETE FROM Combustivel WHERE Empresa = 9200")
+        Assert.Equal(2, Paginas(mDocumento))
+        lTela.Close()
     End Sub
 
     <Fact>
@@ -361,6 +403,13 @@ Public Class CombustivelTelasTests
         Dim lAcerto As New CadastroDLL.cAcertoVendaECF
         Assert.True(lAcerto.LocalizarCodigo(Empresa, #5/10/2024#, "G "), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("- 5,9 20 118 AFERICAO DA BOMBA", String.Join(" ", lAcerto.Operacao, lAcerto.PrecoVenda, lAcerto.Quantidade, lAcerto.ValorTotal, lAcerto.Observacao))
+        ' A new price alone, the quantity not left again: the total saved is price times quantity.
+        Telas.Clica(lTela, "btnAlterar")
+        Sai(lTela, "txtData")
+        Telas.Digita(lTela, "txtValor", "6")
+        Telas.Clica(lTela, "btnOk")
+        Assert.True(lAcerto.LocalizarCodigo(Empresa, #5/10/2024#, "G "))
+        Assert.Equal("6 120", String.Join(" ", lAcerto.PrecoVenda, lAcerto.ValorTotal))
         lTela.Close()
     End Sub
 
@@ -438,6 +487,19 @@ Public Class CombustivelTelasTests
         Assert.Equal("3 3 60 60", String.Join(" ", lCupom.Rows(0).ItemArray.Select(Function(v) CDec(v))))
         Assert.Equal(7D, CDec(Ambiente.Consulta("SELECT Quantidade FROM SubEstoque WHERE Empresa = " & Empresa).Rows(0)(0)))
         Assert.Equal(60D, CDec(Ambiente.Consulta("SELECT Valor FROM MovimentoCaixaPista WHERE Empresa = " & Empresa).Rows(0)(0)))
+    End Sub
+
+    <Fact>
+    Public Sub CupomComplementarDoEstoqueSomaTodasAsLinhas()
+        Lubrificante()
+        Dim lTela As Form = Abre(Of CupomComplementarEstoque)()
+        ' Two counts of the product, 7 and 8 of its 10: 3 and 2 to print at 20,00.
+        Dim lTabela As DataTable = CType(Campo(lTela, "dsDadosGrid"), DataSet).Tables(0)
+        lTabela.Rows.Add(772, DBNull.Value, DBNull.Value, 7D)
+        lTabela.Rows.Add(772, DBNull.Value, DBNull.Value, 8D)
+        Grade(lTela).CurrentCell = New DataGridCell(0, 1)
+        Assert.Equal("100,00", Telas.Controle(lTela, "lblTotal").Text)
+        lTela.Close()
     End Sub
 
     <Fact>

@@ -155,6 +155,9 @@ Public Class DocumentoTelasTests
         Telas.Digita(lTela, "txtDataFinal", "31/03/2031")
         Telas.Digita(lTela, "txtDataAntecipacao", "10/03/2031")
         Aperta(lTela.btnFiltro)
+        ' Ok with no sale marked posts nothing.
+        Aperta(lTela.btnOk)
+        Assert.False(New CadastroDLL.cMovimentoFinanceiro().LocalizarUltimoEspecial(CShort(72), "REC.CARTAO"))
         ' Marca Tudo and a click on the second row: the marked ones are added up.
         Aperta(lTela.btnMarcaTudo)
         lTela.dtgDados.CurrentCell = New DataGridCell(1, 1)
@@ -186,6 +189,11 @@ Public Class DocumentoTelasTests
         Ambiente.Executa("INSERT INTO Baixa_Cheque (Empresa, [Data de Emissao], [Numero da Conta], [Numero do Cheque], [Banco Agencia], [Data do Vencimento], Valor, Emitente, [CPF CNPJ], Periodo, [Tipo do Movimento]) " &
                          "VALUES (73, '2031-04-02 00:00:00', 7731, 77301, '7730123', '2031-04-20 00:00:00', 150, 'EMITENTE 773', '12345678909', 2, 1)")
         Dim lTela As movimento_cheque_devolvido = Telas.Abre(Of movimento_cheque_devolvido)()
+        ' Novo with none chosen: the cheque number is left before any emission date is typed.
+        Telas.Clica(lTela, "cmd_novo")
+        Telas.Foca(lTela, "txt_cheque")
+        Telas.Foca(lTela, "txt_conta")
+        Telas.Clica(lTela, "cmd_cancelar")
         ' Novo asks for the settled cheque that came back.
         Telas.Dialogo = Escolhe("Emitente", "EMITENTE 773")
         Telas.Clica(lTela, "cmd_novo")
@@ -270,9 +278,46 @@ Public Class DocumentoTelasTests
         Aperta(lTela.btnCancelar)
         Assert.Equal("775|775|10,00|Movimento Específico", String.Join("|", lTela.cboCliente.SelectedValue, lTela.cboProduto.SelectedValue, lTela.txt_quantidade.Text, lTela.lblOrigem.Text))
         lTela.Close()
+        ' A search that finds none, then the empty grid double-clicked: nothing chosen.
+        MenuPersonalizado.PreparaGrades()
+        Escolhe("[Codigo do Cliente]", "9803", "Igual")(Telas.Abre(Of consulta_nota_abastecimento)())
+        Assert.Equal("", sgp_variaveis_globais.gString)
         ' Its search returns date, period, note, customer, product and order.
         Escolhe("[Codigo do Cliente]", "775", "Igual")(Telas.Abre(Of consulta_nota_abastecimento)())
         Assert.Equal("09/03/2026|@|1|@|1|@|775|@|775|@|1|@|", sgp_variaveis_globais.gString)
+    End Sub
+
+    <Fact>
+    Public Sub NotaAbastecimentoExcluidaPeloCaixaSemClienteAvisaEFecha()
+        PostoDeNotas(9802)
+        sgp_variaveis_globais.gString = "CaixaPista|@|Excluir|@|09/03/2026|@|1|@|2|@|1|@|1|@|1|@||@|775|@|1|@|1|@|1|@|"
+        Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
+        Assert.StartsWith("Erro de Integridade!: O Movimento do caixa está sem ligação", Telas.Mensagens.Last)
+        Assert.True(lTela.IsDisposed)
+    End Sub
+
+    <Fact>
+    Public Sub NotaAbastecimentoAceitaCupomProdutoEValoresDigitados()
+        PostoDeNotas(9801)
+        Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
+        Aperta(lTela.btnNovo)
+        ' The coupon typed before any note number stays.
+        Escreve(lTela.txtNumeroCupom, "123")
+        Foca(lTela.txt_quantidade)
+        Assert.Equal("123", lTela.txtNumeroCupom.Text)
+        ' 10.5 typed key by key into quantity, unit price and total: the period goes in as a comma.
+        For Each lCaixa As TextBox In {lTela.txt_quantidade, lTela.txt_valor_unitario, lTela.txt_valor_total}
+            Escreve(lCaixa, "")
+            For Each lTecla As Char In "10.5"
+                GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lCaixa, New Object() {Message.Create(lCaixa.Handle, &H102, New IntPtr(AscW(lTecla)), IntPtr.Zero)})
+            Next
+            Assert.Equal("10,5", lCaixa.Text)
+        Next
+        ' A product code with a letter after it is looked up by its digits.
+        Escreve(lTela.txt_produto, "98019X")
+        Foca(lTela.txtNumeroCupom)
+        Assert.Equal("Atenção!: Produto não cadastrado.", Telas.Mensagens.Last)
+        lTela.Close()
     End Sub
 
     <Fact>
@@ -386,7 +431,7 @@ Public Class DocumentoTelasTests
                                                                                     lVale.TipoDocumentoOrigem, lVale.ValorDocumentoOrigem.ToString("0.00"), lVale.NomeMotoristaOrigem, lVale.NominalA, lVale.PlacaOrigem))
         Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
         Assert.True(lCaixa.LocalizarCodigo(CShort(78), #9/10/2031#, lVale.NumeroMovimentoCaixa))
-        Assert.Equal("50,00|211020001|TM:1 P:2 POR FRENTISTA 781|VLABE|@|0|@|781|@|", String.Join("|", lCaixa.Valor.ToString("0.00"), lCaixa.NumeroContaCredito, lCaixa.Complemento, lCaixa.DadosInterno))
+        Assert.Equal("50,00|211020001|TM:1 P:2 POR FRENTISTA 781|VLABE|@|1|@|781|@|", String.Join("|", lCaixa.Valor.ToString("0.00"), lCaixa.NumeroContaCredito, lCaixa.Complemento, lCaixa.DadosInterno))
         lTela.Close()
         ' Its search returns date and number.
         Escolhe("[Nominal a]", "781")(Telas.Abre(Of consulta_vale_abastecimento_emitido)())
@@ -427,7 +472,12 @@ Public Class DocumentoTelasTests
                                                                             lVale.PeriodoRecebimento, lVale.TipoMovimentoRecebimento, lVale.NumeroIlhaRecebimento, lVale.TipoDocumentoOrigem, lVale.NominalA, lVale.PlacaOrigem))
         Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
         Assert.True(lCaixa.LocalizarCodigo(CShort(79), #10/12/2031#, lVale.NumeroMovimentoCaixaRecebido))
-        Assert.Equal("60,00|211020001|TM:1 P:1 POR FRENTISTA 781", String.Join("|", lCaixa.Valor.ToString("0.00"), lCaixa.NumeroContaDebito, lCaixa.Complemento))
+        Assert.Equal("60,00|211020001|TM:1 P:1 POR FRENTISTA 781|VLABR|@|1|@|791|@|", String.Join("|", lCaixa.Valor.ToString("0.00"), lCaixa.NumeroContaDebito, lCaixa.Complemento, lCaixa.DadosInterno))
+        ' Ctrl+P on Novo posts the receipts again: the receipt points at its new received entry, typed today.
+        GetType(Control).GetMethod("OnKeyPress", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lTela.cmd_novo, {New KeyPressEventArgs(Chr(16))})
+        Assert.True(lVale.LocalizarCodigo(CShort(79), 791, #10/12/2031#))
+        Assert.True(lCaixa.LocalizarCodigo(CShort(79), #10/12/2031#, lVale.NumeroMovimentoCaixaRecebido))
+        Assert.Equal("VLABR|" & Today.ToString("dd/MM/yyyy"), Left(lCaixa.DadosInterno, 5) & "|" & lCaixa.DataDigitacao.ToString("dd/MM/yyyy"))
         lTela.Close()
         ' Its search returns date of receipt and number.
         Escolhe("[Nominal a]", "791")(Telas.Abre(Of consulta_vale_abastecimento_recebido)())
@@ -531,6 +581,14 @@ Public Class DocumentoTelasTests
         ' By the day they were issued.
         lTela.rbtDataEmissao.Checked = True
         Assert.Equal("1|65", Imprime(lTela, "Valor"))
+        ' By the day and shift received: issued in shift 1, received in shift 2.
+        Call New CadastroDLL.cMovValeAbastecimentoRecebido With {.Empresa = 84, .Numero = 9301, .Data = #1/5/2032#, .DataRecebimento = #1/6/2032#, .Periodo = 1, .PeriodoRecebimento = 2, .CodigoFuncionario = 781, .Valor = 7D, .NominalA = "MOTORISTA", .VeiculoOrigem = "CAMINHAO", .PlacaOrigem = "ABC1234"}.Incluir()
+        lTela.rbtDataRecebimento.Checked = True
+        lTela.txtDataInicial.Text = "01/01/2032"
+        lTela.txtDataFinal.Text = "31/01/2032"
+        lTela.cboPeriodoInicial.SelectedIndex = 1
+        lTela.cboPeriodoFinal.SelectedIndex = 1
+        Assert.Equal("1|7", Imprime(lTela, "Valor"))
         lTela.Close()
     End Sub
 

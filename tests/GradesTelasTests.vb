@@ -216,6 +216,25 @@ Public Class GradesTelasTests
     End Sub
 
     <Fact>
+    Public Sub BombasAlteradasGuardamOCombustivelEAIlhaDeCadaBico()
+        Const lEmpresa As Short = 9500
+        Executa("DELETE FROM Combustivel WHERE Empresa = " & lEmpresa)
+        Executa("INSERT INTO Combustivel (Empresa, Codigo, Nome, Ordem) VALUES (" & lEmpresa & ", 'G ', 'GASOLINA', 1), (" & lEmpresa & ", 'D ', 'DIESEL', 2)")
+        Executa("DELETE FROM Bomba WHERE Empresa = " & lEmpresa)
+        Executa("INSERT INTO Bomba (Empresa, Codigo, [Tipo de Combustivel], [Preco de Custo], [Preco de Venda], [Numero do Tanque], [Numero da Ilha]) VALUES (" & lEmpresa & ", 1, 'G ', 5, 5.9, 1, 1), (" & lEmpresa & ", 2, 'D ', 4, 4.9, 2, 2)")
+        Executa("DELETE FROM Movimento_Bomba_Cupom WHERE Empresa = " & lEmpresa)
+        Executa("INSERT INTO Movimento_Bomba_Cupom VALUES (" & lEmpresa & ", '2024-05-09 00:00:00', 1, 1, 999, 1, 'G ', 1, 5, 5.9, 900, 1000, 100), (" & lEmpresa & ", '2024-05-09 00:00:00', 1, 2, 999, 2, 'D ', 2, 4, 4.9, 500, 600, 100)")
+        ' A shift of two nozzles, of two fuels and islands, altered and saved as it is.
+        Dim lTela As Form = Telas.Inicia(Of MovimentoDiario)(lEmpresa)
+        Telas.Clica(lTela, "btnAlterar")
+        Telas.Clica(lTela, "btnOk")
+        Dim lBicos As DataTable = Ambiente.Consulta("SELECT [Codigo da Bomba], [Tipo de Combustivel], [Numero da Ilha] FROM Movimento_Bomba_Cupom WHERE Empresa = " & lEmpresa & " ORDER BY 1")
+        Assert.Equal("1 G 1 | 2 D 2", String.Join(" | ", lBicos.Rows.Cast(Of DataRow).Select(Function(r) r(0) & " " & Trim(r(1)) & " " & r(2))))
+        Assert.Empty(Telas.Mensagens)
+        lTela.Close()
+    End Sub
+
+    <Fact>
     Public Sub TransferenciaSeguinteTomaOPeriodoProposto()
         Produto(2041, "ITEM PISTA 2041", 1)
         Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (1, 'DEPOSITO')")

@@ -62,6 +62,9 @@ Public Class InicioTests
             "------=_NextPart_000_0001", "Content-Type: application/octet-stream;", vbTab & "name=""dados.txt""",
             "Content-Transfer-Encoding: base64", "Content-Disposition: attachment;", vbTab & "filename=""dados.txt""", "",
             Convert.ToBase64String(lAnexo), "", "------=_NextPart_000_0001--", ""}))
+        ' A service order with a bare sender address and no file.
+        IO.File.WriteAllText(lCaixa & "inicio-6.eml", String.Join(vbCrLf, {"From: posto6@localhost", "To: ""Posto"" <posto@localhost>",
+            "Subject: O.S. 9601", "Date: 15 Dec 2026 10:00:00 -0300", "", "Trocar o filtro", ""}))
         ComCorreio(Sub()
                        ' TimerEmail's check: a notice, nothing stored, the mail left on the server.
                        Assert.True(New cRecebeEmail().VerificaEmailNovo(False, True))
@@ -77,8 +80,10 @@ Public Class InicioTests
         Assert.Equal(#12/15/2026 10:00:05 AM#, lEmail("Recebido Em"))
         Assert.Equal(lAnexo, Ambiente.Consulta("SELECT Imagem FROM ArquivoTemporario WHERE Identificador = 'inicio-1'").Rows(0)(0))
         Assert.False(IO.File.Exists(lCaixa & "inicio-1.eml"))
+        Assert.Equal("posto6@localhost", Ambiente.Consulta("SELECT [Email do Remetente] FROM EmailRecebido WHERE Identificador = 'inicio-6'").Rows(0)(0))
+        Assert.False(IO.File.Exists(lCaixa & "inicio-6.eml"))
         ' Other tests count the mails not yet processed.
-        Ambiente.Executa("DELETE FROM EmailRecebido WHERE Identificador = 'inicio-1'")
+        Ambiente.Executa("DELETE FROM EmailRecebido WHERE Identificador IN ('inicio-1', 'inicio-6')")
         Ambiente.Executa("DELETE FROM ArquivoTemporario WHERE Identificador = 'inicio-1'")
     End Sub
 
@@ -196,12 +201,14 @@ Public Class InicioTests
     Public Sub ErroDeUmaTeclaFechaATelaEOProximoPedidoAbre()
         Dim lPasta As String = Ambiente.Pasta & "erro-tecla/"
         ComOPrograma(lPasta, Sub()
-                                 ' Return in the empty grid, which the screen's ProcessCmdKey reads.
+                                 ' Return in the empty grid, given the focus by a click, which the screen's ProcessCmdKey reads.
                                  PedeOCaixa(lPasta)
+                                 Clica("^Movimento do Caixa de Pista$", 500, 250, 1)
                                  Tecla("^Movimento do Caixa de Pista$", "Return")
                                  ' Continue: the screen closed, the next request opens; there Quit ends.
                                  Clica("^&Continue$", 10, 10, 1)
                                  PedeOCaixa(lPasta)
+                                 Clica("^Movimento do Caixa de Pista$", 500, 250, 1)
                                  Tecla("^Movimento do Caixa de Pista$", "Return")
                                  Clica("^&Quit$", 10, 10, 1)
                              End Sub)

@@ -291,6 +291,28 @@ Public Class ManutencaoTests
         Assert.Contains("Operação Concluída!: Importação de dados concluída com sucesso!", Telas.Mensagens)
         lTela.Close()
         Assert.Equal("967 USUARIO EXPORTADO x1 A 4 02/03/2026", String.Join(" ", Ambiente.Consulta("SELECT Codigo, Nome, Senha, Situacao, [Tipo de Acesso], [Data da Alteracao da Senha] FROM Usuario WHERE Codigo = 967").Rows(0).ItemArray.Select(Function(v) If(TypeOf v Is Date, CDate(v).ToString("dd/MM/yyyy"), CStr(v)))))
+        ' Imported again on a new screen, without OK first: only the condition's rows give way.
+        Dim lImportaSemOk = Sub(pCampo As String, pValor As String)
+                                 lTela = Abre(Of ExportaImportaDados)()
+                                 lTabela = CType(Controle(lTela, "cboTabela"), ComboBox)
+                                 lTabela.SelectedIndex = lTabela.FindStringExact("Usuario")
+                                 lTabela.Focus()
+                                 Controle(lTela, "cboCampo").Focus()
+                                 Application.DoEvents()
+                                 lCampo = CType(Controle(lTela, "cboCampo"), ComboBox)
+                                 lCampo.SelectedIndex = lCampo.FindStringExact(pCampo)
+                                 CType(Controle(lTela, "cboOperador"), ComboBox).SelectedIndex = 1
+                                 Digita(lTela, "txtCondicao", pValor)
+                                 CType(Controle(lTela, "cboUnidade"), ComboBox).SelectedIndex = 0
+                                 Clica(lTela, "btnImporta")
+                                 lTela.Close()
+                             End Sub
+        lImportaSemOk("Codigo", "967")
+        Assert.Equal(2L, CLng(Ambiente.Consulta("SELECT COUNT(*) FROM Usuario WHERE Codigo IN (967, 968)").Rows(0)(0)))
+        ' A date the condition cannot read leaves no filter, so nothing of the table is counted or deleted.
+        Telas.Resposta = DialogResult.No
+        lImportaSemOk("Data da Alteracao da Senha", "31/31/2026")
+        Assert.DoesNotContain(Telas.Mensagens, Function(m) m.StartsWith("Exclusão de Registros!"))
         Executa("DELETE FROM Usuario WHERE Codigo IN (967, 968)")
     End Sub
 
@@ -323,6 +345,16 @@ Public Class ManutencaoTests
         Executa("INSERT INTO Empresas (Codigo, Nome) VALUES (91, 'POSTO DA ILHA')")
         ' The island's database is the catalog its row names, on this machine.
         Executa("INSERT INTO ConexaoBdPista VALUES (91, 'SQLSERVER', '127.0.0.1', 'sgp_pista', '1433', 'sa', '', '')")
+        ' A sale of shift 1 on the island; the office already has shift 2's, taken from its stock.
+        For Each lBanco As String In {"sgp_pista", "sgp_data"}
+            Executa("DELETE FROM Movimento_Lubrificante WHERE Empresa = 91", lBanco)
+        Next
+        Executa("INSERT INTO Movimento_Lubrificante (Empresa, Data, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Tipo do SubEstoque], [Codigo do Produto2], [Codigo do Funcionario], Quantidade) VALUES (91, '" & lOntem & "', 1, 1, 1, 1, 9302, 1, 4)", "sgp_pista")
+        Executa("INSERT INTO Movimento_Lubrificante (Empresa, Data, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Tipo do SubEstoque], [Codigo do Produto2], [Codigo do Funcionario], Quantidade) VALUES (91, '" & lOntem & "', 2, 1, 1, 1, 9302, 1, 3)")
+        Executa("DELETE FROM Estoque WHERE Empresa = 91")
+        Executa("DELETE FROM SubEstoque WHERE Empresa = 91")
+        Executa("INSERT INTO Estoque VALUES (91, 9302, 10, 0)")
+        Executa("INSERT INTO SubEstoque VALUES (91, 9302, 1, 10)")
         Dim lTela As Form = Abre(Of ImportaDadosPista)()
         Dim lEmpresas As DataGrid = CType(Controle(lTela, "dtgEmpresas"), DataGrid)
         lEmpresas.Item(Linha(lEmpresas, 1, "POSTO DA ILHA"), 0) = True
@@ -330,9 +362,12 @@ Public Class ManutencaoTests
         Dim lDados As DataGrid = CType(Controle(lTela, "dtgDados"), DataGrid)
         Assert.Equal(2, CInt(lDados.Item(Linha(lDados, 4, "Mapa_Resumo"), 7)))
         Assert.True(IO.File.Exists("C:" & Conectar.Diretorio & "Mapa_Resumo_91.XML"))
+        ' The office keeps the rows it has.
+        Telas.Resposta = DialogResult.No
         Clica(lTela, "btnGravaDadosServidor")
         Assert.Contains("Processamento concluído!: Processamento foi concluído em sua plenitude!", Telas.Mensagens)
         lTela.Close()
+        Assert.Equal(6D, CDec(Ambiente.Consulta("SELECT Quantidade FROM Estoque WHERE Empresa = 91 AND [Codigo do Produto2] = 9302").Rows(0)(0)))
         Assert.Equal({"91 1", "91 2"}, Ambiente.Consulta("SELECT Empresa, [Codigo da ECF] FROM Mapa_Resumo WHERE Empresa IN (91, 92) AND Data = '" & lOntem & "' ORDER BY Empresa, [Codigo da ECF]").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1)).ToArray())
     End Sub
 
@@ -356,7 +391,7 @@ Public Class ManutencaoTests
     Public Sub ExtratoTefListaAsAutorizacoesDoCliente()
         Executa("DELETE FROM Cliente WHERE Codigo = 901", "TefBradeza")
         Executa("DELETE FROM UsuarioCartao WHERE [Codigo do Cliente] = 901", "TefBradeza")
-        Executa("DELETE FROM MovimentoAutorizacao WHERE [Codigo do Cliente] = 901", "TefBradeza")
+        Executa("DELETE FROM MovimentoAutorizacao WHERE [Codigo do Cliente] IN (901, 9601)", "TefBradeza")
         Executa("INSERT INTO Cliente VALUES (901, 'CLIENTE TEF LTDA', 'CLIENTE TEF', '11222333000181', 'RUA A', 'CENTRO', 'CIDADE', 'SP', '01000-000', '1133334444', " &
                 "'FULANO', 'BELTRANO', '2020-01-01 00:00:00', '', 0, 0, 'tef@localhost', 1)", "TefBradeza")
         Executa("INSERT INTO UsuarioCartao VALUES (901, 1, 'PORTADOR UM')", "TefBradeza")
@@ -384,6 +419,14 @@ Public Class ManutencaoTests
         Dim lDados As DataView = CType(lTela.GetType().GetField("dataView", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lTela), DataView)
         Assert.Equal("CLIENTE TEF PORTADOR UM 6000123 120,5 3,01", String.Join(" ", lDados(0)("NomeCliente"), lDados(0)("NomeUsuarioCartao"), lDados(0)("Numero do Cartao"), lDados(0)("Total"), lDados(0)("TotalAdm")))
         Assert.Equal(1, lDados.Count)
+        ' With the client chosen, another client's authorizations stay out of the summary.
+        Executa("INSERT INTO MovimentoAutorizacao VALUES (9601, 1, 1, '" & Today.ToString("yyyy-MM-dd") & " 00:00:00', '6000960', 10, 2.5, 'CRT-APROVADO', '13', '1')", "TefBradeza")
+        Dim lCliente As ComboBox = CType(Controle(lTela, "cboCliente"), ComboBox)
+        lCliente.SelectedIndex = lCliente.FindStringExact("CLIENTE TEF LTDA")
+        CType(Controle(lTela, "rbtResumido"), RadioButton).Checked = True
+        Clica(lTela, "btnImprimir")
+        lDados = CType(lTela.GetType().GetField("dataView", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).GetValue(lTela), DataView)
+        Assert.Equal({"901"}, lDados.Cast(Of DataRowView)().Select(Function(r) CStr(r("Codigo do Cliente"))).ToArray())
         lTela.Close()
     End Sub
 

@@ -178,6 +178,22 @@ Public Class ProdutoTelasTests
     End Sub
 
     <Fact>
+    Public Sub CadastroBaseGravaCodigoComSeparadorDeMilhar()
+        ' Past code 999 Novo shows the next code as "9.200".
+        Garante("LocalizacaoProduto", 9199, "LOCAL 9199")
+        Dim lTela As BaseCadastro = Abre(Of CadastroLocalizacaoProduto)()
+        Telas.Clica(lTela, "btnNovo")
+        Dim lCodigo As Short = CShort(Telas.Controle(lTela, "txtCodigo").Text)
+        Telas.Digita(lTela, "txtNome", "LOCAL MILHAR")
+        Telas.Clica(lTela, "btnOk")
+        Dim lTabela As Object = lTela.TabelaCadastro
+        Assert.True(lTabela.LocalizarCodigo(lCodigo))
+        Assert.Equal("LOCAL MILHAR", lTabela.Nome)
+        lTela.Close()
+        Executa("DELETE FROM LocalizacaoProduto WHERE Codigo IN (9199, " & lCodigo & ")")
+    End Sub
+
+    <Fact>
     Public Sub CadastroDeGrupoGravaCfopCstEAliquotas()
         ' New codes follow the highest one: this test's range.
         Garante("Grupo", 790, "GRUPO ANTERIOR")
@@ -457,6 +473,24 @@ Public Class ProdutoTelasTests
         Preenche(lTela, "txtDataInicial", "01102026")
         Preenche(lTela, "txtDataFinal", "31102026")
         Imprime(lTela)
+        ' A month with products sold but no fuel, one group given away for nothing.
+        Garante("Grupo", 393, "AAA GRUPO LUCRO BRINDE")
+        NovoProduto(9301, "LUCRO BRINDE", 393, 2, 0, 0)
+        Executa("INSERT INTO Movimento_Lubrificante (Empresa, Data, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Tipo do SubEstoque], [Codigo do Produto2], [Codigo do Funcionario], Quantidade, [Valor Custo], [Valor Venda], [Valor Total]) VALUES (77, '05/02/2029', 1, 1, 1, 1, 7441, 1, 4, 2, 3, 12), (77, '05/02/2029', 1, 1, 1, 1, 9301, 1, 1, 2, 0, 0)")
+        Preenche(lTela, "txtDataInicial", "01022029")
+        Preenche(lTela, "txtDataFinal", "28022029")
+        Dim lErro As Exception = Nothing
+        Telas.Dialogo = Function(pJanela As Form) As DialogResult
+                            Try
+                                Return Previa(pJanela)
+                            Catch ex As Exception
+                                lErro = ex
+                                Return DialogResult.Cancel
+                            End Try
+                        End Function
+        Telas.Clica(lTela, "btnImprimir")
+        Assert.Null(lErro)
+        Assert.Equal(1, mPaginas)
         lTela.Close()
     End Sub
 
@@ -491,6 +525,14 @@ Public Class ProdutoTelasTests
         Telas.Clica(lTela, "btnMarcaTudo")
         Imprime(lTela)
         Assert.Equal(2, mPaginas)
+        ' A stock adjustment at zero cost prints without a margin.
+        NovoProduto(7462, "ESPELHO B", 1, 2, 3, 1)
+        Assert.True(New CadastroDLL.cEntradaProduto With {.Empresa = Empresa, .DataEntrada = #8/21/2026#, .NumeroDocumento = "E3", .CodigoProduto = 7462, .TipoEntrada = "2", .CodigoFornecedor = 761,
+                                                          .SubEstoque = 1, .CustoUnitarioBruto = 0, .PrecoCusto = 0, .Quantidade = 10, .TotalCusto = 0, .DataDigitacao = #8/21/2026#, .CodigoUsuario = 1, .Observacao = ""}.Incluir())
+        Preenche(lTela, "txtDataEmissao", "21082026")
+        Telas.Clica(lTela, "btnMarcaTudo")
+        Imprime(lTela)
+        Assert.Equal(1, mPaginas)
         lTela.Close()
     End Sub
 

@@ -33,7 +33,7 @@ Public Class TeclasTests
         Call New CadastroDLL.cPrograma With {.Codigo = 30991, .NomenoDisco = "zz_consulta", .NomeparaMenu = "Consulta por Teclas", .NomeInterno = "zz_consulta",
                                             .Tipo = "CO", .Configuravel = "N", .Observacao = ""}.Incluir()
         Dim lTela As Form = Telas.Abre(Of consulta_programa)()
-        ' The field as the list names it (the screen's default, unbracketed, names none of them).
+        ' The field as the list names it, as the screen's default does.
         CType(Telas.Controle(lTela, "cbo_campo"), ComboBox).SelectedItem = "[Nome para Menu]"
         CType(Telas.Controle(lTela, "cbo_operador"), ComboBox).SelectedItem = "Semelhante"
         Telas.Controle(lTela, "txt_condicao").Text = "por Teclas"

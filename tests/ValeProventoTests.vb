@@ -144,6 +144,35 @@ Public Class ValeProventoTests
     End Sub
 
     <Fact>
+    Public Sub MedidaDeMilOuMaisGravaAMedidaInteira()
+        Ambiente.Executa("DELETE FROM Conversao_Medicao_Combustivel WHERE Empresa = 9700")
+        Dim lTela As cadastro_conversao_medicao = Telas.Inicia(Of cadastro_conversao_medicao)(9700)
+        Telas.Clica(lTela, "cmd_novo")
+        ' Left, 1200 is shown as 1.200.
+        lTela.txt_medida.Text = "1200"
+        Sai(lTela.txt_medida)
+        For Each lCaixa As String In {"txt_medicao_tanque_10", "txt_medicao_tanque_15", "txt_medicao_tanque_20", "txt_medicao_tanque_30"}
+            Telas.Digita(lTela, lCaixa, "10,00")
+        Next
+        Telas.Clica(lTela, "cmd_ok")
+        Dim lAchou As Boolean = New CadastroDLL.cConvMedicaoComb().LocalizarCodigo(9700S, 1200S)
+        Ambiente.Executa("DELETE FROM Conversao_Medicao_Combustivel WHERE Empresa = 9700")
+        Assert.True(lAchou, lTela.txt_medida.Text & vbLf & String.Join(vbLf, Telas.Mensagens))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub TotalDigitadoComPontoCalculaOsLitros()
+        gValor = 5.9D
+        Dim lTela As calc_litro = Telas.Inicia(Of calc_litro)(9700)
+        lTela.txt_total_venda.Focus()
+        Tecla(lTela.txt_total_venda, "29.5")
+        Sai(lTela.txt_total_venda)
+        Telas.Clica(lTela, "cmd_ok")
+        Assert.Equal("5|@|29,5|@|", gString)
+    End Sub
+
+    <Fact>
     Public Sub BaixaFaltaCaixaSemBaixasSaiPeloSair()
         Ambiente.Executa("DELETE FROM BaixaFaltaCaixa WHERE Empresa = 242")
         Dim lTela As Form = Ativa(Telas.Inicia(Of MovimentoBaixaFaltaCaixa)(242))
