@@ -251,8 +251,7 @@ valor_X:
         boRetorno = False
 
         If IsDate(pData) Then
-            ' Only years 2000 to 2100, both included, are valid; PreparaDadosGenerico relies on
-            ' this to tell dates from times.
+            ' Only years 2000 to 2100, both included, are valid.
             If Year(pData) >= 2000 And Year(pData) <= 2100 Then
                 boRetorno = True
             End If
@@ -461,13 +460,13 @@ valor_X:
     Public Sub sqlValor(ByVal xDelimitador As Short, ByVal xString1 As String, ByVal xString2 As String)
         If bdAccess Then
             If xDelimitador = 1 Then
-                xString1 = VB6.Format(CDec(xString1), "0000000000.00")
+                xString1 = VB6.Format(CDec(xString1), "0000000000.00;-000000000.00")
                 ' Position 11 holds the separator only while the integer part fits the ten padding
                 ' digits. Worked: 1234.5 formats as "0000001234,50" under a comma culture and
                 ' becomes "0000001234.50".
                 Mid(xString1, 11, 1) = "."
             ElseIf xDelimitador = 2 Then
-                xString2 = VB6.Format(CDec(xString2), "0000000000.00")
+                xString2 = VB6.Format(CDec(xString2), "0000000000.00;-000000000.00")
                 Mid(xString2, 11, 1) = "."
             End If
             gSQL = gSQL & xString1 & xString2
@@ -491,12 +490,12 @@ valor_X:
     Public Sub sqlValor4(ByVal xDelimitador As Short, ByVal xString1 As String, ByVal xString2 As String)
         If bdAccess Then
             If xDelimitador = 1 Then
-                xString1 = VB6.Format(CDec(xString1), "00000000.0000")
+                xString1 = VB6.Format(CDec(xString1), "00000000.0000;-0000000.0000")
                 ' Same scheme with eight integer digits and four decimals, so the separator is at
                 ' position 9: 3.25 gives "00000003.2500".
                 Mid(xString1, 9, 1) = "."
             ElseIf xDelimitador = 2 Then
-                xString2 = VB6.Format(CDec(xString2), "00000000.0000")
+                xString2 = VB6.Format(CDec(xString2), "00000000.0000;-0000000.0000")
                 Mid(xString2, 9, 1) = "."
             End If
             gSQL = gSQL & xString1 & xString2
@@ -823,7 +822,7 @@ valor_X:
                 For mQuantidadeCaracter = 5 To 12
                     mSoma = mSoma + Val(Mid(pCNPJ, mQuantidadeCaracter, 1)) * (14 - mQuantidadeCaracter)
                 Next mQuantidadeCaracter
-                mSoma = mSoma - Val(CStr(mSoma / 11)) * 11
+                mSoma = mSoma - Int(mSoma / 11) * 11
                 If mSoma = 1 Or mSoma = 0 Then
                     mDigito1 = 0
                 Else
@@ -840,7 +839,7 @@ valor_X:
                     mSoma = mSoma + Val(Mid(pCNPJ, mQuantidadeCaracter, 1)) * (15 - mQuantidadeCaracter)
                 Next mQuantidadeCaracter
                 mSoma = mSoma + (mDigito1 * 2)
-                mSoma = mSoma - Val(CStr(mSoma / 11)) * 11
+                mSoma = mSoma - Int(mSoma / 11) * 11
                 If mSoma = 1 Or mSoma = 0 Then
                     mDigito2 = 0
                 Else
@@ -870,7 +869,7 @@ valor_X:
         For mQuantidadeCaracter = 1 To 9
             mSoma = mSoma + Val(Mid(x_cpf, mQuantidadeCaracter, 1)) * (11 - mQuantidadeCaracter)
         Next mQuantidadeCaracter
-        mSoma = mSoma - Val(CStr(mSoma / 11)) * 11
+        mSoma = mSoma - Int(mSoma / 11) * 11
         If mSoma = 1 Or mSoma = 0 Then
             mDigito1 = 0
         Else
@@ -882,7 +881,7 @@ valor_X:
             mSoma = mSoma + Val(Mid(x_cpf, mQuantidadeCaracter, 1)) * (12 - mQuantidadeCaracter)
         Next mQuantidadeCaracter
         mSoma = mSoma + (mDigito1 * 2)
-        mSoma = mSoma - Val(CStr(mSoma / 11)) * 11
+        mSoma = mSoma - Int(mSoma / 11) * 11
         If mSoma = 1 Or mSoma = 0 Then
             mDigito2 = 0
         Else
@@ -1461,7 +1460,7 @@ valor_X:
         Dim mValorNegativo As Boolean
 
         ' Turns a typed amount such as "1.234,56" into a Decimal. Scanning from the right, the
-        ' first non-digit met becomes the decimal point and every other non-digit is dropped, so
+        ' first non-digit met, other than "-", becomes the decimal point and every other non-digit is dropped, so
         ' either "." or "," can be the decimal mark as long as it is the rightmost separator.
         ' Empty input skips the scan and gives 0.
         mPosPonto = False
@@ -1477,7 +1476,7 @@ valor_X:
             mLen = Len(pValor)
             For x = Len(pValor) To 1 Step -1
                 If Not IsNumeric(Mid(pValor, x, 1)) Then
-                    If mPosPonto = False Then
+                    If mPosPonto = False And Mid(pValor, x, 1) <> "-" Then
                         Mid(pValor, x, 1) = "."
                         mPosPonto = True
                     Else
@@ -2160,6 +2159,8 @@ Erro:
                 FazExtenso = FazExtenso & wExtensoC(Val(Mid(wValorExtenso, 5, 1)))
                 If Val(Mid(wValorExtenso, 6, 2)) > 0 Then
                     FazExtenso = FazExtenso & "e "
+                Else
+                    FazExtenso = FazExtenso & "Mil "
                 End If
             End If
         End If
@@ -2461,9 +2462,10 @@ Erro:
                 If bdAccess Then
                     mDados = "#" & Format(CDate(pDados), "MM/dd/yyyy") & "#"
                 ElseIf bdSqlServer Then
+                    ' A time alone is held on a day of 1900 or earlier, so a later year is a date.
                     If IsDBNull(pDados) Then
                         mDados = "NULL"
-                    ElseIf ValidaData(pDados) Then
+                    ElseIf ValidaData(pDados) Or Year(CDate(pDados)) > 1900 Then
                         mDados = "'" & Format(CDate(pDados), "dd/MM/yyyy") & "'"
                     Else
                         mDados = "'" & Format(CDate(pDados), "HH:mm:ss") & "'"
@@ -2734,9 +2736,9 @@ Erro:
         Dim linha As String
 
         Try
-            ' Writes to TEF_NET_dd_MM_yyyy.LOG, one file per day in the current directory,
+            ' Writes to SGP_NET_dd_MM_yyyy.LOG, one file per day in the current directory,
             ' appending; the error and detail lines are added only when not empty.
-            mArquivo = "TEF_NET_" & Format(Now(), "dd") & "_" & Format(Now(), "MM") & "_" & Format(Now(), "yyyy") & ".LOG"
+            mArquivo = "SGP_NET_" & Format(Now(), "dd") & "_" & Format(Now(), "MM") & "_" & Format(Now(), "yyyy") & ".LOG"
             If File.Exists(mArquivo) Then
                 fs = New FileStream(mArquivo, FileMode.Append, FileAccess.Write)
             Else
@@ -2767,8 +2769,8 @@ Erro:
         Dim linha As String
 
         Try
-            ' Writes to SGP_NET_dd_MM_yyyy.LOG, one file per day in the current directory.
-            mArquivo = "SGP_NET_" & Format(Now(), "dd") & "_" & Format(Now(), "MM") & "_" & Format(Now(), "yyyy") & ".LOG"
+            ' Writes to TEF_NET_dd_MM_yyyy.LOG, one file per day in the current directory.
+            mArquivo = "TEF_NET_" & Format(Now(), "dd") & "_" & Format(Now(), "MM") & "_" & Format(Now(), "yyyy") & ".LOG"
             If File.Exists(mArquivo) Then
                 fs = New FileStream(mArquivo, FileMode.Append, FileAccess.Write)
             Else
@@ -3147,7 +3149,7 @@ Erro:
             mRetornoFuncao = False
 
             mRetorno = DLLG2_LimpaParams(gQuickCanal)
-            If gQuickCanal >= 0 Then
+            If gQuickCanal >= 0 And mRetorno >= 0 Then
                 mRetornoFuncao = True
             Else
                 MessageBox.Show("provável erro. xRetorno=" & mRetorno, "Erro de Retorno!", MessageBoxButtons.OK, MessageBoxIcon.Error)
