@@ -337,7 +337,13 @@ Public Class ClienteTelasTests
         lTela.cboConta.SelectedValue = 771S
         lTela.txtContaContabil.Text = "1.1.1.01"
         lTela.txt_inscricao_estadual.Text = "ISENTO"
-        Telas.Clica(lTela, "cmd_ok")
+        ' The CNPJ's check digits hold on a machine whose decimal mark is a dot too.
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("en-GB")
+        Try
+            Telas.Clica(lTela, "cmd_ok")
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("pt-BR")
+        End Try
         Dim lFornecedor As New CadastroDLL.cFornecedor
         Assert.True(lFornecedor.LocalizarCodigo(1S, 771S), String.Join(vbLf, Telas.Mensagens))
         Assert.Equal("DISTRIBUIDORA 771|GO|74000000|11222333000181|771|11101", String.Join("|", lFornecedor.Nome, lFornecedor.UF, lFornecedor.CEP, lFornecedor.CGC, lFornecedor.CodigoConta, lFornecedor.ContaContabil))

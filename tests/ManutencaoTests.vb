@@ -377,12 +377,15 @@ Public Class ManutencaoTests
                          ' The central server named by the setting is this machine's: its sgp_data.
                          Executa("INSERT INTO ConfiguracaoDiversa (Empresa, Nome, [Campo Utilizado], Texto) VALUES (1, 'IP do Servidor Central', 'Texto', '127.0.0.1')")
                          Executa("INSERT INTO Grupo VALUES (5, 'GRUPO T', '1102', '5102', '000', '060', '01', '01', 7.6, '01', '01', 1.65)")
+                         Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, [Data de Nascimento]) VALUES (" & gEmpresa & ", 975, 'FUNCIONARIO 975', '1985-04-10 00:00:00')")
                          Dim lTela As Form = Abre(Of AtualizaCadastro)()
                          Assert.EndsWith(" - 127.0.0.1", lTela.Text)
                          Clica(lTela, "btnOk")
                          Assert.Contains("Operação Concluída.: Atualização de cadastro concluída com sucesso.", Telas.Mensagens)
                          lTela.Close()
                          Assert.Equal("5 GRUPO T", String.Join(" ", Ambiente.Consulta("SELECT Codigo, Nome FROM Grupo").Rows(0).ItemArray))
+                         ' A date before 2000 comes back as the date, not as a time.
+                         Assert.Equal("10/04/1985", CDate(Ambiente.Consulta("SELECT [Data de Nascimento] FROM Funcionario WHERE Codigo = 975").Rows(0)(0)).ToString("dd/MM/yyyy"))
                          Assert.Equal(1, Ambiente.Consulta("SELECT * FROM Auditoria WHERE Observacao = 'POSTO Incluido na tabela:Grupo 1 registros'").Rows.Count)
                      End Sub)
     End Sub
