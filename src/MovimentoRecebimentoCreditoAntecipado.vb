@@ -200,8 +200,8 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 		lNumeroDocumento = MovimentoCreditoAntecipado.NumeroDocumento
 		lValor = MovimentoCreditoAntecipado.Valor
 		lDataDocumentoEmissao = MovimentoCreditoAntecipado.Data
-		lDocumentoInicialEmissao = CInt(MovimentoCreditoAntecipado.NumeroInicialDocumentoFracionado)
-		lDocumentoFinalEmissao = CInt(MovimentoCreditoAntecipado.NumeroFinalDocumentoFracionado)
+		lDocumentoInicialEmissao = MovimentoCreditoAntecipado.NumeroInicialDocumentoFracionado
+		lDocumentoFinalEmissao = MovimentoCreditoAntecipado.NumeroFinalDocumentoFracionado
 
 		txtDataRecebimento.Text = Format(MovimentoCreditoAntecipado.Data, "dd/MM/yyyy")
 		txtCliente.Text = CStr(MovimentoCreditoAntecipado.CodigoCliente)
