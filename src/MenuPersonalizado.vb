@@ -76,10 +76,10 @@ Partial Friend Class MenuPersonalizado
   ''' there is no such event, nor need.
   ''' </summary>
   Friend Shared Sub PreparaGrades()
-    GetType(System.Windows.Forms.Application).GetEvent("FormAdded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.GetAddMethod(True).Invoke(Nothing, New Object() {New EventHandler(AddressOf PreparaGradesDaTela)})
-    AddHandler System.Windows.Forms.Application.ThreadException, AddressOf ErroDaGrade
+    GetType(System.Windows.Forms.Application).GetEvent("FormAdded", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Static)?.GetAddMethod(True).Invoke(Nothing, New Object() {New EventHandler(AddressOf PreparaControles)})
+    AddHandler System.Windows.Forms.Application.ThreadException, AddressOf MostraErro
   End Sub
-  Private Shared Sub PreparaGradesDaTela(ByVal sender As Object, ByVal e As EventArgs)
+  Private Shared Sub PreparaControles(ByVal sender As Object, ByVal e As EventArgs)
     PreparaMensagem(sender)
     For Each lControle As Control In CType(sender, Control).Controls
       If Not TypeOf sender Is DataGrid Then PreparaFoco(lControle)
@@ -101,7 +101,7 @@ Partial Friend Class MenuPersonalizado
         RemoveHandler lControle.TextChanged, AddressOf EsvaziaLista
         AddHandler lControle.TextChanged, AddressOf EsvaziaLista
       End If
-      PreparaGradesDaTela(lControle, e)
+      PreparaControles(lControle, e)
     Next
   End Sub
   Private Shared Sub EntraNaGrade(ByVal sender As Object, ByVal e As EventArgs)
@@ -257,7 +257,7 @@ Partial Friend Class MenuPersonalizado
   ''' grid with no source throws on losing the focus under Mono (NullReference in OnLeave); the focus
   ''' has moved by then, so that error is passed over and the screen goes on.
   ''' </summary>
-  Private Shared Sub ErroDaGrade(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
+  Private Shared Sub MostraErro(ByVal sender As Object, ByVal e As System.Threading.ThreadExceptionEventArgs)
     If e.Exception.TargetSite?.DeclaringType Is GetType(DataGrid) AndAlso e.Exception.TargetSite.Name = "OnLeave" Then Exit Sub
     Dim lDialogo As New ThreadExceptionDialog(e.Exception)
     lDialogo.Controls("buttonIgnore").Text = "&Continue"
