@@ -264,7 +264,7 @@ Public Class EmissaoCartaoCreditoBaixado
 	End Sub
 	
 	Private Sub ImprimeTexto(ByVal pString As String, ByVal pFont As Font, ByVal pXI As Single, ByVal pXF As Single, ByVal pYF As Single, ByVal pPosicao As String)
-		Dim lTexto As New StringFormat
+		Dim lFormato As New StringFormat
 		Dim lRect As RectangleF
 		
 		lRect = New RectangleF
@@ -279,15 +279,15 @@ Public Class EmissaoCartaoCreditoBaixado
 		' Near.
 		Select Case pPosicao
 			Case "C"
-				lTexto.Alignment = StringAlignment.Center
+				lFormato.Alignment = StringAlignment.Center
 			Case "E"
-				lTexto.Alignment = StringAlignment.Near
+				lFormato.Alignment = StringAlignment.Near
 			Case "D"
-				lTexto.Alignment = StringAlignment.Far
+				lFormato.Alignment = StringAlignment.Far
 		End Select
 		
-		lTexto.LineAlignment = StringAlignment.Center
-		DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRect, lTexto)
+		lFormato.LineAlignment = StringAlignment.Center
+		DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRect, lFormato)
 	End Sub
 	
 	Private Sub ImprimeTotal(ByVal Rel As PrintPageEventArgs)

@@ -127,28 +127,28 @@ Public Class EmissaoGrupo
     Private Sub ImprimeTexto(ByVal pString As String, ByVal pFont As Drawing.Font, ByVal pXI As Single, _
                              ByVal pXF As Single, ByVal pYF As Single, ByVal pPosicao As String)
 
-        Dim ProxLinha As New StringFormat()
-        Dim NumTxt As RectangleF = New RectangleF()
+        Dim lFormato As New StringFormat()
+        Dim lRetangulo As RectangleF = New RectangleF()
 
-        NumTxt.X = pXI
+        lRetangulo.X = pXI
         ' The box ends 0.2 below pYF and is the font height plus 0.5 tall. With a 4.5 mm font and
         ' pYF 25, it spans 20.2 to 25.2, and the text is centred vertically inside it.
-        NumTxt.Y = pYF - pFont.GetHeight(lE.Graphics) - 0.3
-        NumTxt.Height = pYF - (pYF - pFont.GetHeight(lE.Graphics)) + 0.5
-        NumTxt.Width = pXF - pXI
+        lRetangulo.Y = pYF - pFont.GetHeight(lE.Graphics) - 0.3
+        lRetangulo.Height = pYF - (pYF - pFont.GetHeight(lE.Graphics)) + 0.5
+        lRetangulo.Width = pXF - pXI
 
         ' "C" centres, "E" aligns near and "D" aligns far. Any other value keeps the default near
         ' alignment.
         Select Case pPosicao
-            Case "C" : ProxLinha.Alignment = StringAlignment.Center
-            Case "E" : ProxLinha.Alignment = StringAlignment.Near
-            Case "D" : ProxLinha.Alignment = StringAlignment.Far
+            Case "C" : lFormato.Alignment = StringAlignment.Center
+            Case "E" : lFormato.Alignment = StringAlignment.Near
+            Case "D" : lFormato.Alignment = StringAlignment.Far
         End Select
 
         'Alinhamento Horizontal
-        ProxLinha.LineAlignment = StringAlignment.Center
+        lFormato.LineAlignment = StringAlignment.Center
 
-        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, NumTxt, ProxLinha)
+        DesenhaTexto(lE.Graphics, pString, pFont, Brushes.Black, lRetangulo, lFormato)
 
     End Sub
 
