@@ -28,7 +28,7 @@ Namespace CadastroDLL
         <Coluna("Placa da Origem")> Property PlacaOrigem As String
 
         ''' <summary>The date column of the key.</summary>
-        Private ReadOnly mData As String
+        Private ReadOnly mColunaData As String
 
         Sub New()
             Me.New("Movimento_Vale_Abastecimento_Emitido", "Data")
@@ -36,9 +36,9 @@ Namespace CadastroDLL
 
         ''' <summary>The same voucher kept in another table, keyed by another date
         ''' (cMovValeAbastecimentoRecebido).</summary>
-        Protected Sub New(ByVal pTabela As String, ByVal pData As String)
-            MyBase.New(pTabela, "Empresa", "Numero", pData)
-            mData = "[" & pData & "]"
+        Protected Sub New(ByVal pTabela As String, ByVal pColunaData As String)
+            MyBase.New(pTabela, "Empresa", "Numero", pColunaData)
+            mColunaData = "[" & pColunaData & "]"
         End Sub
 
         ''' <summary>The value of the key's date column.</summary>
@@ -51,9 +51,9 @@ Namespace CadastroDLL
         ''' <summary>The company's first (or, descending, last) voucher; with pCondicao "&gt;" or
         ''' "&lt;", of the vouchers after or before this one.</summary>
         Private Function LocalizarEmpresa(ByVal pEmpresa As Short, ByVal pCondicao As String, ByVal pDescendente As Boolean) As Boolean
-            Dim lOrdem As String = If(pDescendente, "Numero DESC, " & mData & " DESC", "Numero, " & mData)
+            Dim lOrdem As String = If(pDescendente, "Numero DESC, " & mColunaData & " DESC", "Numero, " & mColunaData)
             If pCondicao = "" Then Return Localizar("Empresa = ?", lOrdem, pEmpresa)
-            Return Localizar("Empresa = ? AND (Numero, " & mData & ") " & pCondicao & " (?, ?)", lOrdem, pEmpresa, Numero, DataChave)
+            Return Localizar("Empresa = ? AND (Numero, " & mColunaData & ") " & pCondicao & " (?, ?)", lOrdem, pEmpresa, Numero, DataChave)
         End Function
 
         ''' <summary>The first voucher of the company of the row held.</summary>
