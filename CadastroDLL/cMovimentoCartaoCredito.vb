@@ -24,12 +24,12 @@ Namespace CadastroDLL
             MyBase.New("Movimento_Cartao_Credito", "Empresa", "Data de Emissao", "Periodo", "Numero do Lancamento")
         End Sub
 
-        ''' <summary>The first issue date (pDataEmissao) or due date of the open sales of the card
+        ''' <summary>The first issue date (pPorDataEmissao) or due date of the open sales of the card
         ''' (every card when pCodigoCartao is 0), as dd/MM/yyyy; today when there is none.</summary>
-        Function LocalizarPrimeiraData(ByVal pEmpresa As Short, ByVal pCodigoCartao As Short, ByVal pDataEmissao As Boolean) As String
+        Function LocalizarPrimeiraData(ByVal pEmpresa As Short, ByVal pCodigoCartao As Short, ByVal pPorDataEmissao As Boolean) As String
             With CType(MemberwiseClone(), cMovimentoCartaoCredito)
-                If .Localizar("Empresa = ? AND ([Codigo do Cartao] = ? OR ? = 0)", If(pDataEmissao, "[Data de Emissao]", "[Data do Vencimento]"), pEmpresa, pCodigoCartao, pCodigoCartao) Then
-                    Return Format(If(pDataEmissao, .DataEmissao, .DataVencimento), "dd/MM/yyyy")
+                If .Localizar("Empresa = ? AND ([Codigo do Cartao] = ? OR ? = 0)", If(pPorDataEmissao, "[Data de Emissao]", "[Data do Vencimento]"), pEmpresa, pCodigoCartao, pCodigoCartao) Then
+                    Return Format(If(pPorDataEmissao, .DataEmissao, .DataVencimento), "dd/MM/yyyy")
                 End If
             End With
             Return Format(Today, "dd/MM/yyyy")
