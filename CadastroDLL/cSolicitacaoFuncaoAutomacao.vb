@@ -47,15 +47,15 @@ Namespace CadastroDLL
         End Function
 
         Function VerificaSeEstaEmAnalise(ByVal pNSU As Integer) As Boolean
-            Return LocalizarNSU(pNSU) AndAlso HoraAnalise <> CDate("00:00:00")
+            Return LocalizarNSU(pNSU) AndAlso HoraAnalise <> Date.MinValue
         End Function
 
         Function VerificaSeEstaAprovado(ByVal pNSU As Integer) As Boolean
-            Return LocalizarNSU(pNSU) AndAlso HoraAprovacao <> CDate("00:00:00")
+            Return LocalizarNSU(pNSU) AndAlso HoraAprovacao <> Date.MinValue
         End Function
 
         Function VerificaSeEstaCanceladoHost(ByVal pNSU As Integer) As Boolean
-            Return LocalizarNSU(pNSU) AndAlso HoraCancelamentoHost <> CDate("00:00:00")
+            Return LocalizarNSU(pNSU) AndAlso HoraCancelamentoHost <> Date.MinValue
         End Function
 
         Function DefineHoraConfirmacaoAC(ByVal pNSU As Integer, ByVal pHora As Date) As Boolean
