@@ -20,7 +20,7 @@ Namespace CadastroDLL
         ''' (no date).</summary>
         Function AlterarCustodia(ByVal pEmpresa As Short, ByVal pDataEmissao As Date, ByVal pNumeroConta As String, ByVal pNumeroCheque As String) As Boolean
             Return Executa("AlterarCustodia", "UPDATE Movimento_Cheque SET [Data da Custodia] = ? WHERE " & CondicaoChave(),
-                           If(DataCustodia = Date.MinValue, Nothing, CType(DataCustodia, Object)), pEmpresa, pDataEmissao, pNumeroConta, pNumeroCheque)
+                           DataCustodia, pEmpresa, pDataEmissao, pNumeroConta, pNumeroCheque)
         End Function
 
     End Class
