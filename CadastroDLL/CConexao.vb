@@ -148,7 +148,7 @@ Namespace CadastroDLL
             Try
                 Dim lComando As New OleDb.OleDbCommand(pSQL, Conexao)
                 lComando.CommandTimeout = pTempo
-                MontaDsComApenas1Retorno = "" & Convert.ToString(lComando.ExecuteScalar())
+                MontaDsComApenas1Retorno = Convert.ToString(lComando.ExecuteScalar())
             Catch ex As Exception
                 CriaLog(Me.GetType.Name + ":MontaDsComApenas1Retorno - Erro inesperado", ex.Message, "pSQL: " & pSQL)
             End Try
