@@ -94,7 +94,7 @@ Namespace OleDb
                             Dim lTamanho As Text.RegularExpressions.Match = Text.RegularExpressions.Regex.Match(lTipo, "CHAR\s*\((\d+)\)")
                             lTabela.Rows.Add(pConexao.Database, "dbo", lNome, lLeitor("name"), Nothing, Nothing, CInt(lLeitor("cid")) + 1, Nothing, Nothing, Nothing,
                                              CLng(lLeitor("notnull")) = 0, TipoOleDb(lTipo), Nothing,
-                                             If(lTamanho.Success, CInt(lTamanho.Groups(1).Value), If(lTipo.Contains("CHAR") OrElse lTipo = "TEXT", 2147483647, CObj(DBNull.Value))))
+                                             If(lTamanho.Success, CInt(lTamanho.Groups(1).Value), If(lTipo.Contains("CHAR") OrElse lTipo = "TEXT", Integer.MaxValue, CObj(DBNull.Value))))
                         End While
                     End Using
                 Else
