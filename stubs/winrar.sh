@@ -34,7 +34,7 @@ case $comando in
     saida=$(mktemp -d)
     trap 'rm -rf "$saida"' EXIT
     tar -xf "$arquivo" --force-local -C "$saida"
-    for feito in "$saida"/*; do
-      mv -f "$feito" "$prefixo${feito##*/}"
+    for extraido in "$saida"/*; do
+      mv -f "$extraido" "$prefixo${extraido##*/}"
     done ;;
 esac
