@@ -1,6 +1,6 @@
-''' <summary>The screens written for issue 13, each opened as the program opens it: the globals and
-''' gString its caller sets, its controls filled, its Ok clicked, the record read back through the
-''' data class. Companies 973 to 979.</summary>
+''' <summary>The screens the program opens that its first files lacked, each opened as the program
+''' opens it: the globals and gString its caller sets, its controls filled, its Ok clicked, the
+''' record read back through the data class. Companies 973 to 979.</summary>
 Public Class TelasNovasTests
 
     Public Sub New()
