@@ -274,8 +274,8 @@ Public Class FinanceiroTelasTests
     Public Sub ConsultaDeMovimentoBancarioDevolveOMovimentoEscolhido()
         Call New CadastroDLL.cMovimentoBancario With {.Empresa = 612, .CodigoPortador = 612, .Data = #3/10/2026#, .Valor = 50, .DebitoouCredito = "D"}.Incluir()
         Dim lTela As ConMovimentoBancario = Abre(Of ConMovimentoBancario)(612)
-        CType(Telas.Controle(lTela, "cboCampo"), ComboBox).Text = "[Codigo do Portador]"
-        CType(Telas.Controle(lTela, "cboOperador"), ComboBox).Text = "Igual"
+        Telas.Controle(lTela, "cboCampo").Text = "[Codigo do Portador]"
+        Telas.Controle(lTela, "cboOperador").Text = "Igual"
         Telas.Digita(lTela, "txtCondicao", "612")
         Telas.Clica(lTela, "btnOk")
         EscolheNaGrade(lTela, "dtgDados", 612)
