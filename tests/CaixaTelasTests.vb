@@ -208,8 +208,7 @@ Public Class CaixaTelasTests
     <Fact>
     Public Sub RecebimentoCaixaLancaOCaixaFechadoNoFinanceiro()
         Call New CadastroDLL.cLancamentoFinanceiro With {.Codigo = 703, .Nome = "RECEBIMENTO DE CAIXA 703", .ContaDebito = "111020001", .ContaCredito = "111010001", .HistoricoPadrao = 7}.Incluir()
-        Dim lAbertura As New CadastroDLL.cAberturaCaixa With {.Empresa = 7, .DataAbertura = #1/10/2031#, .TipoCaixa = "NF", .Periodo = 1, .NumeroIlha = 1, .CodigoFuncionario = 703, .TipoMovimento = 2, .DataFechamento = #1/10/2031#}
-        lAbertura.Incluir()
+        Call New CadastroDLL.cAberturaCaixa With {.Empresa = 7, .DataAbertura = #1/10/2031#, .TipoCaixa = "NF", .Periodo = 1, .NumeroIlha = 1, .CodigoFuncionario = 703, .TipoMovimento = 2, .DataFechamento = #1/10/2031#}.Incluir()
         ' The shift's cash (entries 8 and 9) and an expense paid from it.
         For Each lValor As Decimal In {100D, 50D}
             Call New CadastroDLL.cMovimentoCaixaPista With {.Empresa = 7, .Data = #1/10/2031#, .Periodo = 1, .NumeroIlha = 1, .TipoMovimento = 2, .CodigoLancamentoPadrao = CShort(If(lValor = 100D, 8, 9)), .Valor = lValor}.Incluir()
