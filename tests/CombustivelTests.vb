@@ -45,19 +45,19 @@ Public Class CombustivelTests
 
     <Fact>
     Public Sub TanqueEConversaoDeMedicaoPorEmpresa()
-        For Each lTanque As Short In {3, 1, 2}
-            Call New CadastroDLL.cTanqueCombustivel With {.Empresa = Empresa, .NumeroTanque = lTanque, .TipoCombustivel = If(lTanque = 1, "D ", "G "), .CapacidadeArmazenamento = 15000}.Incluir()
+        For Each lNumero As Short In {3, 1, 2}
+            Call New CadastroDLL.cTanqueCombustivel With {.Empresa = Empresa, .NumeroTanque = lNumero, .TipoCombustivel = If(lNumero = 1, "D ", "G "), .CapacidadeArmazenamento = 15000}.Incluir()
         Next
-        Dim lTanque2 As New CadastroDLL.cTanqueCombustivel
-        Assert.True(lTanque2.LocalizarPrimeiroTanqueComb(Empresa, "G "))
-        Assert.Equal(2S, lTanque2.NumeroTanque)
-        Assert.False(lTanque2.LocalizarPrimeiroTanqueComb(Empresa, "A "))
-        Assert.True(lTanque2.LocalizarUltimo(Empresa))
-        Assert.Equal(3S, lTanque2.NumeroTanque)
+        Dim lTanque As New CadastroDLL.cTanqueCombustivel
+        Assert.True(lTanque.LocalizarPrimeiroTanqueComb(Empresa, "G "))
+        Assert.Equal(2S, lTanque.NumeroTanque)
+        Assert.False(lTanque.LocalizarPrimeiroTanqueComb(Empresa, "A "))
+        Assert.True(lTanque.LocalizarUltimo(Empresa))
+        Assert.Equal(3S, lTanque.NumeroTanque)
         ' The screen deletes by the number typed, read with Val.
-        Assert.True(lTanque2.Excluir(Empresa, Val("3")))
-        Assert.True(lTanque2.LocalizarUltimo(Empresa))
-        Assert.Equal(2S, lTanque2.NumeroTanque)
+        Assert.True(lTanque.Excluir(Empresa, Val("3")))
+        Assert.True(lTanque.LocalizarUltimo(Empresa))
+        Assert.Equal(2S, lTanque.NumeroTanque)
 
         For lMedida As Short = 10 To 12
             Call New CadastroDLL.cConvMedicaoComb With {.Empresa = Empresa, .Medida = lMedida, .MedicaoTanque15 = lMedida * 41.5D}.Incluir()
