@@ -106,24 +106,24 @@ Public Class FiscalTests
         Assert.False(lAcerto.Incluir())
         Assert.True(New CadastroDLL.cAcertoVendaECF With {.Empresa = Empresa + 1S, .Data = #12/31/2026#, .TipoCombustivel = "GC"}.Incluir())
         ' The screen opens on the company's last one; the arrows walk the key order.
-        Dim lTela As New CadastroDLL.cAcertoVendaECF
-        Assert.True(lTela.LocalizarUltimo(Empresa))
-        Assert.Equal("GC", lTela.TipoCombustivel)
-        Assert.Equal(5.1234D, lTela.PrecoVenda)
-        Assert.True(lTela.LocalizarAnterior())
-        Assert.Equal("AL", lTela.TipoCombustivel)
-        Assert.Equal("-", lTela.Operacao)
-        Assert.True(lTela.LocalizarProximo())
-        Assert.Equal("GC", lTela.TipoCombustivel)
+        Dim lLido As New CadastroDLL.cAcertoVendaECF
+        Assert.True(lLido.LocalizarUltimo(Empresa))
+        Assert.Equal("GC", lLido.TipoCombustivel)
+        Assert.Equal(5.1234D, lLido.PrecoVenda)
+        Assert.True(lLido.LocalizarAnterior())
+        Assert.Equal("AL", lLido.TipoCombustivel)
+        Assert.Equal("-", lLido.Operacao)
+        Assert.True(lLido.LocalizarProximo())
+        Assert.Equal("GC", lLido.TipoCombustivel)
         ' Alterar by the old key moves the date; Excluir by the new one.
-        lTela.Data = #12/2/2026#
-        Assert.True(lTela.Alterar(Empresa, #12/1/2026#, "GC"))
-        Assert.False(lTela.LocalizarCodigo(Empresa, #12/1/2026#, "GC"))
-        Assert.True(lTela.LocalizarCodigo(Empresa, #12/2/2026#, "GC"))
-        Assert.Equal("AFERICAO", lTela.Observacao)
-        Assert.True(lTela.Excluir(Empresa, #12/2/2026#, "GC"))
-        Assert.True(lTela.LocalizarUltimo(Empresa))
-        Assert.Equal("AL", lTela.TipoCombustivel)
+        lLido.Data = #12/2/2026#
+        Assert.True(lLido.Alterar(Empresa, #12/1/2026#, "GC"))
+        Assert.False(lLido.LocalizarCodigo(Empresa, #12/1/2026#, "GC"))
+        Assert.True(lLido.LocalizarCodigo(Empresa, #12/2/2026#, "GC"))
+        Assert.Equal("AFERICAO", lLido.Observacao)
+        Assert.True(lLido.Excluir(Empresa, #12/2/2026#, "GC"))
+        Assert.True(lLido.LocalizarUltimo(Empresa))
+        Assert.Equal("AL", lLido.TipoCombustivel)
     End Sub
 
     <Fact>
