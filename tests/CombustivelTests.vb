@@ -266,7 +266,7 @@ Public Class CombustivelTests
         Assert.Equal(New Object() {2S, 50}, New Object() {lEntrada.Ordem, lEntrada.CodigoProduto})
         lEntrada.NumeroTanque = 3
         Assert.True(lEntrada.Alterar(Empresa, #11/10/2024#, "G ", "100", 2S))
-        Assert.Equal(3, CInt(Ambiente.Consulta("SELECT [Numero do Tanque] FROM Entrada_Combustivel_LMC WHERE Empresa = 906 AND Item = 2 AND [Numero da Nota] = '100'").Rows(0)(0)))
+        Assert.Equal(3, CInt(Ambiente.Consulta("SELECT [Numero do Tanque] FROM Entrada_Combustivel_LMC WHERE Empresa = " & Empresa & " AND Item = 2 AND [Numero da Nota] = '100'").Rows(0)(0)))
     End Sub
 
     <Fact>
