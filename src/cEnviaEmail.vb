@@ -97,11 +97,12 @@ Public Class cEnviaEmail
                 strSend = "DATA "
                 SMTPCommandSend(strSend)
 
+                'Lines of the text beginning with a dot get another one, so that a line "." is not the end of the data.
                 strSend = "DATE: " & DateTime.Now.ToString & vbCrLf & _
                         "FROM: " & lRemetente & vbCrLf & _
                         "TO: " & lDestinatario & vbCrLf & _
                         "SUBJECT: " & lAssunto & vbCrLf & vbCrLf & _
-                        lMensagem & vbCrLf & _
+                        (vbLf & lMensagem).Replace(vbLf & ".", vbLf & "..").Substring(1) & vbCrLf & _
                         "."
                 SMTPCommandSend(strSend)
 

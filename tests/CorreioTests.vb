@@ -55,4 +55,11 @@ Public Class CorreioTests
         Assert.False(IO.File.Exists("C:\VB5\Sgp\Data\" & lArquivo & ".XML"))
     End Sub
 
+    <Fact>
+    Public Sub MensagemComLinhasQueComecamComPontoChegaInteira()
+        ' A line of the text that is a dot alone, or begins with one, is text and not the end of the message.
+        InicioTests.ComCorreio(Sub() Assert.Contains("250 2.0.0", New cEnviaEmail().Envia("localhost", "SENHA_EMAIL", "posto@localhost", "ponto@localhost", "Caixa-44", "Contagem" & vbCrLf & "." & vbCrLf & ".5 litro a mais")))
+        Assert.EndsWith(vbCrLf & vbCrLf & "Contagem" & vbCrLf & "." & vbCrLf & ".5 litro a mais" & vbCrLf, IO.File.ReadAllText(IO.Directory.GetFiles(Ambiente.Pasta & "correio/ponto@localhost").Single()))
+    End Sub
+
 End Class
