@@ -298,6 +298,8 @@ Fim:
             lLinha = Me.lSR.ReadLine()
 
             While lLinha <> "."
+                'A line of the text beginning with a dot comes with another one, which is not the text's.
+                If Strings.Left(lLinha, 2) = ".." Then lLinha = Strings.Mid(lLinha, 2)
 
                 If lAchouCorpo Then
                     lSB.Append(lLinha)

@@ -62,4 +62,19 @@ Public Class CorreioTests
         Assert.EndsWith(vbCrLf & vbCrLf & "Contagem" & vbCrLf & "." & vbCrLf & ".5 litro a mais" & vbCrLf, IO.File.ReadAllText(IO.Directory.GetFiles(Ambiente.Pasta & "correio/ponto@localhost").Single()))
     End Sub
 
+    <Fact>
+    Public Sub EmailRecebidoGuardaAsLinhasQueComecamComPonto()
+        sgp_variaveis_globais.connSGP = New OleDb.OleDbConnection("PROVIDER=SQLOLEDB.1;INITIAL CATALOG=sgp_data")
+        Dim lCaixa As String = Ambiente.Pasta & "correio/posto@localhost/"
+        IO.Directory.CreateDirectory(lCaixa)
+        IO.File.WriteAllText(lCaixa & "correio-1.eml", String.Join(vbCrLf, {
+            "Received: from posto7 (localhost [127.0.0.1]) by localhost with ESMTPA; 15 Dec 2026 10:00:05 -0300",
+            "From: posto7@localhost", "To: ""Posto"" <posto@localhost>", "Subject: O.S. 9701", "Date: 15 Dec 2026 10:00:00 -0300",
+            "", "Contagem", ".", ".5 litro a mais", ""}))
+        InicioTests.ComCorreio(Sub() Assert.True(New cRecebeEmail().VerificaEmailNovo(True, False)))
+        Assert.Equal("Contagem" & vbCrLf & "." & vbCrLf & ".5 litro a mais" & vbCrLf, Ambiente.Consulta("SELECT Mensagem FROM EmailRecebido WHERE Identificador = 'correio-1'").Rows(0)(0))
+        ' Other tests count the mails not yet processed.
+        Ambiente.Executa("DELETE FROM EmailRecebido WHERE Identificador = 'correio-1'")
+    End Sub
+
 End Class
