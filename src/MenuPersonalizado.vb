@@ -405,7 +405,8 @@ Partial Friend Class MenuPersonalizado
       MessageBox.Show("Existe atualização a ser executada!", "Atualização Detectada!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
       ' Each pass applies whatever record LocalizarPrimeiroAtualizar yields. This method changes
       ' that record only by setting Atualizado = True and storing it with Alterar, and it does so
-      ' only after the command or routine succeeded.
+      ' only after the command or routine succeeded. A step that fails or stays unmarked ends the
+      ' updates, to be tried again at the next start.
       Do While VersaoBancoDados.LocalizarPrimeiroAtualizar
         If VersaoBancoDados.LocalizarPrimeiroAtualizar Then
           MessageBox.Show(VersaoBancoDados.Descricao, "Atualização de Versão!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
@@ -416,7 +417,7 @@ Partial Friend Class MenuPersonalizado
           ' command with RetiraString(2, ...).
           If VersaoBancoDados.StringComando Like "*REGISTRO ESPECIAL*" Then
             ' A key with no branch in AtualizacaoEspecial returns False. The record is then only
-            ' logged as an error and is not marked as applied.
+            ' logged as an error, is not marked as applied, and the updates end.
             If AtualizacaoEspecial(RetiraString(2, VersaoBancoDados.StringComando)) Then
               Call GravaAuditoria(1, Me.Name, 29, "Atualizado a versao=" & VersaoBancoDados.Versao & " Ordem=" & VersaoBancoDados.Ordem)
               ' Atualizado is set on the loaded record before Alterar stores it under its Versao
@@ -425,9 +426,11 @@ Partial Friend Class MenuPersonalizado
               VersaoBancoDados.Atualizado = True
               If Not VersaoBancoDados.Alterar(VersaoBancoDados.Versao, VersaoBancoDados.Ordem) Then
                 MessageBox.Show("Não foi possível atualizar o registro VersaoBancoDados!", "Erro de Integridade", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                Exit Sub
               End If
             Else
               Call GravaAuditoria(1, Me.Name, 29, "Erro ao atualizar a versao=" & VersaoBancoDados.Versao & " Ordem=" & VersaoBancoDados.Ordem)
+              Exit Sub
             End If
           Else
             If VersaoBancoDados.ExecutaComandoSQL(VersaoBancoDados.StringComando) Then
@@ -435,15 +438,18 @@ Partial Friend Class MenuPersonalizado
               VersaoBancoDados.Atualizado = True
               If Not VersaoBancoDados.Alterar(VersaoBancoDados.Versao, VersaoBancoDados.Ordem) Then
                 MessageBox.Show("Não foi possível atualizar o registro VersaoBancoDados!", "Erro de Integridade", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
+                Exit Sub
               End If
             Else
               Call GravaAuditoria(1, Me.Name, 29, "Erro ao atualizar a versao=" & VersaoBancoDados.Versao & " Ordem=" & VersaoBancoDados.Ordem)
+              Exit Sub
             End If
           End If
 
         End If
       Loop
-      ' Shown after the loop even when steps failed; failures appear only in the audit entries.
+      ' Shown only when every step was applied; a failed command or routine appears only in the audit
+      ' entries.
       MessageBox.Show("Atualização Concluída com Sucesso!", "Processamento Concluído!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Information)
     End If
   End Sub

@@ -250,6 +250,25 @@ Public Class InicioTests
     End Sub
 
     <Fact>
+    Public Sub PassoDeAtualizacaoQueFalhaNaoVoltaSemFim()
+        Telas.Atende()
+        ChamaDrive()
+        bdSqlServer = True
+        Assert.True(New CadastroDLL.cVersaoBancoDados With {.Versao = "9999.01", .Ordem = 1, .Descricao = "Passo que falha", .StringComando = "UPDATE TabelaInexistente SET Codigo = 1"}.Incluir())
+        ' Should the failed step come back, it is marked applied after 3 seconds, which ends the start's loop.
+        Using lRelogio As New Timer With {.Interval = 3000}
+            AddHandler lRelogio.Tick, Sub() Ambiente.Executa("UPDATE VersaoBancoDados SET Atualizado = 1 WHERE Versao = '9999.01'")
+            lRelogio.Start()
+            Using lMenu As New MenuPersonalizado
+                GetType(MenuPersonalizado).GetMethod("AtualizaVersaoBancoDados", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lMenu, Nothing)
+            End Using
+        End Using
+        Ambiente.Executa("DELETE FROM VersaoBancoDados WHERE Versao = '9999.01'")
+        ' The step tried once, and no success claimed.
+        Assert.Equal({"Atualização Detectada!: Existe atualização a ser executada!", "Atualização de Versão!: Passo que falha"}, Telas.Mensagens)
+    End Sub
+
+    <Fact>
     Public Sub RotinaDeEmailEnviaAFilaAteOQueAindaSeEscreve()
         Telas.Atende()
         ' Company 0 comes first in the queue.
