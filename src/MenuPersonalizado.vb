@@ -345,7 +345,7 @@ Partial Friend Class MenuPersonalizado
       'Definindo a senha para o banco da nuvem Bradeza.Net
       If gNomeBancoDados Like "*cloudapp.net*" Then
         ' Must stay before the connection string below, which embeds gSenhaBD.
-        sgp_variaveis_globais.gSenhaBD = "SENHA_BANCO_NUVEM"
+        sgp_variaveis_globais.gSenhaBD = ReadINI("SGBD", "Senha do Banco da Nuvem", gNomeArquivoINI)
       End If
 
       Conectar = New CadastroDLL.CConexao
