@@ -729,7 +729,7 @@ Partial Friend Class MenuPersonalizado
 
     Try
       EnviaEmail = False
-      lResposta = oEnviaEmail.Envia("pop3.servidor.example", "SENHA_EMAIL", EmailEnviado.EmailRemetente, EmailEnviado.EmailDestinatario, EmailEnviado.Assunto & "-" & EmailEnviado.Numero, EmailEnviado.Mensagem)
+      lResposta = oEnviaEmail.Envia("pop3.servidor.example", ReadINI("Email", "Senha de Envio", gNomeArquivoINI), EmailEnviado.EmailRemetente, EmailEnviado.EmailDestinatario, EmailEnviado.Assunto & "-" & EmailEnviado.Numero, EmailEnviado.Mensagem)
       If lResposta = "ERRO" Then
         Call GravaAuditoria(1, Me.Name, 30, "Erro ao enviar P/:" & EmailEnviado.EmailDestinatario & " - " & EmailEnviado.Assunto)
       Else
