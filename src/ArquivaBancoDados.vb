@@ -553,6 +553,7 @@ Public Class ArquivaBancoDados
                 lNomeTabela = dtgTabela.Item(i, 1)
                 lblNomeTabela.Text = lNomeTabela
                 lCriaTabela = False
+                lExisteTabela = False
 
                 If ExisteTabelaNoBanco() = True Then
                     If MessageBox.Show("A tabela: " & lNomeTabela & _
@@ -719,8 +720,8 @@ Public Class ArquivaBancoDados
     End Sub
 
     ''' <summary>
-    ''' Counts archive rows matching lCondicao. Rows already in a kept archive table within the same
-    ''' range add to this count, so the totals then differ and the consistency message is shown.
+    ''' Counts archive rows matching lCondicao. Rows are copied only into a table just created, so
+    ''' the count holds only the rows copied.
     ''' </summary>
     Private Sub VerificaQtdRegistrosGravados(ByVal pQuantidadeRegistro As Integer)
         Dim lMyAdp As OleDb.OleDbDataAdapter

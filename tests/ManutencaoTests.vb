@@ -238,6 +238,35 @@ Public Class ManutencaoTests
     End Sub
 
     <Fact>
+    Public Sub ArquivamentoNaoCopiaATabelaMantidaComOComandoDaAnterior()
+        ' Two tables offered: the audit, new in the archive, and the payables, kept there (not recreated).
+        Executa("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 50001) " &
+                "INSERT INTO Auditoria ([Codigo do Usuario], Data, Hora, Sequencia, [Nome Interno do Programa], Operacao, Computador, Observacao) " &
+                "SELECT 1, CASE i WHEN 1 THEN '2001-02-01 00:00:00' ELSE '2000-06-01 00:00:00' END, '1900-01-01 10:30:00', i, 'zz_arquivo', 1, 'teste', 'linha ' || i FROM n")
+        Executa("WITH RECURSIVE n(i) AS (SELECT 1 UNION ALL SELECT i + 1 FROM n WHERE i < 50001) " &
+                "INSERT INTO Baixa_Pagar (Empresa, Registro, Data_Emissao) SELECT 962, i, CASE i WHEN 1 THEN '2001-02-01 00:00:00' ELSE '2000-06-01 00:00:00' END FROM n")
+        IO.File.Delete(Ambiente.Pasta & "sgp_data_arquivo.db")
+        Executa("CREATE TABLE Baixa_Pagar (Empresa SMALLINT NOT NULL, Registro INT NOT NULL, Data_Emissao DATETIME)", "sgp_data_arquivo")
+        Try
+            Dim lTela As Form = Abre(Of ArquivaBancoDados)()
+            Digita(lTela, "txtDataInicial", "01/02/2001")
+            Digita(lTela, "txtDataFinal", "01/02/2001")
+            Clica(lTela, "btnMarcaTudo")
+            Telas.Resposta = DialogResult.No
+            Clica(lTela, "btnOk")
+            lTela.Close()
+            ' The audit's row only in its own table; nothing of the payables in the archive.
+            Using lArquivo As OleDb.OleDbConnection = Conexao("sgp_data_arquivo")
+                Assert.Equal({"1 linha 1"}, Consulta(lArquivo, "SELECT Sequencia, Observacao FROM Auditoria").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1)).ToArray())
+                Assert.Equal(0, Consulta(lArquivo, "SELECT * FROM Baixa_Pagar").Rows.Count)
+            End Using
+        Finally
+            Executa("DELETE FROM Auditoria WHERE [Nome Interno do Programa] = 'zz_arquivo'")
+            Executa("DELETE FROM Baixa_Pagar WHERE Empresa = 962")
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub ConversaoCriaOBancoDeDestinoComAsTabelasMarcadas()
         Executa("DELETE FROM Menu WHERE Usuario = 961")
         Executa("INSERT INTO Menu VALUES (961, 'CA', 'Bancos', 'cadastro_banco', 'cadastro_banco'), (961, 'MO', 'Caixa', 'MovimentoCaixaPista', 'MovimentoCaixaPista')")
