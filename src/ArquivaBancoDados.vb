@@ -361,16 +361,16 @@ Public Class ArquivaBancoDados
                     lSQL &= "ON ("
                     lSQL &= "  NAME = " & lNomeBanco & ", "
                     lSQL &= "  FILENAME = 'C:\Bradeza.Net\Sgp\dataMSSQL$SGP_DATA\Data\" & lNomeArquivo & ".mdf',"
-                    ' Data file starts at 2MB and grows in 2MB steps up to 10MB; the log grows
-                    ' from 1MB in 1MB steps up to 5MB. Inserts needing more space than this fail.
+                    ' Data file starts at 2MB and grows in 2MB steps; the log grows from 1MB in
+                    ' 1MB steps. Neither has a cap, so large tables fit.
                     lSQL &= "  SIZE = 2MB,"
-                    lSQL &= "  MAXSIZE = 10MB,"
+                    lSQL &= "  MAXSIZE = UNLIMITED,"
                     lSQL &= "  FILEGROWTH = 2MB)"
                     lSQL &= "LOG ON("
                     lSQL &= "  NAME = MyDB_log,"
                     lSQL &= "  FILENAME = 'C:\Bradeza.Net\Sgp\dataMSSQL$SGP_DATA\Data\" & lNomeArquivo & ".ldf',"
                     lSQL &= "  SIZE = 1MB,"
-                    lSQL &= "  MAXSIZE = 5MB,"
+                    lSQL &= "  MAXSIZE = UNLIMITED,"
                     lSQL &= "  FILEGROWTH = 1MB)"
                     Dim lCmd As New OleDbCommand(lSQL, lConnNova)
                     lCmd.ExecuteNonQuery()
