@@ -48,9 +48,9 @@ Public Class BackupBancoDados
     End Sub
     ''' <summary>
     ''' Copies every sgp_data*.bak in the backup folder to the same folder path on another drive,
-    ''' including the current undated .bak.
+    ''' including the current undated .bak. Returns True only when every copy was made.
     ''' </summary>
-    Private Sub CopiaBackupAntigoSgp(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String)
+    Private Function CopiaBackupAntigoSgp(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String) As Boolean
         Dim arquivos_backup As String()
         Dim n As Integer
         Dim File As System.IO.FileInfo
@@ -69,20 +69,21 @@ Public Class BackupBancoDados
                     File = New System.IO.FileInfo(arquivos_backup(n).ToString)
                     ' The drive of pPastaBackup is swapped for pUnidadeDestino, so "C:\Backup\"
                     ' with "D:" gives "D:\Backup\" plus the file name. The target folder must
-                    ' already exist. A failed copy is logged and ends the loop.
+                    ' already exist. A failed copy is logged, ends the loop and returns False.
                     File.CopyTo(pUnidadeDestino & Mid(pPastaBackup, 3, pPastaBackup.Length - 2) & File.Name, True)
 
                 End If
             Next
+            CopiaBackupAntigoSgp = True
 
         Catch Ex As Exception
             CriaLogSGP(Me.Name & ":CopiaBackupAntigoSgp - Erro inesperado", Err.Description, "")
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Same as CopiaBackupAntigoSgp, for CheqPosto_data*.bak files.
     ''' </summary>
-    Private Sub CopiaBackupAntigoCheqPosto(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String)
+    Private Function CopiaBackupAntigoCheqPosto(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String) As Boolean
         Dim arquivos_backup As String()
         Dim n As Integer
         Dim File As System.IO.FileInfo
@@ -101,15 +102,16 @@ Public Class BackupBancoDados
 
                 End If
             Next
+            CopiaBackupAntigoCheqPosto = True
 
         Catch Ex As Exception
             CriaLogSGP(Me.Name & ":CopiaBackupAntigoCheqPosto - Erro inesperado", Err.Description, "")
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Same as CopiaBackupAntigoSgp, for sgp_nuvem*.bak files.
     ''' </summary>
-    Private Sub CopiaBackupAntigoNuvem(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String)
+    Private Function CopiaBackupAntigoNuvem(ByVal pPastaBackup As String, ByVal pUnidadeDestino As String) As Boolean
         Dim arquivos_backup As String()
         Dim n As Integer
         Dim File As System.IO.FileInfo
@@ -128,11 +130,12 @@ Public Class BackupBancoDados
 
                 End If
             Next
+            CopiaBackupAntigoNuvem = True
 
         Catch Ex As Exception
             CriaLogSGP(Me.Name & ":CopiaBackupAntigoNuvem - Erro inesperado", Err.Description, "")
         End Try
-    End Sub
+    End Function
     ''' <summary>
     ''' Deletes sgp_data*.bak files by age, not by count. The pattern also matches names that carry
     ''' a suffix after sgp_data.
@@ -465,16 +468,19 @@ Public Class BackupBancoDados
                                 ' Only drive letters are compared. Copies leave the backup
                                 ' folder's drive only when the storage drive differs.
                                 If UCase(UnidBackup) <> UCase(Mid(mPastaLocal, 1, 2)) Then
-                                    CopiaBackupAntigoSgp(mPastaLocal & "\", UnidBackup)
-                                    CopiaBackupAntigoCheqPosto(mPastaLocal & "\", UnidBackup)
-                                    CopiaBackupAntigoNuvem(mPastaLocal & "\", UnidBackup)
+                                    ' All three copies are tried; the local ones go only when
+                                    ' every copy was made.
+                                    If CopiaBackupAntigoSgp(mPastaLocal & "\", UnidBackup) And _
+                                       CopiaBackupAntigoCheqPosto(mPastaLocal & "\", UnidBackup) And _
+                                       CopiaBackupAntigoNuvem(mPastaLocal & "\", UnidBackup) Then
 
-                                    'Deleta os backups antigos já copiados
-                                    DeletaBackupAntigoSgp(mPastaLocal & "\", 0)
-                                    ' After the copy, pruning with 0 leaves in the local folder
-                                    ' only files written today, which are the new .bak files.
-                                    DeletaBackupAntigoCheqPosto(mPastaLocal & "\", 0)
-                                    DeletaBackupAntigoNuvem(mPastaLocal & "\", 0)
+                                        'Deleta os backups antigos já copiados
+                                        DeletaBackupAntigoSgp(mPastaLocal & "\", 0)
+                                        ' After the copy, pruning with 0 leaves in the local folder
+                                        ' only files written today, which are the new .bak files.
+                                        DeletaBackupAntigoCheqPosto(mPastaLocal & "\", 0)
+                                        DeletaBackupAntigoNuvem(mPastaLocal & "\", 0)
+                                    End If
                                 End If
                             End If
                         End If

@@ -179,6 +179,30 @@ Public Class ManutencaoTests
     End Sub
 
     <Fact>
+    Public Sub BackupGuardaAsCopiasDatadasQuandoNaoAsCopiaParaAUnidadeDeArmazenamento()
+        Dim lCopias As String = Ambiente.Pasta & "C:\Bradeza.Net\Backup\"
+        Dim lDatadas As String() = {lCopias & "sgp_data_t.bak", lCopias & "CheqPosto_data_t.bak", lCopias & "sgp_nuvem_t.bak"}
+        Dim lHoje As String() = {lCopias & "sgp_data.bak", lCopias & "CheqPosto_data.bak", lCopias & "sgp_nuvem.bak"}
+        ' No copy of today yet; dated ones of 3 days ago; a storage drive with no backup folder.
+        Array.ForEach(lHoje, Sub(a) IO.File.Delete(a))
+        For Each lDatada As String In lDatadas
+            IO.File.WriteAllText(lDatada, "")
+            IO.File.SetLastWriteTime(lDatada, Today.AddDays(-3))
+        Next
+        WriteINI("BACKUP", "Unidade de Armazenamento das Copias", "Q:", gNomeArquivoINI)
+        Try
+            EsperaFechar(Ativa(Abre(Of BackupBancoDados)()))
+            Assert.Contains("Cópia Concluída!: Cópia de segurança efetuada com sucesso!", Telas.Mensagens)
+            ' Not copied there, so kept here.
+            Assert.All(lDatadas, Sub(a) Assert.True(IO.File.Exists(a), a))
+        Finally
+            WriteINI("BACKUP", "Unidade de Armazenamento das Copias", "", gNomeArquivoINI)
+            ' As found: no copy of today (the backup tests make theirs).
+            Array.ForEach(lHoje.Concat(lDatadas).ToArray(), Sub(a) IO.File.Delete(a))
+        End Try
+    End Sub
+
+    <Fact>
     Public Sub CopiasELogsAntigosSaoOsPassadosDoPrazo()
         Dim lTela As New BackupBancoDados
         Dim lPasta As String = Ambiente.Pasta & "copias/"
