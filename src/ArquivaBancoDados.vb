@@ -428,12 +428,20 @@ Public Class ArquivaBancoDados
                     lSql &= " SMALLINT "
                 ElseIf bRow("DATA_TYPE") = 3 Then
                     lSql &= " INT "
+                ElseIf bRow("DATA_TYPE") = 4 Then
+                    lSql &= " REAL "
+                ElseIf bRow("DATA_TYPE") = 5 Then
+                    lSql &= " FLOAT "
                 ElseIf bRow("DATA_TYPE") = 6 Then
                     lSql &= " MONEY "
                 ElseIf bRow("DATA_TYPE") = 11 Then
                     lSql &= " BIT "
+                ElseIf bRow("DATA_TYPE") = 17 Then
+                    lSql &= " TINYINT "
                 ElseIf bRow("DATA_TYPE") = 20 Then
                     lSql &= " BigInt "
+                ElseIf bRow("DATA_TYPE") = 72 Then
+                    lSql &= " UNIQUEIDENTIFIER "
                 ElseIf bRow("DATA_TYPE") = 128 Then
                     lSql &= " IMAGE "
                 ElseIf bRow("DATA_TYPE") = 129 Then
@@ -444,6 +452,14 @@ Public Class ArquivaBancoDados
                     Else
                         lSql &= " VARCHAR(" & bRow("CHARACTER_MAXIMUM_LENGTH") & ") "
                     End If
+                ElseIf bRow("DATA_TYPE") = 130 Then
+                    If bRow("CHARACTER_MAXIMUM_LENGTH") = Integer.MaxValue Then
+                        lSql &= " TEXT "
+                    Else
+                        lSql &= " NVARCHAR(" & bRow("CHARACTER_MAXIMUM_LENGTH") & ") "
+                    End If
+                ElseIf bRow("DATA_TYPE") = 131 Then
+                    lSql &= " DECIMAL(" & bRow("NUMERIC_PRECISION") & ", " & bRow("NUMERIC_SCALE") & ") "
                 ElseIf bRow("DATA_TYPE") = 135 Then
                     lSql &= " DATETIME "
                 Else

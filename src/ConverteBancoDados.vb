@@ -253,15 +253,27 @@ Public Class ConverteBancoDados
                 ElseIf drTemp.Item("DATA_TYPE") = 3 Then
                     'INT
                     lSQLTemp = lSQLTemp & " INT "
+                ElseIf drTemp.Item("DATA_TYPE") = 4 Then
+                    'REAL
+                    lSQLTemp = lSQLTemp & " REAL "
+                ElseIf drTemp.Item("DATA_TYPE") = 5 Then
+                    'FLOAT
+                    lSQLTemp = lSQLTemp & " FLOAT "
                 ElseIf drTemp.Item("DATA_TYPE") = 6 Then
                     'MONEY 
                     lSQLTemp = lSQLTemp & " MONEY "
                 ElseIf drTemp.Item("DATA_TYPE") = 11 Then
                     'BIT  
                     lSQLTemp = lSQLTemp & " BIT "
+                ElseIf drTemp.Item("DATA_TYPE") = 17 Then
+                    'TINYINT
+                    lSQLTemp = lSQLTemp & " TINYINT "
                 ElseIf drTemp.Item("DATA_TYPE") = 20 Then
                     'BigInt
                     lSQLTemp = lSQLTemp & " BigInt "
+                ElseIf drTemp.Item("DATA_TYPE") = 72 Then
+                    'UNIQUEIDENTIFIER
+                    lSQLTemp = lSQLTemp & " UNIQUEIDENTIFIER "
                 ElseIf drTemp.Item("DATA_TYPE") = 128 Then
                     'IMAGE
                     lSQLTemp = lSQLTemp & " IMAGE "
@@ -279,6 +291,9 @@ Public Class ConverteBancoDados
                     Else
                         lSQLTemp = lSQLTemp & " NVARCHAR(" & drTemp.Item("CHARACTER_MAXIMUM_LENGTH") & ") "
                     End If
+                ElseIf drTemp.Item("DATA_TYPE") = 131 Then
+                    'DECIMAL
+                    lSQLTemp = lSQLTemp & " DECIMAL(" & drTemp.Item("NUMERIC_PRECISION") & ", " & drTemp.Item("NUMERIC_SCALE") & ") "
                 ElseIf drTemp.Item("DATA_TYPE") = 135 Then
                     'DATETIME 
                     lSQLTemp = lSQLTemp & " DATETIME "
