@@ -276,9 +276,13 @@ Partial Public Class MovimentoOrdemCompra
     End Sub
 
     Private Sub btnPesquisa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnPesquisa.Click
-        ' An empty gString leaves the current record on screen.
+        Dim lLocalizar As New localizar
+        lLocalizar.ShowDialog()
+        ' The order number typed comes back as the first field of gString. An empty gString (the
+        ' search closed without Enter) leaves the current record on screen.
         If Len(gString) > 0 Then
             lNumero = CInt(RetiraGString(1))
+            gString = ""
 
             If i.LocalizarCodigo(gEmpresa, lNumero) Then
                 AtualTela()

@@ -548,4 +548,20 @@ Public Class ProdutoTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub OrdemDeCompraPesquisadaPeloNumeroMostraAOrdem()
+        Executa("DELETE FROM OrdemCompra WHERE Numero IN (7311, 7312)")
+        Executa("INSERT INTO OrdemCompra (Empresa, Numero, Data, [Codigo do Fornecedor], [Nome do Fornecedor], [Codigo do Produto], [Nome do Produto], Unidade, Quantidade, [Valor Unitario], [Valor da Compra], Comprador)" &
+                " VALUES (77, 7311, '2026-03-12 00:00:00', 731, 'FORNECEDOR 731', 7311, 'PRODUTO 7311', 'UN', 10, 2, 20, 'PRIMEIRA'), (77, 7312, '2026-03-13 00:00:00', 731, 'FORNECEDOR 731', 7311, 'PRODUTO 7311', 'UN', 5, 3, 15, 'SEGUNDA')")
+        Dim lTela As Form = Abre(Of MovimentoOrdemCompra)()
+        ' The search asks for the order's number, typed with Enter.
+        Telas.Dialogo = Function(pJanela As Form)
+                            DigitaEnter(pJanela, "txt_localizar", "7311")
+                            Return DialogResult.None
+                        End Function
+        Telas.Clica(lTela, "btnPesquisa")
+        Assert.Equal("7311 PRIMEIRA", Telas.Controle(lTela, "txtNumeroOrdem").Text & " " & Telas.Controle(lTela, "txtNomeComprador").Text)
+        lTela.Close()
+    End Sub
+
 End Class
