@@ -408,9 +408,7 @@ Erro_:
             txt_natureza.Focus()
         End If
 
-        ' The extra parentheses make (KeyAscii) an expression passed by value, so any change
-        ' ValidaInteiro makes to its argument does not reach KeyAscii here.
-        Call sgp_variaveis_globais.ValidaInteiro((KeyAscii))
+        Call sgp_variaveis_globais.ValidaInteiro(KeyAscii)
 
         If KeyAscii = 0 Then
             eventArgs.Handled = True

@@ -390,4 +390,19 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>A letter typed in the history's code is refused; the digits go in.</summary>
+    <Fact>
+    Public Sub HistoricoRecusaLetraNoCodigo()
+        Dim lTela As cadastro_historico = Abre(Of cadastro_historico)(621)
+        Telas.Clica(lTela, "cmd_novo")
+        Dim lCampo As Control = Telas.Controle(lTela, "txt_codigo")
+        lCampo.Focus()
+        lCampo.Text = ""
+        For Each lTecla As Char In "1a2"
+            GetType(Control).GetMethod("WndProc", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lCampo, New Object() {Message.Create(lCampo.Handle, &H102, New IntPtr(AscW(lTecla)), IntPtr.Zero)})
+        Next
+        Assert.Equal("12", lCampo.Text)
+        lTela.Close()
+    End Sub
+
 End Class
