@@ -534,9 +534,12 @@ ERRO:
 
         End If
 
-        ' This duplicate check runs whatever lOpcao is. It is done on the raw digits, and when it
-        ' finds a match the text stays unmasked and focus goes back to the code.
-        If PlanoConta.LocalizarCodigo(gEmpresa, txtCodigo.Text) Then
+        ' In a change, the account's own code left as it was is only masked again. Otherwise the
+        ' duplicate check is done on the raw digits, and when it finds a match the text stays
+        ' unmasked and focus goes back to the code.
+        If lOpcao = 2 And txtCodigo.Text = lCodigo Then
+            txtCodigo.Text = fMascaraContaContabil(txtCodigo.Text)
+        ElseIf PlanoConta.LocalizarCodigo(gEmpresa, txtCodigo.Text) Then
             MessageBox.Show("Já existe Conta cadastrada com este código." & vbLf & vbLf & "Mude o código informado.", "Duplicidade de Registro!", MessageBoxButtons.OK, MessageBoxIcon.Information)
             txtCodigo.Focus()
         Else

@@ -405,4 +405,22 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>In a change, passing through the account's own code untouched finds no duplicate,
+    ''' and the short code stays.</summary>
+    <Fact>
+    Public Sub PlanoDeContasAlteradoPassandoPeloProprioCodigo()
+        Call New CadastroDLL.cPlanoConta With {.Empresa = 622, .Codigo = "112030001", .Nome = "CARTOES", .CodigoGrupo = "11203", .TipoConta = "A", .ContaReduzida = 7}.Incluir()
+        Dim lTela As cadastro_plano_conta = Abre(Of cadastro_plano_conta)(622)
+        Telas.Resposta = DialogResult.No
+        Telas.Clica(lTela, "cmd_alterar")
+        Preenche(lTela, "txtCodigo", "112030001", "txtNome")
+        Preenche(lTela, "txtNome", "CARTOES DE CREDITO")
+        Telas.Clica(lTela, "cmd_ok")
+        Assert.DoesNotContain(Telas.Mensagens, Function(m) m.StartsWith("Duplicidade"))
+        Dim lConta As New CadastroDLL.cPlanoConta
+        Assert.True(lConta.LocalizarCodigo(622S, "112030001"))
+        Assert.Equal("CARTOES DE CREDITO|7", lConta.Nome & "|" & lConta.ContaReduzida)
+        lTela.Close()
+    End Sub
+
 End Class
