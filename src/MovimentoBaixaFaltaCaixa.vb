@@ -738,7 +738,9 @@ Public Class MovimentoBaixaFaltaCaixa
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
         If MessageBox.Show("Deseja realmente baixar as notas de abastecimentos selecionadas?", "Baixa de Notas de Abastecimento!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
             LoopBaixaFaltaCaixa()
-            ' The buttons come back whatever the outcome, and the grid is not reloaded.
+            ' The settlement just saved becomes the one on screen, so Estorna and Alterar act on it.
+            If BaixaFaltaCaixa.LocalizarCodigo(gEmpresa, BaixaFaltaCaixa.CodigoFuncionario, BaixaFaltaCaixa.Data, BaixaFaltaCaixa.Periodo, BaixaFaltaCaixa.TipoMovimento, BaixaFaltaCaixa.Ordem) Then AtualizaTelaBaixa()
+            ' The buttons come back whatever the outcome.
             AtivaBotoes(True)
             lOpcao = 0
             btnNovo.Focus()

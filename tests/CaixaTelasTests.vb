@@ -482,4 +482,27 @@ Public Class CaixaTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>Estorna right after Ok gives back the settlement just saved, not the one shown before Novo.</summary>
+    <Fact>
+    Public Sub BaixaFaltaCaixaEstornaABaixaRecemGravada()
+        For Each lCodigo As Short In {7031S, 7032S}
+            Call New CadastroDLL.cFuncionario With {.Empresa = 703, .Codigo = lCodigo, .Nome = "FRENTISTA " & lCodigo}.Incluir()
+        Next
+        ' Employee 7032's settlement is shown on opening; 7031 has a shortage open.
+        Call New CadastroDLL.cBaixaFaltaCaixa With {.Empresa = 703, .CodigoFuncionario = 7032, .Data = #2/2/2031#, .Periodo = 1, .TipoMovimento = "F", .Ordem = 1, .Valor = 10D, .DataBaixa = #2/5/2031#}.Incluir()
+        Call New CadastroDLL.cMovimentoFaltaCaixa With {.Empresa = 703, .CodigoFuncionario = 7031, .Data = #2/3/2031#, .Periodo = 1, .TipoMovimento = "F", .Ordem = 1, .Valor = 7D}.Incluir()
+        Dim lTela As Form = Ativa(Abre(Of MovimentoBaixaFaltaCaixa)(703))
+        Telas.Clica(lTela, "btnNovo")
+        CType(Telas.Controle(lTela, "cboFuncionario"), ComboBox).SelectedValue = 7031S
+        Telas.Digita(lTela, "txtDataInicial", "01/02/2031")
+        Telas.Digita(lTela, "txtDataFinal", "10/02/2031")
+        Telas.Digita(lTela, "txtDataRecebimento", "15/02/2031")
+        Telas.Clica(lTela, "btnFiltro")
+        Telas.Clica(lTela, "btnMarcaTudo")
+        Telas.Clica(lTela, "btnOk")
+        Telas.Clica(lTela, "btnExcluir")
+        Assert.Equal("7032", String.Join(",", Ambiente.Consulta("SELECT [Codigo do Funcionario] FROM BaixaFaltaCaixa WHERE Empresa = 703").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
+        lTela.Close()
+    End Sub
+
 End Class
