@@ -77,7 +77,9 @@ Partial Class mov_nota_abastecimento
 					ElseIf lOpcao = 2 Then
 						
 						' Edit path. The cash entries of the old note are removed first, so the
-						' repost below does not leave duplicates.
+						' repost below does not leave duplicates. Both are undone when the note
+						' itself cannot be changed.
+						Conectar.IniciaTransacao()
 						Call LoopExcluiMovimentoCaixa()
 						
 						Call AtualizaTabela()
@@ -93,6 +95,7 @@ Partial Class mov_nota_abastecimento
 						' Alterar finds the row by its old keys, because the user may have changed
 						' any of the key fields on screen.
 						If MovNotaAbastecimento.Alterar(gEmpresa, lCliente, lDataAbastecimento, lNota, lOrdem, lCodigoProduto, lPeriodo) Then
+							Conectar.ConfirmaTransacao()
 							
 							If MovNotaAbastecimento.ValorDescontoUnitario > 0 Then
 								If Not IncluiMovimentoCaixa("Desconto") Then
@@ -114,6 +117,7 @@ Partial Class mov_nota_abastecimento
 							lNumeroMovimentoCaixa = MovCaixaPista.NumeroMovimento
 							
 						Else
+							Conectar.DesfazTransacao()
 							MessageBox.Show("Não foi possível alterar este registro!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Error)
 						End If
 						

@@ -616,4 +616,40 @@ Public Class DocumentoTelasTests
                      IO.File.ReadAllLines("ImpressoraFiscal.txt").Skip(lImpresso + 1))
     End Sub
 
+    ''' <summary>A note changed to the number and order of another is not saved, and its cash entry stays as it was.</summary>
+    <Fact>
+    Public Sub NotaAbastecimentoAlteracaoRecusadaMantemOCaixa()
+        PostoDeNotas(778)
+        Call New CadastroDLL.cCliente With {.Codigo = 778, .RazaoSocial = "TRANSPORTES 778", .CodigoConvenio = 1, .GeraNotaAbastecimento = True}.Incluir()
+        Call New CadastroDLL.cProduto With {.Codigo = 778, .Nome = "OLEO 778", .PrecoVenda = 9D}.Incluir()
+        Call New CadastroDLL.cEstoque With {.Empresa = 778, .CodigoProduto = 778, .PrecoVenda = 12.5D}.Incluir()
+        Dim lTela As mov_nota_abastecimento = Ativa(Telas.Abre(Of mov_nota_abastecimento)())
+        ' Notes 1 and 2 of 10 units each; after Ok the next note is open at once.
+        Aperta(lTela.btnNovo)
+        lTela.cbo_tipo_movimento.SelectedIndex = lTela.cbo_tipo_movimento.FindStringExact("PISTA")
+        Escreve(lTela.txt_cliente, "778")
+        For Each lNumero As String In {"1", "2"}
+            Escreve(lTela.txt_numero_nota, lNumero)
+            Escreve(lTela.txt_produto, "778")
+            Escreve(lTela.txt_quantidade, "10")
+            Foca(lTela.txt_valor_total)
+            Aperta(lTela.btnOk)
+        Next
+        Aperta(lTela.btnCancelar)
+        ' Note 2 changed to number 1, order 1 and 20 units.
+        Aperta(lTela.btnAlterar)
+        Escreve(lTela.txt_numero_nota, "1")
+        Escreve(lTela.txtOrdem, "1")
+        Escreve(lTela.txt_quantidade, "20")
+        Foca(lTela.txt_valor_total)
+        Aperta(lTela.btnOk)
+        Assert.Contains("Erro de Verificação!: Não foi possível alterar este registro!", Telas.Mensagens)
+        Dim lNota As New CadastroDLL.cMovimentoNotaAbastecimento
+        Assert.True(lNota.LocalizarCodigo(CShort(778), 778, #3/9/2026#, 2, CShort(1), 778, "1"))
+        Dim lCaixa As New CadastroDLL.cMovimentoCaixaPista
+        Assert.True(lCaixa.LocalizarCodigo(CShort(778), #3/9/2026#, lNota.NumeroMovimentoCaixa))
+        Assert.Equal("10,00|125,00|2", String.Join("|", lNota.Quantidade.ToString("0.00"), lCaixa.Valor.ToString("0.00"), lCaixa.NumeroDocumento))
+        lTela.Close()
+    End Sub
+
 End Class
