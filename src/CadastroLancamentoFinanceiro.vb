@@ -439,11 +439,13 @@ Friend Class CadastroLancamentoFinanceiro
         Inclui()
         Me.grpbDados.Enabled = True
         ' Only access level 1 sees the program field while inserting or editing. AtivaBotoes shows
-        ' it to everyone in browse mode.
+        ' it to everyone in browse mode. Other levels keep the program of the record shown, as an
+        ' edit keeps it.
         If gNivelAcesso = 1 Then
             AtivaDadosEspecial(True)
         Else
             AtivaDadosEspecial(False)
+            Me.cboPrograma.SelectedValue = lProgramaAnterior
         End If
         Me.txtNome.Focus()
     End Sub

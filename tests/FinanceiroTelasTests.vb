@@ -423,4 +423,31 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>A user of another level, who does not choose the program, adds an entry with the program of
+    ''' the one shown.</summary>
+    <Fact>
+    Public Sub LancamentoFinanceiroNovoDeOutroNivelGuardaOProgramaMostrado()
+        Conta(619, "111010001", "CAIXA GERAL")
+        Call New CadastroDLL.cPrograma With {.Codigo = 619, .NomeparaMenu = "MOVIMENTO BANCARIO 619", .NomenoDisco = "MovimentoBancario619", .Tipo = "MO"}.Incluir()
+        Call New CadastroDLL.cHistoricoPadrao With {.Codigo = 619, .Nome = "SAQUE 619"}.Incluir()
+        Call New CadastroDLL.cLancamentoFinanceiro With {.Codigo = 619, .Nome = "SAQUE NO BANCO", .ContaDebito = "111010001", .CodigoPrograma = 619, .HistoricoPadrao = 619}.Incluir()
+        ' The start prepares the lists for Mono (Novo's emptied list drops its item).
+        MenuPersonalizado.PreparaGrades()
+        Dim lTela As CadastroLancamentoFinanceiro = Abre(Of CadastroLancamentoFinanceiro)(619)
+        gNivelAcesso = 2
+        gString = "619|@|"
+        Telas.Clica(lTela, "btnPesquisar")
+        Telas.Clica(lTela, "btnNovo")
+        Preenche(lTela, "txtCodigo", "620")
+        Preenche(lTela, "txtNome", "SAQUE NO CAIXA")
+        Preenche(lTela, "txtContaDebito", "111010001")
+        Preenche(lTela, "txtHistoricoPadrao", "619")
+        Telas.Clica(lTela, "btnOk")
+        gNivelAcesso = 1
+        Dim lLancamento As New CadastroDLL.cLancamentoFinanceiro
+        Assert.True(lLancamento.LocalizarCodigo(620S), String.Join(vbLf, Telas.Mensagens))
+        Assert.Equal(619S, lLancamento.CodigoPrograma)
+        lTela.Close()
+    End Sub
+
 End Class
