@@ -72,6 +72,10 @@ Public Class EmissaoCartaAniversariante
         If bdSqlServer Then
             strSQLCaixaPostal = sgp_variaveis_globais.ReadINI("LOCAL", "Nome do Banco de Dados", "c:\CheqPosto.ini")
             strCnString = "PROVIDER=SQLOLEDB.1;DATA SOURCE=" & strSQLCaixaPostal & ";INITIAL CATALOG=CheqPosto_Data;USER ID=sa;PASSWORD=" & gSenhaBD & ";"
+        Else
+            ' Without SQL Server the people are read from the program's own database, as the
+            ' other reports read theirs.
+            strCnString = gConnectionString
         End If
 
         strSql = " SELECT PessoaFisica.Codigo, Pessoa.Nome, PessoaFisica.[Data de Nascimento]"

@@ -512,4 +512,28 @@ Public Class ClienteTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub EmissaoCartaAniversarianteSemSqlServerListaOsAniversariantesDoBancoDoPrograma()
+        ' An Access installation: the people are in the program's own database.
+        Ambiente.Executa("DELETE FROM Pessoa WHERE Codigo = 773")
+        Ambiente.Executa("DELETE FROM PessoaFisica WHERE Codigo = 773")
+        Ambiente.Executa("INSERT INTO Pessoa VALUES (773, 'ANIVERSARIANTE DO ACCESS')")
+        Ambiente.Executa("INSERT INTO PessoaFisica VALUES (773, '1990-03-02 00:00:00')")
+        Dim lConexao As String = sgp_variaveis_globais.gConnectionString
+        sgp_variaveis_globais.bdSqlServer = False
+        sgp_variaveis_globais.gConnectionString = "Provider=Microsoft.Jet.OLEDB.4.0;Persist Security Info=False;Data Source=" & Ambiente.Pasta & "sgp_data.db"
+        Try
+            Dim lTela As EmissaoCartaAniversariante = Telas.Abre(Of EmissaoCartaAniversariante)()
+            lTela.cboMes.SelectedIndex = 2
+            Dispara(lTela.cboMes, "OnLeave")
+            Assert.NotNull(lTela.dtgDados.DataSource)
+            Dim lLinhas As CurrencyManager = CType(lTela.BindingContext(lTela.dtgDados.DataSource), CurrencyManager)
+            Assert.Equal({"ANIVERSARIANTE DO ACCESS"}, lLinhas.List.Cast(Of DataRowView).Select(Function(r) CStr(r("Nome"))).Where(Function(n) n.StartsWith("ANIVERSARIANTE")))
+            lTela.Close()
+        Finally
+            sgp_variaveis_globais.bdSqlServer = True
+            sgp_variaveis_globais.gConnectionString = lConexao
+        End Try
+    End Sub
+
 End Class
