@@ -334,7 +334,14 @@ Public Class EmissaoFaturamentoBrutoMensal
         ImprimeDados(Rel, True)
 
         lDataAtual = CDate(txtDataInicial.Text)
+        ' A new page goes on from the month after the last one printed.
+        If Me.lDataFinal <> Nothing Then lDataAtual = Me.lDataFinal.AddDays(1)
         Do While lDataAtual <= CDate(txtDataFinal.Text)
+            ' A month takes up to 25 mm with the split; without room it goes to the next page.
+            If lMargemS + lLinha + 25 > lAltura Then
+                Rel.HasMorePages = True
+                Exit Sub
+            End If
             lDataInicial = lDataAtual
             ' Each row covers a whole calendar month. The day of the typed start date is replaced
             ' with 01, and the last month runs to its final day even when the typed final date
@@ -367,6 +374,11 @@ Public Class EmissaoFaturamentoBrutoMensal
 
         Loop
 
+        ' The total (up to 25 mm) and the footer (50 mm) go to the next page when they do not fit.
+        If lMargemS + lLinha + 75 > lAltura Then
+            Rel.HasMorePages = True
+            Exit Sub
+        End If
         ImprimeTotal(Rel)
 
         ImprimeRodape(Rel)
@@ -586,7 +598,8 @@ Public Class EmissaoFaturamentoBrutoMensal
 
             LoopDados(Rel)
 
-            ' The whole report is drawn on a single page.
+            ' LoopDados asks for another page when the rest does not fit on this one.
+            If Rel.HasMorePages Then Exit Sub
             Rel.HasMorePages = False
 
             ' The preview renders the document once, and printing from the preview renders it
@@ -603,6 +616,7 @@ Public Class EmissaoFaturamentoBrutoMensal
 
     Private Sub ZeraVariaveis()
         lPagina = 0
+        lDataFinal = Nothing
         lTotalVendaComb = 0
         lTotalVendaProd = 0
 

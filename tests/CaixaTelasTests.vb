@@ -505,4 +505,24 @@ Public Class CaixaTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub EmissaoFaturamentoBrutoMensalDetalhadoDeUmAnoPassaParaOutraPagina()
+        Call New CadastroDLL.cEmpresa With {.Codigo = 7, .Nome = "POSTO SETE", .Cidade = "GOIANIA", .CGC = "07000000000107"}.Incluir()
+        ' Each month of 2031: 600,00 of fuel, 50,00 in fuelling notes and a 40,00 post-dated cheque,
+        ' 20 mm a month with the split.
+        For lMes As Integer = 1 To 12
+            Dim lDia As String = "'2031-" & lMes.ToString("00") & "-10 00:00:00'"
+            Ambiente.Executa("INSERT INTO Movimento_Bomba VALUES (7, " & lDia & ", 1, 1, 1, 1, 'G ', 1, 5, 6, 0, 100, 100)")
+            Ambiente.Executa("INSERT INTO Movimento_Nota_Abastecimento (Empresa, [Codigo do Cliente], [Data do Abastecimento], [Numero da Nota], Ordem, [Codigo do Produto2], Periodo, [Valor Total]) VALUES (7, 1, " & lDia & ", " & lMes & ", 1, 1, 1, 50)")
+            Ambiente.Executa("INSERT INTO Movimento_Cheque (Empresa, [Data de Emissao], [Numero da Conta], [Numero do Cheque], [Data do Vencimento], Valor) VALUES (7, " & lDia & ", 1, " & lMes & ", '2031-12-31 00:00:00', 40)")
+        Next
+        Dim lTela As EmissaoFaturamentoBrutoMensal = Abre(Of EmissaoFaturamentoBrutoMensal)()
+        lTela.txtDataInicial.Text = "01/01/2031"
+        lTela.txtDataFinal.Text = "31/12/2031"
+        lTela.chkVendaDetalhada.Checked = True
+        ' The twelve months fill the first page; the total and the footer go on a second one.
+        Assert.Equal(2, Imprime(lTela).Count)
+        lTela.Close()
+    End Sub
+
 End Class
