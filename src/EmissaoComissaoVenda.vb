@@ -162,8 +162,8 @@ Public Class EmissaoComissaoVenda
         dataView2.Dispose()
 
         ' This adds the employee's commission straight into the grand total. LoopDados adds
-        ' lValorComissao as well, but that value is 0 in all-employees mode, so nothing is counted
-        ' twice.
+        ' lValorComissao as well, but that value is 0 in all-employees summary, so nothing is
+        ' counted twice.
         lTotalComissao += lValorComissaoFuncionario
     End Sub
     Private Sub Finaliza()
@@ -224,7 +224,8 @@ Public Class EmissaoComissaoVenda
             .DrawLine(lPenaDesenho, lMargemE + 175, lMargemS + lLinha, lMargemE + 175, lMargemS + lLinha + lAltura)
 
             If pImpCab Then
-                If cboFuncionario.SelectedIndex = 0 Then
+                ' All employees in detail list their sales as one employee's are, with subtotals.
+                If cboFuncionario.SelectedIndex = 0 And rbtResumido.Checked Then
                     'Nome funcionário
                     ImprimeTexto("NOME DO FUNCIONARIO", FontDados, _
                                  lMargemE, lMargemE + 57, _
@@ -280,7 +281,7 @@ Public Class EmissaoComissaoVenda
                 ' header uses 10 mm.
                 lLinha += 5
 
-                If cboFuncionario.SelectedIndex = 0 Then
+                If cboFuncionario.SelectedIndex = 0 And rbtResumido.Checked Then
                     'Total
                     ImprimeTexto("TOTAL", FontDados, _
                                                lMargemE + 103, lMargemE + 127, _
@@ -339,7 +340,7 @@ Public Class EmissaoComissaoVenda
                                                lMargemS + lLinha + 5, "D")
                 Else
                     ' lValorComissao is cleared so that a product not found, or all-employees
-                    ' mode, adds 0 to the totals.
+                    ' summary, adds 0 to the totals.
                     lValorComissao = 0
                     'RESUMIDO ou DETALHADO
                     'Quantidade
@@ -350,9 +351,9 @@ Public Class EmissaoComissaoVenda
                     ImprimeTexto(FormatNumber(dataView.Item(pI).Item("ValorTotal"), 2, TriState.UseDefault, TriState.UseDefault, TriState.UseDefault), FontDados, _
                                                lMargemE + 103, lMargemE + 127, _
                                            lMargemS + lLinha + 5, "D")
-                    ' In all-employees mode each row makes one extra query through
+                    ' In all-employees summary each row makes one extra query through
                     ' CalculaComissaoFuncionario.
-                    If cboFuncionario.SelectedIndex = 0 Then
+                    If cboFuncionario.SelectedIndex = 0 And rbtResumido.Checked Then
                         ImprimeTexto(dataView.Item(pI).Item("NomeFuncionario"), FontDados, _
                                         lMargemE, lMargemE + 57, _
                                         lMargemS + lLinha + 5, "E")
@@ -498,6 +499,8 @@ Public Class EmissaoComissaoVenda
                             lSubComissao = 0
                         End If
                         lCodigoFuncionario = dataView.Item(I).Item("Codigo do Funcionario")
+                        ' The employee's role decides the TROCADOR rate of the rows.
+                        Funcionario.LocalizarCodigo(gEmpresa, lCodigoFuncionario)
                     End If
                 End If
                 ' ZeraVariaveis clears lCodigoFuncionario after the query is built. The first row
@@ -522,9 +525,9 @@ Public Class EmissaoComissaoVenda
                         End If
                     End If
                 End If
-                ' The row must be printed before the totals are accumulated. In single-employee
-                ' mode ImprimeDados leaves that row's commission in lValorComissao. In
-                ' all-employees mode lValorComissao stays 0, and the commission reaches
+                ' The row must be printed before the totals are accumulated. For one employee, or
+                ' all in detail, ImprimeDados leaves that row's commission in lValorComissao. In
+                ' all-employees summary lValorComissao stays 0, and the commission reaches
                 ' lTotalComissao through CalculaComissaoFuncionario instead.
                 ImprimeDados(Rel, False, I)
                 lSubTotalQuantidade += dataView.Item(I).Item("Quantidade")
@@ -748,9 +751,11 @@ Public Class EmissaoComissaoVenda
                 lSQl += " WHERE Movimento_Lubrificante.Empresa = " & gEmpresa
                 lSQl += "   AND Movimento_Lubrificante.Data >= " & preparaData(txtDataInicial.Text)
                 lSQl += "   AND Movimento_Lubrificante.Data <= " & preparaData(txtDataFinal.Text)
-                lSQl += "   AND Movimento_Lubrificante.[Codigo do Funcionario] = " & lCodigoFuncionario
+                ' The all-employees entry takes every employee's sales, as the summary does, by
+                ' employee first so that each one's sales come together for the subtotals.
+                If cboFuncionario.SelectedIndex > 0 Then lSQl += "   AND Movimento_Lubrificante.[Codigo do Funcionario] = " & lCodigoFuncionario
                 lSQl += "   AND Produto.Codigo = Movimento_Lubrificante.[Codigo do Produto2]"
-                lSQl += " ORDER BY Produto.Nome, Movimento_Lubrificante.[Codigo do Funcionario], Movimento_Lubrificante.[Codigo do Produto2], Movimento_Lubrificante.Data"
+                lSQl += " ORDER BY Movimento_Lubrificante.[Codigo do Funcionario], Produto.Nome, Movimento_Lubrificante.[Codigo do Produto2], Movimento_Lubrificante.Data"
             End If
 
             dsTabela = MovimentoLubrificante.MontaDS(lSQl)

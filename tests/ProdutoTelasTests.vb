@@ -564,4 +564,22 @@ Public Class ProdutoTelasTests
         lTela.Close()
     End Sub
 
+    Public Sub ComissaoDeVendaDetalhadaDeTodosOsFuncionariosLeAsVendasDeCadaUm()
+        Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Cargo, Situacao) VALUES (77, 752, 'VENDEDOR DOIS', 'FRENTISTA', 'A')")
+        Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Cargo, Situacao) VALUES (77, 753, 'VENDEDOR TRES', 'FRENTISTA', 'A')")
+        NovoProduto(7452, "COMISSAO B", 1, 2, 10, 0)
+        For Each lVenda As String In {"'06/09/2026', 1, 1, 1, 1, 7452, 753, 2, 2, 10, 20", "'05/09/2026', 1, 1, 1, 1, 7452, 752, 3, 2, 10, 30", "'07/09/2026', 1, 1, 1, 1, 7452, 752, 1, 2, 10, 10"}
+            Executa("INSERT INTO Movimento_Lubrificante (Empresa, Data, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Tipo do SubEstoque], [Codigo do Produto2], [Codigo do Funcionario], Quantidade, [Valor Custo], [Valor Venda], [Valor Total]) VALUES (77, " & lVenda & ")")
+        Next
+        Dim lTela As Form = Abre(Of EmissaoComissaoVenda)()
+        Preenche(lTela, "txtDataInicial", "01092026")
+        Preenche(lTela, "txtDataFinal", "30092026")
+        Escolhe(lTela, "cboFuncionario", "Todos os Funcionários")
+        CType(Telas.Controle(lTela, "rbtDetalhado"), RadioButton).Checked = True
+        ' Each sale, one employee's after the other's, for the subtotals.
+        Dim lLinhas As DataView = Imprime(lTela)
+        Assert.Equal({"752 30", "752 10", "753 20"}, lLinhas.Cast(Of DataRowView).Select(Function(r) r("Codigo do Funcionario") & " " & CDec(r("ValorTotal"))))
+        lTela.Close()
+    End Sub
+
 End Class
