@@ -652,4 +652,26 @@ Public Class DocumentoTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub CupomComplementarConvenienciaCobraOItemImpressoMesmoSemSeuRegistro()
+        MenuPersonalizado.PreparaGrades()
+        sgp_variaveis_globais.gEmpresa = 89
+        Ambiente.Executa("INSERT INTO ECF VALUES (89, 9, 'ECF001')")
+        Ambiente.Executa("INSERT INTO Aliquota VALUES ('ECF001', 89, 'ICMS 18', 'T01', 18)")
+        For Each lVenda As Integer() In {New Integer() {891, 2, 3}, New Integer() {892, 1, 4}}
+            Ambiente.Executa("INSERT INTO Produto (Codigo, Nome, [Codigo do Grupo], [Codigo da Aliquota], [Preco de Venda], Inativo) VALUES (" & lVenda(0) & ", 'PRODUTO " & lVenda(0) & "', 2, 89, " & lVenda(2) & ", 0)")
+            Ambiente.Executa("INSERT INTO Movimento_Venda_Conveniencia VALUES (89, 1, '" & Today.ToString("yyyy-MM-dd") & " 00:00:00', 1, 'VENDA', " & lVenda(0) - 890 & ", " & lVenda(0) & ", 2, " & lVenda(1) & ", " & lVenda(2) & ", 0, 0)")
+        Next
+        Dim lImpresso As String() = If(IO.File.Exists("ImpressoraFiscal.txt"), IO.File.ReadAllLines("ImpressoraFiscal.txt"), New String() {})
+        ' The record of the coupon's first item is already there: its insert fails after the printer sold it.
+        Ambiente.Executa("INSERT INTO Movimento_Cupom_Fiscal (Empresa, [Codigo da ECF], [Numero do Cupom], Data, Ordem) VALUES (89, 9, " & lImpresso.Count(Function(l) l.StartsWith("COO:")) + 1 & ", '" & Today.ToString("yyyy-MM-dd") & " 00:00:00', 1)")
+        Dim lTela As CupomComplementarConveniencia = Telas.Abre(Of CupomComplementarConveniencia)()
+        Aperta(lTela.btnOk)
+        Aperta(lTela.btnMarcaTudo)
+        Aperta(lTela.btnImprimir)
+        lTela.Close()
+        Assert.Equal({"001 891 PRODUTO 891 T01 2 x 3,00", "002 892 PRODUTO 892 T01 1 x 4,00", "Desconto Percentual 0,00", "Dinheiro 10,00 Obrigado pela preferencia", "FIM DO CUPOM FISCAL"},
+                     IO.File.ReadAllLines("ImpressoraFiscal.txt").Skip(lImpresso.Length + 1))
+    End Sub
+
 End Class
