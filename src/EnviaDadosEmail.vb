@@ -68,7 +68,7 @@ Public Class EnviaDadosEmail
         dr("DataInicial") = pDataInicial
         dr("DataFinal") = pDataFinal
         ' The stored table name depends on which radio button is checked when the row is added,
-        ' not when the data is sent.
+        ' not when the data is sent; choosing the other one adds the rows again.
         If rbtDadosPista.Checked = True Then
             dr("NomeTabela") = pNomeTabela
         ElseIf rbtDadosLMC.Checked = True Then
@@ -972,6 +972,12 @@ Public Class EnviaDadosEmail
 
     Private Sub btnMarcaTudo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnMarcaTudo.Click
         MarcaDesmarcaGrid(True)
+    End Sub
+
+    Private Sub rbtDadosLMC_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rbtDadosLMC.CheckedChanged
+        ' The rows take the tables of the data chosen, with the header's dates.
+        AtualizaGridInclusao()
+        AlteraDataGrid()
     End Sub
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click

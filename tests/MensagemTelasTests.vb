@@ -187,4 +187,26 @@ Public Class MensagemTelasTests
         Assert.True(CBool(Ambiente.Consulta("SELECT [Email Processado] FROM EmailRecebido WHERE Identificador = 'telas-86'").Rows(0)(0)), String.Join(vbLf, Telas.Mensagens))
     End Sub
 
+    <Fact>
+    Public Sub DadosDoLmcExportadosDasTabelasDoLmc()
+        sgp_variaveis_globais.gEmpresa = 86
+        Ambiente.Executa("INSERT INTO MedicaoCombustivelLMC VALUES (86, '" & Today.ToString("yyyy-MM-dd") & " 00:00:00', 1, 'G ', 1234.5)")
+        Dim lTela As Form = Telas.Abre(Of EnviaDadosEmail)()
+        ' The LMC's data, chosen after the screen opened: today's measurement of the LMC book.
+        CType(Telas.Controle(lTela, "rbtDadosLMC"), RadioButton).Checked = True
+        Telas.Clica(lTela, "btnDescmarcaTudo")
+        Dim lLinhas As DataTable = CType(CType(Telas.Controle(lTela, "dtgDados"), DataGrid).DataSource, DataSet).Tables(0)
+        lLinhas.Select("NomeTabela = 'MedicaoCombustivelLMC'")(0)("Envia") = True
+        Executa(lTela, "ProcessamentoEnvio")
+        lTela.Close()
+        Dim lArquivo As String = "MedicaoCombustivelLMC_86_" & Format(Today, "dd_MM_yyyy") & "_a_" & Format(Today, "dd_MM_yyyy")
+        Dim lDados As New DataSet
+        lDados.ReadXmlSchema(lArquivo & ".XSD")
+        lDados.ReadXml(lArquivo & ".XML")
+        Assert.Equal({"86|1|1234,5"}, lDados.Tables(0).Rows.Cast(Of DataRow)().Select(Function(r) String.Join("|", r("Empresa"), r("Numero do Tanque"), CDec(r("Quantidade")))).ToArray())
+        For Each lExtensao As String In {".XML", ".XSD"}
+            IO.File.Delete(lArquivo & lExtensao)
+        Next
+    End Sub
+
 End Class
