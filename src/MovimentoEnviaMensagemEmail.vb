@@ -161,7 +161,7 @@ Public Class MovimentoEnviaMensagemEmail
         Dim Email As New cEnviaEmail
         Dim s As String
 
-        s = Email.Envia("pop3.suporte.example", "SENHA_AQUI", txtRemetente.Text.Trim _
+        s = Email.Envia("pop3.suporte.example", ReadINI("Email", "Senha do Suporte", gNomeArquivoINI), txtRemetente.Text.Trim _
                                 , pDestinatario, txtAssunto.Text.Trim _
                                  , txtMensagem.Text.Trim)
 
