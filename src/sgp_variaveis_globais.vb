@@ -554,7 +554,7 @@ valor_X:
         Try
 
             If pIpServidorCentral Like "*cloudapp.net*" Then
-                gSenhaBD = "<DB_PASSWORD_CLOUD>"
+                gSenhaBD = ReadINI("SGBD", "Senha do Servidor Central da Nuvem", gNomeArquivoINI)
             End If
             mStringConexao = "PROVIDER=SQLOLEDB.1;DATA SOURCE=" & pIpServidorCentral & ";INITIAL CATALOG=sgp_data;USER ID=sa;PASSWORD=" & gSenhaBD & ";"
 
