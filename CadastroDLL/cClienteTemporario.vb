@@ -19,6 +19,7 @@ Namespace CadastroDLL
         Property CPF As String
         Property Identidade As String
         <Coluna("Orgao Emissor")> Property OrgaoEmissor As String
+        Property Telefone As String
 
         Sub New()
             MyBase.New("ClienteTemporario", "Empresa", "Codigo")

@@ -23,7 +23,7 @@ CREATE TABLE ClienteTemporario (
   Empresa SMALLINT NOT NULL, Codigo INT NOT NULL, [Codigo Definitivo] INT, [Razao Social] VARCHAR(50),
   Endereco VARCHAR(50), Bairro VARCHAR(30), Cidade VARCHAR(30), UF VARCHAR(2), CEP VARCHAR(8),
   CNPJ VARCHAR(14), [Inscricao Estadual] VARCHAR(20), CPF VARCHAR(11), Identidade VARCHAR(20),
-  [Orgao Emissor] VARCHAR(10), PRIMARY KEY (Empresa, Codigo));
+  [Orgao Emissor] VARCHAR(10), Telefone VARCHAR(15), PRIMARY KEY (Empresa, Codigo));
 CREATE TABLE Convenio (Codigo SMALLINT PRIMARY KEY, Nome VARCHAR(40));
 CREATE TABLE Cliente_Conveniado (
   [Codigo do Convenio] SMALLINT NOT NULL, [Codigo do Conveniado] INT NOT NULL, Nome VARCHAR(40),

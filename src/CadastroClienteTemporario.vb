@@ -89,6 +89,7 @@ Friend Class CadastroClienteTemporario
         ClienteTemporario.CPF = msk_cpf.CtlText
         ClienteTemporario.Identidade = txt_identidade.Text
         ClienteTemporario.OrgaoEmissor = txt_orgao_emissor.Text
+        ClienteTemporario.Telefone = fDesmascaraTelefone(txtTelefone.Text)
 	End Sub
 
     Private Sub AtualizaTela()
@@ -108,6 +109,7 @@ Friend Class CadastroClienteTemporario
         msk_cpf.CtlText = ClienteTemporario.CPF 'CPF
         txt_identidade.Text = ClienteTemporario.Identidade 'Identidade
         txt_orgao_emissor.Text = ClienteTemporario.OrgaoEmissor 'Órgão emissor
+        txtTelefone.Text = fMascaraTelefone(ClienteTemporario.Telefone)
 
         ' A displayed record is read-only until Novo or Alterar enables the group.
         grpbDados.Enabled = False
@@ -208,6 +210,7 @@ Friend Class CadastroClienteTemporario
         msk_cpf.CtlText = "___.___.___-__"
         txt_identidade.Text = ""
         txt_orgao_emissor.Text = ""
+        txtTelefone.Text = ""
 
     End Sub
 	''' <summary>

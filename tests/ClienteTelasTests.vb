@@ -182,10 +182,11 @@ Public Class ClienteTelasTests
         lTela.txt_cidade.Text = "GOIANIA"
         lTela.txt_uf.Text = "GO"
         lTela.msk_cep.CtlText = "74000000"
+        lTela.txtTelefone.Text = "06232221000"
         Telas.Clica(lTela, "btnOk")
         Dim lCliente As New CadastroDLL.cClienteTemporario
         Assert.True(lCliente.LocalizarCodigo(1S, 7795), String.Join(vbLf, Telas.Mensagens))
-        Assert.Equal("CLIENTE TEMPORARIO 7795|GOIANIA|GO|74.000-000", String.Join("|", lCliente.RazaoSocial, lCliente.Cidade, lCliente.UF, lCliente.CEP))
+        Assert.Equal("CLIENTE TEMPORARIO 7795|GOIANIA|GO|74.000-000|06232221000", String.Join("|", lCliente.RazaoSocial, lCliente.Cidade, lCliente.UF, lCliente.CEP, lCliente.Telefone))
         lTela.Close()
     End Sub
 
