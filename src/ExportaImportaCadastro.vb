@@ -247,6 +247,8 @@ Public Class ExportaImportaCadastro
                     End If
                     If dtDados.Columns.Item(J).DataType.ToString = "System.DateTime" And IsDBNull(dtDados.Rows(I)(J)) Then
                         strCamposValues.Append(PreparaDados("Null", dtDados.Columns.Item(J).DataType.ToString))
+                    ElseIf IsDBNull(dtDados.Rows(I)(J)) Then
+                        strCamposValues.Append("Null")
                     Else
                         strCamposValues.Append(PreparaDados(dtDados.Rows(I)(J), dtDados.Columns.Item(J).DataType.ToString))
                     End If
