@@ -430,13 +430,13 @@ Public Class ExportaImportaCadastro
                 If xDados = "Null" Then
                     PreparaDados = xDados
                 Else
-                    PreparaDados = "#" & VB6.Format(CDate(xDados), "mm/dd/yyyy") & "#"
+                    PreparaDados = "#" & VB6.Format(CDate(xDados), "mm/dd/yyyy HH:mm:ss") & "#"
                 End If
             ElseIf bdSqlServer Then
                 If xDados = "Null" Then
                     PreparaDados = xDados
                 Else
-                    PreparaDados = "'" & VB6.Format(CDate(xDados), "dd/MM/yyyy") & "'"
+                    PreparaDados = "'" & VB6.Format(CDate(xDados), "dd/MM/yyyy HH:mm:ss") & "'"
                 End If
             End If
         ElseIf xTipo = "System.Decimal" Then
