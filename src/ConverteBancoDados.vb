@@ -84,11 +84,14 @@ Public Class ConverteBancoDados
         dtTabela = New DataTable
         Dim drNew As DataRow
         lQtdGridTabela = 0
+        lQtdRegistroBanco = 0
+        lQtdTabelaBanco = 0
         CriaColunasGridTabela("Table1")
         Dim lDtTabelaSchema As DataTable
         Dim lQtdReg As String
         Try
 
+            dsDadosGridTabela.Tables.Clear()
             dsDadosGridTabela.Tables.Add(dtTabela)
             dsDadosGridTabela.Tables(0).Columns.Add("Converte", GetType(Boolean))
             dsDadosGridTabela.Tables(0).Columns.Add("NomeTabela", GetType(String))
