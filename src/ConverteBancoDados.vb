@@ -63,7 +63,7 @@ Public Class ConverteBancoDados
             End If
 
             lSQL = "SELECT *"
-            lSQL = lSQL & " FROM " & lNomeTabela
+            lSQL = lSQL & " FROM [" & lNomeTabela & "]"
             lSQL = lSQL & lCondicao
 
         Catch
@@ -110,7 +110,7 @@ Public Class ConverteBancoDados
                 drNew.Item("NomeTabela") = dr("TABLE_NAME")
 
                 lSQL = "SELECT COUNT(1) AS QTD"
-                lSQL = lSQL & "  FROM " & dr("TABLE_NAME")
+                lSQL = lSQL & "  FROM [" & dr("TABLE_NAME") & "]"
                 lQtdReg = MontaDsOrigemComApenas1Retorno(lSQL, 1200)
                 drNew.Item("QuantidadeRegistro") = CLng(lQtdReg)
                 lQtdRegistroBanco = lQtdRegistroBanco + CLng(lQtdReg)
@@ -232,8 +232,8 @@ Public Class ConverteBancoDados
         Dim drTemp, dr As DataRow
         CriaTabelaNoBanco = False
         lIndexTmp = ""
-        lStringInsert = "INSERT INTO " & lNomeTabela & " ( "
-        lSQLTemp = "CREATE TABLE dbo." & lNomeTabela & " ("
+        lStringInsert = "INSERT INTO [" & lNomeTabela & "] ( "
+        lSQLTemp = "CREATE TABLE dbo.[" & lNomeTabela & "] ("
         lQtdCampoTabela = 0
 
 
@@ -341,7 +341,7 @@ Public Class ConverteBancoDados
                         Else
                             lSQLTemp = lSQLTemp & "NONCLUSTERED INDEX "
                         End If
-                        lSQLTemp = lSQLTemp & dr(5) & " ON " & lNomeTabela & ControlChars.CrLf
+                        lSQLTemp = lSQLTemp & dr(5) & " ON [" & lNomeTabela & "]" & ControlChars.CrLf
                         lSQLTemp = lSQLTemp & "      (" & ControlChars.CrLf
                     Else
                         'Não é o primeiro registro do índice
@@ -397,9 +397,9 @@ Public Class ConverteBancoDados
         GravaRetistroNaTabela = False
         Dim dvDadosTemp As New DataView
         Try
-            dsTemp = MontaDsOrigem("SELECT * FROM " & lNomeTabela & lCondicao)
+            dsTemp = MontaDsOrigem("SELECT * FROM [" & lNomeTabela & "]" & lCondicao)
             dvDadosTemp = dsTemp.Tables(0).DefaultView
-            dtTemp = MontaDsOrigem("SELECT TOP 1 * FROM " & lNomeTabela).Tables(0)
+            dtTemp = MontaDsOrigem("SELECT TOP 1 * FROM [" & lNomeTabela & "]").Tables(0)
 
             For lReg = 0 To dvDadosTemp.Count - 1
                 If lReg = 60230 Then
@@ -481,7 +481,7 @@ Public Class ConverteBancoDados
                     If MessageBox.Show("A tabela: " & lNomeTabela & " existeDeseja recria-la novamente?", "Recriar Tabela Tabela!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                         leCriar = True                         'tem que mandar apagar a tabela
                         Try
-                            lStringSQL = "DROP TABLE " & lNomeTabela
+                            lStringSQL = "DROP TABLE [" & lNomeTabela & "]"
                             cmd = New OleDb.OleDbCommand(lStringSQL, lConnDestino)
                             cmd.ExecuteNonQuery()
                             lCriaTabela = True
