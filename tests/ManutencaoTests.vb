@@ -591,4 +591,45 @@ Public Class ManutencaoTests
         Assert.Equal("4 PAGAVEL EM QUALQUER BANCO 2,5", String.Join(" ", lConfiguracao("Quantidade de Periodos"), lConfiguracao("Mensagem de Cobranca"), CDec(lConfiguracao("Custo da Duplicata"))))
     End Sub
 
+    <Fact>
+    Public Sub ImportacaoDoCadastroReleOCampoNuloEAHoraDaData()
+        NumBancoNovo(Sub()
+                         Executa("INSERT INTO Fornecedor (Empresa, Codigo, Nome, Endereco, [Data da Alteracao], Inativo) VALUES (1, 77, 'FORNECEDOR T', NULL, '2026-03-02 14:35:10', 0)")
+                         Dim lTela As Form = Abre(Of ExportaImportaCadastro)()
+                         CType(Controle(lTela, "rbtExporta"), RadioButton).Checked = True
+                         Clica(lTela, "btnOk")
+                         CType(Controle(lTela, "rbtImporta"), RadioButton).Checked = True
+                         Clica(lTela, "btnOk")
+                         lTela.Close()
+                         Dim lFornecedor As DataRow = Ambiente.Consulta("SELECT Nome, Endereco, [Data da Alteracao] FROM Fornecedor WHERE Codigo = 77").Rows(0)
+                         Assert.True(IsDBNull(lFornecedor("Endereco")))
+                         Assert.Equal("FORNECEDOR T 02/03/2026 14:35:10", lFornecedor("Nome") & " " & CDate(lFornecedor("Data da Alteracao")).ToString("dd/MM/yyyy HH:mm:ss"))
+                     End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub ConversaoListaATabelaDeNomeComEspacoEConectaDeNovo()
+        NumBancoNovo(Sub()
+                         Executa("CREATE TABLE [Tabela T] (Codigo INT, Nome VARCHAR(10))")
+                         Executa("INSERT INTO [Tabela T] VALUES (1, 'A'), (2, 'B')")
+                         IO.File.Delete(Ambiente.Pasta & "novo/sgp_data_novo.db")
+                         Dim lTela As Form = Abre(Of ConverteBancoDados)()
+                         Clica(lTela, "btnConectar")
+                         Dim lTotais As String = Telas.Mensagens.Last()
+                         Clica(lTela, "btnConectar")
+                         Assert.DoesNotContain(Telas.Mensagens, Function(m) m.StartsWith("Erro"))
+                         Assert.Equal(lTotais, Telas.Mensagens.Last())
+                         Dim lGrade As DataGrid = CType(Controle(lTela, "dtgTabela"), DataGrid)
+                         Dim lLinha As Integer = Linha(lGrade, 1, "Tabela T")
+                         Assert.Equal(2, CInt(lGrade.Item(lLinha, 2)))
+                         Clica(lTela, "btnDescmarcaTudo")
+                         lGrade.Item(lLinha, 0) = True
+                         Clica(lTela, "btnOk")
+                         lTela.Close()
+                         Using lNovo As OleDb.OleDbConnection = Conexao("sgp_data_novo")
+                             Assert.Equal("1 A 2 B", String.Join(" ", Consulta(lNovo, "SELECT * FROM [Tabela T] ORDER BY Codigo").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1))))
+                         End Using
+                     End Sub)
+    End Sub
+
 End Class
