@@ -137,10 +137,14 @@ Partial Public Class MovimentoDiario
         If IsDate(txtTransferenciaData.Text) Then
             If MessageBox.Show("Deseja Realmente Excluir Este Registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
                 'Extornar a quantidade transferida
+                ' The reversal and the delete are one transaction: when the delete fails, the
+                ' reversed quantities are put back.
+                Conectar.IniciaTransacao()
                 TransferenciaExtornaQuantidade()
                 ' The key is date, period, island, entry sub-stock and employee code. Val turns an
                 ' empty box into 0, and that 0 still takes part in the match.
                 If TransferenciaInternaEstoque.ExcluirDataPer(gEmpresa, CDate(txtTransferenciaData.Text), Val(cboTransferenciaPeriodo.Text), Val(txtTransferenciaNumeroIlha.Text), Val(cboTransferenciaSubEstoqueEntrada.SelectedValue), Val(txtTransferenciaCodigoFuncionario.Text)) Then
+                    Conectar.ConfirmaTransacao()
                     LimpaTela()
                     If TransferenciaInternaEstoque.LocalizarUltimo(gEmpresa) Then
                         TransferenciaAtualTela()
@@ -152,6 +156,7 @@ Partial Public Class MovimentoDiario
                         btnNovo.Focus()
                     End If
                 Else
+                    Conectar.DesfazTransacao()
                     MessageBox.Show("Não foi possível excluir registro!", "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Information)
                 End If
             End If
