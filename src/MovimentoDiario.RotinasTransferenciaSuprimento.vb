@@ -296,9 +296,11 @@ Partial Public Class MovimentoDiario
             'Existe a opção de Alteração que excluira os dados para dps reincluí-los
             If lOpcao = 2 Then
                 ' In alteration mode every row of the key saved by SuprimentoCaixaAtualTela is
-                ' deleted, then the grid is reinserted. If an insert below fails, the rows already
-                ' deleted are not restored.
+                ' deleted, then the grid is reinserted, in one transaction: if an insert below
+                ' fails, the deleted rows are restored.
+                Conectar.IniciaTransacao()
                 If Not SuprimentoCaixa.ExcluirDataPer(gEmpresa, lSuprimentoCaixaData, lSuprimentoCaixaPeriodo, lSuprimentoCaixaIlha) Then
+                    Conectar.DesfazTransacao()
                     MessageBox.Show("Não foi possível excluir registro!", "Erro de Integridade", MessageBoxButtons.OK, MessageBoxIcon.Information)
                     Exit Function
                 End If
@@ -327,6 +329,13 @@ Partial Public Class MovimentoDiario
                     Exit For
                 End If
             Next
+            If lOpcao = 2 Then
+                If bExiste Then
+                    Conectar.ConfirmaTransacao()
+                Else
+                    Conectar.DesfazTransacao()
+                End If
+            End If
         End If
         ' This is True only when every row was included, since a failed insert clears bExiste and
         ' stops the loop.
