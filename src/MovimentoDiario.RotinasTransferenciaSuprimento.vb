@@ -355,10 +355,10 @@ Partial Public Class MovimentoDiario
         ' A Periodo of 0 gives -1 and clears the selection. A value past the item count throws.
         cboSuprimentoCaixaPeriodo.SelectedIndex = SuprimentoCaixa.Periodo - 1
         txtSuprimentoCaixaNumeroIlha.Text = SuprimentoCaixa.NumeroIlha
-        SuprimentoCaixaAtualizaGrid(lSuprimentoCaixaData, lSuprimentoCaixaPeriodo)
+        SuprimentoCaixaAtualizaGrid(lSuprimentoCaixaData, lSuprimentoCaixaPeriodo, lSuprimentoCaixaIlha)
     End Sub
 
-    Private Sub SuprimentoCaixaAtualizaGrid(ByVal pData As Date, ByVal pPeriodo As Short)
+    Private Sub SuprimentoCaixaAtualizaGrid(ByVal pData As Date, ByVal pPeriodo As Short, ByVal pIlha As Short)
         Dim lColunaCodigoProduto As DataGridCombobox.DataGridComboBoxColumn
         Dim lColunaValor As DataGridTextBoxColumn
         Dim lTotal As Short
@@ -405,11 +405,12 @@ Partial Public Class MovimentoDiario
         lSQl = "SELECT SuprimentoCaixa.[Codigo da Composicao] AS CodigoComposicao, "
         lSQl = lSQl & "SuprimentoCaixa.Valor "
         lSQl = lSQl & " FROM SuprimentoCaixa"
-        ' Filters by company, date and period only, so rows of every island for that date and
-        ' period are listed.
+        ' Filters by company, date, period and island, the key that SuprimentoCaixaAtualTabe
+        ' deletes and reinserts.
         lSQl = lSQl & " WHERE SuprimentoCaixa.Empresa = " & gEmpresa
         lSQl = lSQl & " AND SuprimentoCaixa.Data = " & preparaData(pData)
         lSQl = lSQl & " AND SuprimentoCaixa.Periodo = " & pPeriodo
+        lSQl = lSQl & " AND SuprimentoCaixa.[Numero da Ilha] = " & pIlha
         lSQl = lSQl & " ORDER BY SuprimentoCaixa.[Codigo da Composicao]"
         With dtgSuprimentoCaixa
             .TableStyles.Clear()
@@ -427,7 +428,7 @@ Partial Public Class MovimentoDiario
         'Puxar automaticamente o código de composição da ultima inserção
         SuprimentoCaixaBuscaProximoCaixa()
         'Incluir também na grid para auxiliar o usuário
-        SuprimentoCaixaAtualizaGrid(CDate("31/12/2500"), 1)
+        SuprimentoCaixaAtualizaGrid(CDate("31/12/2500"), 1, 0)
         txtSuprimentoCaixaData.Focus()
     End Sub
 
