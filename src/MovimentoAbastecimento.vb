@@ -515,6 +515,20 @@ Friend Class MovimentoAbastecimento
 
                     AtualizaTabela()
                     If MovAbastecimento.Alterar(gEmpresa, lBico, lData, lHora) Then
+                        ' The justification and employee typed are saved as on insert: over the
+                        ' justification of the record as loaded, or as a new one when it had none.
+                        Dim lJustificativa As New CadastroDLL.cMovimentoJustificativa
+                        Dim lGravou As Boolean
+                        If lJustificativa.LocalizarRegistroAbastecimento(lData, lHora, gEmpresa & "|@|" & lBico & "|@|" & Format(lData, "dd/MM/yyyy") & "|@|" & Format(lHora, "HH:mm:ss") & "|@|") Then
+                            MovimentoJustificativa.Numero = lJustificativa.Numero
+                            lGravou = MovimentoJustificativa.Alterar(lJustificativa.Numero)
+                        Else
+                            lGravou = MovimentoJustificativa.Incluir
+                        End If
+                        If Not lGravou Then
+                            MessageBox.Show("Não foi possível gravar a Justificativa!", "Erro de Verificação!", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                        End If
+
                         lData = lblData.Text
                         lHora = lblHora.Text
                         lBico = Val(Mid(cboBomba.Text, 1, 2))
