@@ -630,4 +630,106 @@ Public Class CombustivelTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub DiarioExcluirTransferenciaSemExclusaoMantemOEstoque()
+        Lubrificante()
+        Executa("INSERT INTO SubEstoque VALUES (" & Empresa & ", 772, 1, 42)")
+        Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (1, 'DEPOSITO')")
+        Executa("INSERT OR IGNORE INTO TipoSubEstoque VALUES (2, 'PISTA')")
+        Executa("DELETE FROM TransferenciaInternaEstoque WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO TransferenciaInternaEstoque VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 1, 2, 772, 7, 1, 8, 1)")
+        ' The delete of the transfer fails (the database refuses it).
+        Executa("CREATE TRIGGER Recusa771 BEFORE DELETE ON TransferenciaInternaEstoque BEGIN SELECT RAISE(ABORT, 'recusado'); END")
+        Try
+            Dim lTela As Form = Diario(10)
+            Telas.Clica(lTela, "btnExcluir")
+            Assert.Contains("Erro de Integridade: Não foi possível excluir registro!", Telas.Mensagens)
+            lTela.Close()
+        Finally
+            Executa("DROP TRIGGER Recusa771")
+        End Try
+        ' The transfer stays, and so do the quantities it moved.
+        Dim lSubEstoques As DataTable = Ambiente.Consulta("SELECT Quantidade FROM SubEstoque WHERE Empresa = " & Empresa & " ORDER BY [Codigo do Tipo do SubEstoque]")
+        Assert.Equal("42 10", CDec(lSubEstoques.Rows(0)(0)) & " " & CDec(lSubEstoques.Rows(1)(0)))
+    End Sub
+
+    ''' <summary>The cash floats of islands 1 and 2 of one shift: TROCO (771) 100 on both, MOEDAS (772) 50 on island 2.</summary>
+    Private Shared Sub Suprimentos()
+        Executa("DELETE FROM Composicao_Caixa WHERE Codigo IN (771, 772)")
+        Executa("INSERT INTO Composicao_Caixa (Codigo, Nome, Ordem, Ativo) VALUES (771, 'TROCO 771', 1, 1)")
+        Executa("INSERT INTO Composicao_Caixa (Codigo, Nome, Ordem, Ativo) VALUES (772, 'MOEDAS 772', 2, 1)")
+        Executa("DELETE FROM SuprimentoCaixa WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO SuprimentoCaixa VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 1, 771, 100)")
+        Executa("INSERT INTO SuprimentoCaixa VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 2, 771, 100)")
+        Executa("INSERT INTO SuprimentoCaixa VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 2, 772, 50)")
+    End Sub
+
+    ''' <summary>The company's cash float rows as island:composition=value.</summary>
+    Private Shared Function SuprimentosGravados() As String
+        Return String.Join(" ", Ambiente.Consulta("SELECT [Numero da Ilha], [Codigo da Composicao], Valor FROM SuprimentoCaixa WHERE Empresa = " & Empresa & " ORDER BY 1, 2").Rows.Cast(Of DataRow)().Select(Function(r) r(0) & ":" & r(1) & "=" & CDec(r(2))))
+    End Function
+
+    <Fact>
+    Public Sub DiarioAlteraOSuprimentoDeUmaIlhaSo()
+        Suprimentos()
+        Dim lTela As Form = Diario(11)
+        ' The last float shown is island 2's, with its own rows only.
+        Assert.Equal("2", Telas.Controle(lTela, "txtSuprimentoCaixaNumeroIlha").Text)
+        Dim lGrade As DataGrid = CType(Telas.Controle(lTela, "dtgSuprimentoCaixa"), DataGrid)
+        Assert.Equal(2, lTela.BindingContext(lGrade.DataSource, lGrade.DataMember).Count)
+        Telas.Clica(lTela, "btnAlterar")
+        Telas.Controle(lTela, "btnOk").Focus()
+        Telas.Clica(lTela, "btnOk")
+        Assert.Equal("1:771=100 2:771=100 2:772=50", SuprimentosGravados())
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub DiarioAlteracaoDoSuprimentoQueFalhaMantemOsAnteriores()
+        Suprimentos()
+        Dim lTela As Form = Diario(11)
+        Telas.Clica(lTela, "btnAlterar")
+        ' MOEDAS changed into TROCO, which the float already has: its insert fails.
+        Dim lLinhas As DataView = CType(CType(Telas.Controle(lTela, "dtgSuprimentoCaixa"), DataGrid).DataSource, DataView)
+        lLinhas(lLinhas.Count - 1)("CodigoComposicao") = 771
+        lLinhas(lLinhas.Count - 1).EndEdit()
+        Telas.Controle(lTela, "btnOk").Focus()
+        Telas.Clica(lTela, "btnOk")
+        Assert.Contains("Erro de Integridade: Não foi possível incluir registro!", Telas.Mensagens)
+        Assert.Equal("1:771=100 2:771=100 2:772=50", SuprimentosGravados())
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub AbastecimentoAlteradoGravaANovaJustificativa()
+        Gasolina()
+        Executa("DELETE FROM Movimento_Abastecimento WHERE Empresa = " & Empresa)
+        Executa("DELETE FROM MovimentoJustificativa")
+        Executa("DELETE FROM Funcionario WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao, Senha) VALUES (" & Empresa & ", 7, 'FRENTISTA', 'A', '" & Kriptografa("abc") & "')")
+        Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Situacao, Senha) VALUES (" & Empresa & ", 8, 'GERENTE', 'A', '" & Kriptografa("abc") & "')")
+        Dim lTela As Form = Abre(Of MovimentoAbastecimento)()
+        Telas.Clica(lTela, "btnNovo")
+        CType(Telas.Controle(lTela, "cboBomba"), ComboBox).SelectedIndex = 0
+        Sai(lTela, "cboBomba")
+        Telas.Digita(lTela, "txtQuantidade", "10")
+        Sai(lTela, "txtQuantidade")
+        Telas.Digita(lTela, "txtObservacao", "BOMBA SEM COMUNICACAO")
+        CType(Telas.Controle(lTela, "cboFuncionario"), ComboBox).SelectedValue = 7S
+        Sai(lTela, "cboFuncionario")
+        Telas.Digita(lTela, "txtSenha", "ABC")
+        Telas.Clica(lTela, "btnOk")
+        ' Edited with another justification, by another employee.
+        Telas.Clica(lTela, "btnAlterar")
+        Telas.Digita(lTela, "txtObservacao", "PERDA DE SINAL")
+        CType(Telas.Controle(lTela, "cboFuncionario"), ComboBox).SelectedValue = 8S
+        Sai(lTela, "cboFuncionario")
+        Telas.Digita(lTela, "txtSenha", "ABC")
+        Telas.Clica(lTela, "btnOk")
+        Dim lJustificativas As DataTable = Ambiente.Consulta("SELECT Justificativa, [Codigo do Funcionario] FROM MovimentoJustificativa")
+        Assert.Equal("PERDA DE SINAL 8", String.Join(" ", lJustificativas.Rows.Cast(Of DataRow)().Select(Function(r) r(0) & " " & r(1))))
+        Assert.Equal("PERDA DE SINAL", Telas.Controle(lTela, "txtObservacao").Text)
+        lTela.Close()
+    End Sub
+
 End Class
