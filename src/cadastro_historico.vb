@@ -100,8 +100,9 @@ Friend Class cadastro_historico
     '########################################################################################
     Private Sub AtualizaMSFlexGrid()
         ' DataMember must name the table inside the returned set. The grid columns follow the
-        ' SELECT order.
-        dgDados.DataSource = Historico.MontaDS("SELECT Codigo, Natureza, Nome FROM Historico ORDER BY Nome")
+        ' SELECT order. Only the current company's histories are listed, since a click on a row
+        ' looks it up under that company.
+        dgDados.DataSource = Historico.MontaDS("SELECT Codigo, Natureza, Nome FROM Historico WHERE Empresa = " & sgp_variaveis_globais.gEmpresa & " ORDER BY Nome")
         dgDados.DataMember = "Historico"
     End Sub
     '########################################################################################

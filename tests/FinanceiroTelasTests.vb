@@ -450,4 +450,18 @@ Public Class FinanceiroTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>The history grid lists the company's own histories, not another company's
+    ''' (which are deleted again: other tests walk the whole table in key order).</summary>
+    <Fact>
+    Public Sub HistoricoListaNaGradeSoOsDaEmpresa()
+        Call New CadastroDLL.cHistorico With {.Empresa = 623, .Codigo = 1, .Natureza = "C", .Nome = "VENDA 623"}.Incluir()
+        Call New CadastroDLL.cHistorico With {.Empresa = 624, .Codigo = 2, .Natureza = "D", .Nome = "COMPRA 624"}.Incluir()
+        Dim lTela As cadastro_historico = Abre(Of cadastro_historico)(623)
+        Dim lGrade As DataGrid = CType(Telas.Controle(lTela, "dgDados"), DataGrid)
+        Dim lCodigos As String = String.Join(" ", Enumerable.Range(0, lGrade.BindingContext(lGrade.DataSource, lGrade.DataMember).Count).Select(Function(l) lGrade(l, 0)))
+        lTela.Close()
+        Assert.True(New CadastroDLL.cHistorico().Excluir(623S, 1) And New CadastroDLL.cHistorico().Excluir(624S, 2))
+        Assert.Equal("1", lCodigos)
+    End Sub
+
 End Class
