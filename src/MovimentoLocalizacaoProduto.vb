@@ -399,14 +399,14 @@ Public Class MovimentoLocalizacaoProduto
             ' An empty grid leaves lvalidacao False, so a location with no products is never
             ' accepted by Ok.
             If lContadorGrid > 0 Then
-                ' Each code cell is converted to Short, so an empty cell or a code above 32767
-                ' throws; the error number is shown and the grid is rejected. The loop stops at
-                ' the first row with a code of 0 or less and selects that cell.
+                ' Each code cell is converted to Integer, the product code's type, so an empty
+                ' cell throws; the error number is shown and the grid is rejected. The loop stops
+                ' at the first row with a code of 0 or less and selects that cell.
                 For lLinha = 0 To lContadorGrid - 1
                     dtgDados.CurrentRowIndex = lLinha
                     lGridEhValido = False
                     'Verifica se o código do Produto é válido
-                    If CShort(dtgDados.Item(dtgDados.CurrentRowIndex, 0)) <= 0 Then
+                    If CInt(dtgDados.Item(dtgDados.CurrentRowIndex, 0)) <= 0 Then
                         dtgDados.CurrentCell = New DataGridCell(lLinha, 0)
                         MessageBox.Show("Informe o código do produto.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
                         lvalidacao = False
@@ -448,9 +448,7 @@ Public Class MovimentoLocalizacaoProduto
             If lContadorGrid > 0 Then
                 'Adiciona todos os códigos dos produtos do grid em lProduto
                 For lLinhaX = 0 To lContadorGrid - 1
-                    ' The cell is converted to Short, so a code above 32767 throws here and the
-                    ' check returns False.
-                    If CShort(dtgDados.Item(CInt(lLinhaX), 0)) > 0 Then
+                    If CInt(dtgDados.Item(CInt(lLinhaX), 0)) > 0 Then
                         lProduto(lLinhaX) = CInt(dtgDados.Item(CInt(lLinhaX), 0))
                     End If
                 Next

@@ -582,4 +582,21 @@ Public Class ProdutoTelasTests
         lTela.Close()
     End Sub
 
+    ''' <summary>A product whose code is above 32767 (the code is an Integer) goes on a shelf.</summary>
+    <Fact>
+    Public Sub LocalizacaoDeProdutoGravaProdutoDeCodigoGrande()
+        Executa("INSERT INTO LocalizacaoProduto (Codigo, Nome) VALUES (781, 'PRATELEIRA CODIGO GRANDE')")
+        NovoProduto(40001, "PRODUTO CODIGO GRANDE", 1, 2, 4, 0)
+        Dim lTela As Form = Abre(Of MovimentoLocalizacaoProduto)()
+        Telas.Clica(lTela, "btnNovo")
+        Escolhe(lTela, "cboLocalizacao", "PRATELEIRA CODIGO GRANDE")
+        Dim lLinha As DataRowView = CType(CType(Telas.Controle(lTela, "dtgDados"), DataGrid).DataSource, DataView).AddNew()
+        lLinha("Codigo do Produto") = 40001
+        lLinha("CodigoProduto") = 40001
+        lLinha.EndEdit()
+        Telas.Clica(lTela, "btnOk")
+        Assert.Equal(1L, Ambiente.Consulta("SELECT COUNT(*) FROM MovimentoLocalizacaoProduto WHERE Empresa = 77 AND [Codigo da Localizacao] = 781 AND [Codigo do Produto] = 40001").Rows(0)(0))
+        lTela.Close()
+    End Sub
+
 End Class
