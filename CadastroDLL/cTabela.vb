@@ -194,11 +194,12 @@ Namespace CadastroDLL
 
         ''' <summary>A DataSet holding pSQL's rows in a table of this class's table name, the DataSet
         ''' named as its table: Mono's DataGrid, given a new DataSet while bound, first lists it
-        ''' under the DataSet's name and clears the columns of a table style that name does not match.</summary>
-        Function MontaDS(ByVal pSQL As String) As DataSet
+        ''' under the DataSet's name and clears the columns of a table style that name does not match.
+        ''' pValores are the values of pSQL's ? marks, in order.</summary>
+        Function MontaDS(ByVal pSQL As String, ByVal ParamArray pValores() As Object) As DataSet
             MontaDS = New DataSet(mTabela)
             Try
-                Dim lAdaptador As New OleDb.OleDbDataAdapter(pSQL, Conexao)
+                Dim lAdaptador As New OleDb.OleDbDataAdapter(Comando(pSQL, pValores))
                 lAdaptador.Fill(MontaDS, mTabela)
             Catch ex As Exception
                 CConexao.CriaLog(Me.GetType.Name & ":MontaDS - Erro não identificado.", ex.Message, pSQL)

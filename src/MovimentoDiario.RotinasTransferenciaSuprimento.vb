@@ -410,13 +410,13 @@ Partial Public Class MovimentoDiario
         lSQl = lSQl & " WHERE SuprimentoCaixa.Empresa = " & gEmpresa
         lSQl = lSQl & " AND SuprimentoCaixa.Data = " & preparaData(pData)
         lSQl = lSQl & " AND SuprimentoCaixa.Periodo = " & pPeriodo
-        lSQl = lSQl & " AND SuprimentoCaixa.[Numero da Ilha] = " & pIlha
+        lSQl = lSQl & " AND SuprimentoCaixa.[Numero da Ilha] = ?"
         lSQl = lSQl & " ORDER BY SuprimentoCaixa.[Codigo da Composicao]"
         With dtgSuprimentoCaixa
             .TableStyles.Clear()
             .TableStyles.Add(lTableStyle)
-            .DataSource = SuprimentoCaixa.MontaDS(lSQl).Tables("SuprimentoCaixa").DefaultView
-            lTotal = SuprimentoCaixa.MontaDS(lSQl).Tables("SuprimentoCaixa").Rows.Count
+            .DataSource = SuprimentoCaixa.MontaDS(lSQl, pIlha).Tables("SuprimentoCaixa").DefaultView
+            lTotal = SuprimentoCaixa.MontaDS(lSQl, pIlha).Tables("SuprimentoCaixa").Rows.Count
         End With
         RemoveHandler dtgSuprimentoCaixa.CurrentCellChanged, AddressOf dtgSuprimentoCaixa_CurCellChange
         AddHandler dtgSuprimentoCaixa.CurrentCellChanged, AddressOf dtgSuprimentoCaixa_CurCellChange

@@ -102,7 +102,7 @@ Friend Class cadastro_historico
         ' DataMember must name the table inside the returned set. The grid columns follow the
         ' SELECT order. Only the current company's histories are listed, since a click on a row
         ' looks it up under that company.
-        dgDados.DataSource = Historico.MontaDS("SELECT Codigo, Natureza, Nome FROM Historico WHERE Empresa = " & sgp_variaveis_globais.gEmpresa & " ORDER BY Nome")
+        dgDados.DataSource = Historico.MontaDS("SELECT Codigo, Natureza, Nome FROM Historico WHERE Empresa = ? ORDER BY Nome", sgp_variaveis_globais.gEmpresa)
         dgDados.DataMember = "Historico"
     End Sub
     '########################################################################################
