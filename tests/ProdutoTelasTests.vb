@@ -564,6 +564,7 @@ Public Class ProdutoTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
     Public Sub ComissaoDeVendaDetalhadaDeTodosOsFuncionariosLeAsVendasDeCadaUm()
         Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Cargo, Situacao) VALUES (77, 752, 'VENDEDOR DOIS', 'FRENTISTA', 'A')")
         Executa("INSERT INTO Funcionario (Empresa, Codigo, Nome, Cargo, Situacao) VALUES (77, 753, 'VENDEDOR TRES', 'FRENTISTA', 'A')")
