@@ -553,6 +553,10 @@ Public Class MovimentoBaixaCartao
 
     Private Sub BaixaCartaoCredito()
 
+        ' Everything below is written in one transaction, undone in Finally unless it was all
+        ' written: a failure leaves the old settlement, entries and rows as they were.
+        Dim lConfirmada As Boolean = False
+        Conectar.IniciaTransacao()
 
         Try
             Dim varI As Short
@@ -598,8 +602,8 @@ Public Class MovimentoBaixaCartao
                                 If MovimentoCartaoCredito.BaixaRegistroCartao(gEmpresa, dtgDados.Item(varI, 1), dtgDados.Item(varI, 12), dtgDados.Item(varI, 11), CDate(txtDataAntecipacao.Text), dtgDados.Item(varI, 6), dtgDados.Item(varI, 7), dtgDados.Item(varI, 8), dtgDados.Item(varI, 9), MovimentoFinanceiro.NumeroMovimento) Then
                                 Else
                                     MessageBox.Show("Não foi possível baixar o registro de cartão.", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
-                                    ' Leaving here keeps the financial and receipt entries and any
-                                    ' rows already settled; nothing is rolled back.
+                                    ' Leaving here undoes the financial and receipt entries and the
+                                    ' rows already settled (Finally).
                                     Exit Sub
                                 End If
                             Else
@@ -619,6 +623,8 @@ Public Class MovimentoBaixaCartao
                 Exit Sub
             End If
 
+            Conectar.ConfirmaTransacao()
+            lConfirmada = True
 
             MessageBox.Show("Baixa de cartão de crédito concluída com sucesso!", "Operação Concluída!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
@@ -627,7 +633,7 @@ Public Class MovimentoBaixaCartao
             CriaLogSGP(Me.GetType.Name & ":BaixaCartaoCredito - Erro inesperado", Err.Description, "")
             MessageBox.Show("Erro não identificado.", "Erro Inesperado!", MessageBoxButtons.OK, MessageBoxIcon.Error)
         Finally
-
+            If Not lConfirmada Then Conectar.DesfazTransacao()
         End Try
     End Sub
 
