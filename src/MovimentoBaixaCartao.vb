@@ -361,8 +361,8 @@ Public Class MovimentoBaixaCartao
 
     ''' <summary>
     ''' Loads the card sales already linked to one settlement (date, card, financial movement
-    ''' number) from Baixa_Cartao_Credito. It uses the same schema and fee formulas as
-    ''' AtualizaGridInclusao.
+    ''' number) from Baixa_Cartao_Credito. It uses the same schema as AtualizaGridInclusao and shows
+    ''' the fees stored for each row.
     ''' </summary>
     Private Sub AtualizaGridBaixa(ByVal pDataBaixa As Date, ByVal pCodigoCartao As Short, ByVal pNumeroMovimento As Integer)
 
@@ -399,7 +399,7 @@ Public Class MovimentoBaixaCartao
 
             lSQL = "SELECT [Data de Emissao], Periodo, [Tipo do Movimento], [Numero do Lancamento], [Codigo do Cartao], "
             lSQL = lSQL & "[Data do Vencimento], Valor, [Numero do Cartao], Nome, [Numero do Movimento do Caixa], "
-            lSQL = lSQL & "[Taxa Administrativa], [Numero da Ilha], Autorizacao, NSU"
+            lSQL = lSQL & "[Taxa Administrativa], [Numero da Ilha], Autorizacao, NSU, [Valor Administrativo], [Taxa da Antecipacao], [Valor da Antecipacao]"
             lSQL = lSQL & "  FROM Baixa_Cartao_Credito"
             lSQL = lSQL & " WHERE Empresa = " & gEmpresa
             lSQL = lSQL & "   AND [Data da Baixa] = " & preparaData(pDataBaixa)
@@ -427,11 +427,17 @@ Public Class MovimentoBaixaCartao
                 drLinha("TaxaAdm") = dvTemp(varI).Item("Taxa Administrativa")
 
                 lValorADM = Format((dvTemp(varI).Item("Valor") * dvTemp(varI).Item("Taxa Administrativa")) / 100, "00000000.00")
+                ' The amount the settlement stored, which may have been typed over the computed one.
+                If Not IsDBNull(dvTemp(varI).Item("Valor Administrativo")) Then lValorADM = dvTemp(varI).Item("Valor Administrativo")
                 drLinha("ValorAdm") = lValorADM
 
-                ' With the rate set to "0" by AtualizaTelaBaixa, the anticipation fee works out to
-                ' zero for every row.
-                If txtTaxaAntecipacao.Text.Length > 0 Then
+                ' The anticipation rate and fee the settlement stored for the row, so an edit writes
+                ' them back unchanged. A row with none stored gets them from the rate box, which
+                ' AtualizaTelaBaixa sets to "0".
+                If Not IsDBNull(dvTemp(varI).Item("Valor da Antecipacao")) Then
+                    lTaxaIntermediacao = IIf(IsDBNull(dvTemp(varI).Item("Taxa da Antecipacao")), 0, dvTemp(varI).Item("Taxa da Antecipacao"))
+                    lValorIntermediacao = dvTemp(varI).Item("Valor da Antecipacao")
+                ElseIf txtTaxaAntecipacao.Text.Length > 0 Then
                     lDiasInterTaxa = DateDiff(DateInterval.Day, CDate(txtDataAntecipacao.Text), dvTemp(varI).Item("Data do Vencimento"))
                     If lDiasInterTaxa <= 0 Then
                         lTaxaIntermediacao = 0
@@ -520,8 +526,8 @@ Public Class MovimentoBaixaCartao
         txtDataInicial.Text = Mid(MovimentoFinanceiro.Complemento, 12, 10)
         txtDataFinal.Text = Mid(MovimentoFinanceiro.Complemento, 25, 10)
 
-        ' With a zero rate, no grid row gets an anticipation fee. The stored anticipation total
-        ' comes from the receipt entry further down.
+        ' The monthly rate is not stored; the grid rows show the anticipation each row was
+        ' charged, and the stored anticipation total comes from the receipt entry further down.
         txtTaxaAntecipacao.Text = "0"
 
         AtualizaGridBaixa(lDataBaixa, lCodigoCartao, lNumeroMovimento)
