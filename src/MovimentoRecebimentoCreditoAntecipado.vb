@@ -147,7 +147,7 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 				Call AtualizaTela()
 				If MovimentoFinanceiro.LocalizarCodigo(gEmpresa, lData, lNumeroMovimentoFinanceiro) Then
 					' These typing stamps are kept so that a change preserves the original entry
-					' time. Outside this path they stay at the Date default.
+					' time. Outside cash mode AtualizaTela reads them.
 					lCxDataDigitacao = MovimentoFinanceiro.DataDigitacao
 					lCxHoraDigitacao = MovimentoFinanceiro.HoraDigitacao
 				End If
@@ -215,6 +215,23 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 		txtFracionarQuantidadeValor.Text = FormatNumber(MovimentoCreditoAntecipado.ValorporDocumentoFracionado, 2)
 		txtDocumentoInicial.Text = CStr(MovimentoCreditoAntecipado.NumeroInicialDocumentoFracionado)
 		txtDocumentoFinal.Text = CStr(MovimentoCreditoAntecipado.NumeroFinalDocumentoFracionado)
+		' Cash mode is given the financial entry. Otherwise it is the entry of the record's date
+		' that IncluiMovimentoFinanceiro tagged with its client and document (0 when none), whose
+		' typing stamps a change keeps.
+		If Not lCxFinanceiro Then
+			lNumeroMovimentoFinanceiro = 0
+			MovimentoFinanceiro.Empresa = gEmpresa
+			MovimentoFinanceiro.Data = lData
+			MovimentoFinanceiro.NumeroMovimento = 0
+			Do While MovimentoFinanceiro.LocalizarProximoEspecial("RECCREDANT") AndAlso MovimentoFinanceiro.Empresa = gEmpresa AndAlso MovimentoFinanceiro.Data = lData
+				If MovimentoFinanceiro.DadosInterno = "RECCREDANT|@|" & lCodigoCliente & "|@|" And Val(MovimentoFinanceiro.NumeroDocumento) = lNumeroDocumento Then
+					lNumeroMovimentoFinanceiro = MovimentoFinanceiro.NumeroMovimento
+					lCxDataDigitacao = MovimentoFinanceiro.DataDigitacao
+					lCxHoraDigitacao = MovimentoFinanceiro.HoraDigitacao
+					Exit Do
+				End If
+			Loop
+		End If
 		' The data box is disabled after loading, so a shown record stays read-only until Alterar.
 		frmDados2.Enabled = False
 	End Sub
@@ -472,8 +489,8 @@ Friend Class MovimentoRecebimentoCreditoAntecipado
 			If MessageBox.Show("Deseja excluir este registro?", "Exclusão de Registro!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
 				Call GravaAuditoria(1, Me.Name, 10, "Dt:" & txtDataRecebimento.Text & " Cli:" & txtCliente.Text & " N.Doc:" & txtNumero.Text & " Vlr:" & txtValor.Text)
 				If MovimentoCreditoAntecipado.Excluir(gEmpresa, txtDataRecebimento.Text, txtCliente.Text, txtNumero.Text) Then
-                    ' The financial entry is keyed by lNumeroMovimentoFinanceiro, which is set
-                    ' only by the cash-mode paths in AjustaCaixaPista.
+                    ' The financial entry is keyed by lNumeroMovimentoFinanceiro, which the
+                    ' cash-mode paths in AjustaCaixaPista set and AtualizaTela looks up otherwise.
                     If MovimentoFinanceiro.Excluir(gEmpresa, txtDataRecebimento.Text, lNumeroMovimentoFinanceiro) Then
                     Else
                         MessageBox.Show("Não foi possível excluir o registro financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
