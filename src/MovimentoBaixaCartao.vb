@@ -631,6 +631,9 @@ Public Class MovimentoBaixaCartao
 
             Conectar.ConfirmaTransacao()
             lConfirmada = True
+            ' The screen now shows the settlement just written, so Estorna, Alterar and Cancelar act
+            ' on it and not on the one shown before.
+            AtualizaTelaBaixa()
 
             MessageBox.Show("Baixa de cartão de crédito concluída com sucesso!", "Operação Concluída!", MessageBoxButtons.OK, MessageBoxIcon.Information)
 
