@@ -525,4 +525,20 @@ Public Class CaixaTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub RecebimentoCreditoAntecipadoExcluidoAoNavegarExcluiSeuLancamentoFinanceiro()
+        Call New CadastroDLL.cCliente With {.Codigo = 533, .RazaoSocial = "CLIENTE 533"}.Incluir()
+        Call New CadastroDLL.cMovimentoCreditoAntecipado With {.Empresa = 533, .Data = #1/14/2031#, .CodigoCliente = 533, .NumeroDocumento = 533, .Valor = 300D, .NumeroInicialDocumentoFracionado = 1}.Incluir()
+        ' Another entry of the day, then the credit's, as the screen posted it.
+        Call New CadastroDLL.cMovimentoFinanceiro With {.Empresa = 533, .Data = #1/14/2031#, .Valor = 50D, .NumeroDocumento = "533", .DadosInterno = "OUTRO|@|"}.Incluir()
+        Call New CadastroDLL.cMovimentoFinanceiro With {.Empresa = 533, .Data = #1/14/2031#, .Valor = 300D, .NumeroDocumento = "533", .DadosInterno = "RECCREDANT|@|533|@|"}.Incluir()
+        ' Opened by itself, it shows the last credit; Exclui removes it and its financial entry.
+        sgp_variaveis_globais.gString = ""
+        Dim lTela As Form = Abre(Of MovimentoRecebimentoCreditoAntecipado)(533)
+        Telas.Clica(lTela, "cmd_excluir")
+        Assert.DoesNotContain("Erro de Integridade!: Não foi possível excluir o registro financeiro!", Telas.Mensagens)
+        Assert.Equal("OUTRO|@|", String.Join(",", Ambiente.Consulta("SELECT [Dados Interno] FROM MovimentoFinanceiro WHERE Empresa = 533").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
+        Assert.Equal(0, Ambiente.Consulta("SELECT * FROM MovimentoCreditoAntecipado WHERE Empresa = 533").Rows.Count)
+    End Sub
+
 End Class

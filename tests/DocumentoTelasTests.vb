@@ -674,4 +674,77 @@ Public Class DocumentoTelasTests
                      IO.File.ReadAllLines("ImpressoraFiscal.txt").Skip(lImpresso.Length + 1))
     End Sub
 
+    ''' <summary>Company pEmpresa's card pEmpresa and its sales of 250,00 (issue date, period, number, due date), with
+    ''' the financial entry 4 the settlement posts by; the screen opened with a new settlement of March 2031
+    ''' filtered and every sale marked, settled on 10/03/2031 at 2% a month of anticipation.</summary>
+    Private Shared Function BaixaCartaoMarcada(ByVal pEmpresa As Short, ByVal ParamArray pVendas() As String) As MovimentoBaixaCartao
+        sgp_variaveis_globais.gEmpresa = pEmpresa
+        Call New CadastroDLL.cCartaoCredito With {.Codigo = pEmpresa, .Nome = "CARTAO " & pEmpresa, .TaxaCusto = 3.5D, .DiasPrazo = 30}.Incluir()
+        If Not New CadastroDLL.cLancamentoFinanceiro().LocalizarCodigo(CShort(4)) Then
+            Call New CadastroDLL.cLancamentoFinanceiro With {.Codigo = 4, .Nome = "RECEBIMENTO DE CARTAO", .ContaDebito = "111020001", .ContaCredito = "112020001", .HistoricoPadrao = 7}.Incluir()
+        End If
+        For Each lVenda As String In pVendas
+            Ambiente.Executa("INSERT INTO Movimento_Cartao_Credito (Empresa, [Data de Emissao], Periodo, [Numero do Lancamento], [Data do Vencimento], Valor, [Codigo do Cartao], [Tipo do Movimento], [Taxa Administrativa], [Numero da Ilha]) VALUES (" & pEmpresa & ", " & lVenda & ", 250, " & pEmpresa & ", 1, 3.5, 1)")
+        Next
+        Dim lTela As MovimentoBaixaCartao = Ativa(Telas.Abre(Of MovimentoBaixaCartao)())
+        Telas.Clica(lTela, "btnNovo")
+        lTela.cboCartao.SelectedValue = pEmpresa
+        Foca(lTela.txtDataInicial)
+        Telas.Digita(lTela, "txtDataInicial", "01/03/2031")
+        Telas.Digita(lTela, "txtDataFinal", "31/03/2031")
+        Telas.Digita(lTela, "txtDataAntecipacao", "10/03/2031")
+        Telas.Digita(lTela, "txtTaxaAntecipacao", "2,00")
+        Aperta(lTela.btnFiltro)
+        Aperta(lTela.btnMarcaTudo)
+        lTela.dtgDados.CurrentCell = New DataGridCell(1, 1)
+        Return lTela
+    End Function
+
+    <Fact>
+    Public Sub BaixaCartaoAlteradaGuardaAsTaxasDeAntecipacao()
+        Dim lTela As MovimentoBaixaCartao = BaixaCartaoMarcada(531, "'2031-03-02 00:00:00', 1, 1, '2031-04-01 00:00:00'", "'2031-03-05 00:00:00', 2, 2, '2031-04-16 00:00:00'")
+        Aperta(lTela.btnOk)
+        Const Antecipacao As String = "SELECT GROUP_CONCAT([Taxa da Antecipacao] || '/' || [Valor da Antecipacao], ' ') FROM Baixa_Cartao_Credito WHERE Empresa = 531"
+        Dim lAntes As String = CStr(Ambiente.Consulta(Antecipacao).Rows(0)(0))
+        Assert.Equal("1.47/3.68 2.47/6.18", lAntes)
+        ' The settlement shown again, changed with a click on a row and saved: the anticipation and the net stay.
+        Telas.Clica(lTela, "btnUltimo")
+        Telas.Clica(lTela, "btnAlterar")
+        lTela.dtgDados.CurrentCell = New DataGridCell(0, 5)
+        Aperta(lTela.btnOk)
+        Assert.Equal("Operação Concluída!: Baixa de cartão de crédito concluída com sucesso!", Telas.Mensagens.Last)
+        Assert.Equal(lAntes, CStr(Ambiente.Consulta(Antecipacao).Rows(0)(0)))
+        Dim lFinanceiro As New CadastroDLL.cMovimentoFinanceiro
+        Assert.True(lFinanceiro.LocalizarUltimoEspecial(CShort(531), "REC.CARTAO"))
+        Assert.Equal("472,64", lFinanceiro.Valor.ToString("0.00"))
+        lTela.Close()
+    End Sub
+
+    <Fact>
+    Public Sub BaixaCartaoQueNaoBaixaUmaVendaNaoLancaNada()
+        ' The second sale's key is already settled (from before), so it cannot be settled again.
+        Ambiente.Executa("INSERT INTO Baixa_Cartao_Credito (Empresa, [Data de Emissao], Periodo, [Numero do Lancamento], [Codigo do Cartao], Valor, [Data da Baixa], [Numero do Movimento do Caixa Baixa]) VALUES (532, '2031-03-05 00:00:00', 2, 2, 532, 250, '2030-01-10 00:00:00', 9)")
+        Dim lTela As MovimentoBaixaCartao = BaixaCartaoMarcada(532, "'2031-03-02 00:00:00', 1, 1, '2031-04-01 00:00:00'", "'2031-03-05 00:00:00', 2, 2, '2031-04-16 00:00:00'")
+        Aperta(lTela.btnOk)
+        lTela.Close()
+        Assert.Contains("Erro de Integridade!: Não foi possível baixar o registro de cartão.", Telas.Mensagens)
+        Assert.False(New CadastroDLL.cMovimentoFinanceiro().LocalizarUltimoEspecial(CShort(532), "REC.CARTAO"))
+        Assert.Equal(0L, Ambiente.Consulta("SELECT COUNT(*) FROM MovimentoRecebimento WHERE Empresa = 532").Rows(0)(0))
+        Assert.Equal("2|1", Ambiente.Consulta("SELECT COUNT(*) FROM Movimento_Cartao_Credito WHERE Empresa = 532").Rows(0)(0) & "|" & Ambiente.Consulta("SELECT COUNT(*) FROM Baixa_Cartao_Credito WHERE Empresa = 532").Rows(0)(0))
+    End Sub
+
+    <Fact>
+    Public Sub BaixaCartaoNovaEstornadaEstornaElaENaoAMostradaAntes()
+        Dim lTela As MovimentoBaixaCartao = BaixaCartaoMarcada(534, "'2031-03-02 00:00:00', 1, 1, '2031-04-01 00:00:00'")
+        Aperta(lTela.btnOk)
+        lTela.Close()
+        ' Opened again it shows that settlement; a new one of the same day is settled, then reversed.
+        lTela = BaixaCartaoMarcada(534, "'2031-03-05 00:00:00', 2, 2, '2031-04-16 00:00:00'")
+        Aperta(lTela.btnOk)
+        Telas.Clica(lTela, "btnExcluir")
+        lTela.Close()
+        Assert.Equal("1|2", Ambiente.Consulta("SELECT [Numero do Lancamento] FROM Baixa_Cartao_Credito WHERE Empresa = 534").Rows(0)(0) & "|" & Ambiente.Consulta("SELECT [Numero do Lancamento] FROM Movimento_Cartao_Credito WHERE Empresa = 534").Rows(0)(0))
+        Assert.Equal("1", String.Join(",", Ambiente.Consulta("SELECT [Numero do Movimento] FROM MovimentoFinanceiro WHERE Empresa = 534").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
+    End Sub
+
 End Class
