@@ -533,6 +533,8 @@ Public Class MovimentoBaixaNotaAbast
         lCodigoCliente = CShort(Val(RetiraString(2, MovimentoFinanceiro.DadosInterno)))
         lNumeroMovimento = MovimentoFinanceiro.NumeroMovimento
         lDataBaixa = MovimentoFinanceiro.Data
+        lCxDataDigitacao = MovimentoFinanceiro.DataDigitacao
+        lCxHoraDigitacao = MovimentoFinanceiro.HoraDigitacao
         lNumeroMovRec = 0
 
         cboCliente.SelectedValue = CInt(lCodigoCliente)
@@ -1144,7 +1146,7 @@ Public Class MovimentoBaixaNotaAbast
             MovimentoFinanceiro.DadosInterno = "REC.NOTA|@|" & cboCliente.SelectedValue & "|@|"
             MovimentoFinanceiro.CodigoLancamentoFinanceiro = lCxCodigoLancamentoFinanceiro
             ' A new receipt is stamped with the current time. A changed one keeps its original
-            ' typing stamp from AjustaCaixaPista and gets the alteration stamp instead.
+            ' typing stamp, read by AtualizaTelaBaixa, and gets the alteration stamp instead.
             If lOpcao = 1 Then
                 MovimentoFinanceiro.DataDigitacao = Format(Now, "dd/MM/yyyy")
                 MovimentoFinanceiro.HoraDigitacao = Format(Now, "HH:mm:ss")
