@@ -573,8 +573,8 @@ Public Class MovimentoBaixaNotaAbast
         Try
             ' lOpcao 2 means the user is changing the shown receipt. The old financial entry, the
             ' receipt entry and the paid notes are removed first, then everything below is posted
-            ' again from the screen. A failure in this block only shows a message, and posting
-            ' continues.
+            ' again from the screen. A failure in this block shows a message and stops, so
+            ' nothing is posted on top of what could not be removed.
             If lOpcao = 2 Then
                 ' The old values are audited before they are deleted.
                 GravaAuditoria(1, Me.Name, 10, "De: " & "Cliente:" & lCodigoCliente & " " & MovimentoFinanceiro.NumeroDocumento & " " & MovimentoFinanceiro.Complemento)
@@ -582,12 +582,15 @@ Public Class MovimentoBaixaNotaAbast
                     If MovimentoRecebimento.Excluir(gEmpresa, lDataBaixa, lCxPeriodo, lCodigoTipoRecebimento, lNumeroMovRec) Then
                         If Not EstornaBaixa(lDataBaixa, lCodigoCliente, lNumeroMovimento) Then
                             MessageBox.Show("Não foi possível estornar as baixas de nota de abastecimento!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                            Exit Sub
                         End If
                     Else
                         MessageBox.Show("Não foi possível excluir o registro de recebimento!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        Exit Sub
                     End If
                 Else
                     MessageBox.Show("Não foi possível excluir o registro financeiro!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
+                    Exit Sub
                 End If
             End If
 
