@@ -1504,6 +1504,12 @@ Public Class MovimentoBaixaNotaAbast
 
     Private Sub btnOk_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnOk.Click
 
+        If Not ValidaCampos() Then Exit Sub
+        If Not ValidaCamposGridDados() Then
+            MessageBox.Show("Selecione ao menos uma nota para baixar.", "Atenção!", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
         If ValidaCamposGridRecebimento() Then
 
             If MessageBox.Show("Deseja realmente baixar as notas de abastecimentos selecionadas?", "Baixa de Notas de Abastecimento!", MessageBoxButtons.YesNo, MessageBoxIcon.Question, MessageBoxDefaultButton.Button2) = DialogResult.Yes Then
