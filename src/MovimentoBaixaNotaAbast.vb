@@ -571,14 +571,14 @@ Public Class MovimentoBaixaNotaAbast
         qtdItens = dtgRecebimento.BindingContext(dtgRecebimento.DataSource, dtgRecebimento.DataMember).Count
 
         Try
-            ' lOpcao 2 means the user is changing the shown receipt. The old financial entry, the
+            ' lOpcao 2 means the user is changing the shown receipt. The old financial entries, the
             ' receipt entry and the paid notes are removed first, then everything below is posted
             ' again from the screen. A failure in this block shows a message and stops, so
             ' nothing is posted on top of what could not be removed.
             If lOpcao = 2 Then
                 ' The old values are audited before they are deleted.
                 GravaAuditoria(1, Me.Name, 10, "De: " & "Cliente:" & lCodigoCliente & " " & MovimentoFinanceiro.NumeroDocumento & " " & MovimentoFinanceiro.Complemento)
-                If MovimentoFinanceiro.Excluir(gEmpresa, lDataBaixa, lNumeroMovimento) Then
+                If ExcluiMovimentoFinanceiro(lDataBaixa) Then
                     If MovimentoRecebimento.Excluir(gEmpresa, lDataBaixa, lCxPeriodo, lCodigoTipoRecebimento, lNumeroMovRec) Then
                         If Not EstornaBaixa(lDataBaixa, lCodigoCliente, lNumeroMovimento) Then
                             MessageBox.Show("Não foi possível estornar as baixas de nota de abastecimento!", "Erro de Integridade!", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -1077,6 +1077,27 @@ Public Class MovimentoBaixaNotaAbast
 
     End Function
 
+    ''' <summary>
+    ''' Deletes the financial entries of the receipt shown. IncluiMovimentoFinanceiro posts one entry
+    ''' per payment form, numbered one after another, and the receipt entry and the paid notes keep
+    ''' the number of the last one, the one shown. The entries right before it with the same
+    ''' DadosInterno and Complemento that no receipt entry keeps are its other payment forms.
+    ''' </summary>
+    Private Function ExcluiMovimentoFinanceiro(ByVal pData As Date) As Boolean
+        Dim lAnterior As New CadastroDLL.cMovimentoFinanceiro
+        Dim lRecebimento As New CadastroDLL.cMovimentoRecebimento
+        Dim lNumero As Integer = lNumeroMovimento - 1
+
+        ExcluiMovimentoFinanceiro = MovimentoFinanceiro.Excluir(gEmpresa, pData, lNumeroMovimento)
+        Do While ExcluiMovimentoFinanceiro AndAlso lAnterior.LocalizarCodigo(gEmpresa, pData, lNumero) AndAlso
+                 lAnterior.DadosInterno = MovimentoFinanceiro.DadosInterno AndAlso lAnterior.Complemento = MovimentoFinanceiro.Complemento AndAlso
+                 Not lRecebimento.LocalizarRegistroEspecial(gEmpresa, pData, lAnterior.Periodo, lCodigoTipoRecebimento, lNumero)
+            ExcluiMovimentoFinanceiro = lAnterior.Excluir(gEmpresa, pData, lNumero)
+            lNumero = lNumero - 1
+        Loop
+
+    End Function
+
     Private Sub Inclui()
 
         grbDados.Enabled = True
@@ -1427,7 +1448,7 @@ Public Class MovimentoBaixaNotaAbast
     End Sub
 
     ''' <summary>
-    ''' The reversal runs in the order financial entry, receipt entry, paid notes, and each step
+    ''' The reversal runs in the order financial entries, receipt entry, paid notes, and each step
     ''' runs only if the one before succeeded. In cashier mode the form closes afterwards whatever
     ''' the answer.
     ''' </summary>
@@ -1442,7 +1463,7 @@ Public Class MovimentoBaixaNotaAbast
 
                 ' The date text and lDataBaixa both come from MovimentoFinanceiro.Data in
                 ' AtualizaTelaBaixa.
-                If MovimentoFinanceiro.Excluir(gEmpresa, txtDataRecebimento.Text, lNumeroMovimento) Then
+                If ExcluiMovimentoFinanceiro(txtDataRecebimento.Text) Then
                     If MovimentoRecebimento.Excluir(gEmpresa, txtDataRecebimento.Text, lCxPeriodo, lCodigoTipoRecebimento, lNumeroMovRec) Then
 
                         If EstornaBaixa(lDataBaixa, lCodigoCliente, lNumeroMovimento) Then
