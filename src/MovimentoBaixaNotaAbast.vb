@@ -1379,8 +1379,8 @@ Public Class MovimentoBaixaNotaAbast
 
     ''' <summary>
     ''' Changing a receipt only unlocks the screen. The old postings are removed and rewritten when
-    ''' OK runs LoopBaixaNotaAbastecimento with lOpcao 2. The payment grid has to be filled again,
-    ''' because AtualizaTelaBaixa does not load it.
+    ''' OK runs LoopBaixaNotaAbastecimento with lOpcao 2. The payment grid, which AtualizaTelaBaixa
+    ''' does not load, is laid out again empty here, to be filled again.
     ''' </summary>
     Private Sub btnAlterar_Click(ByVal eventSender As System.Object, ByVal eventArgs As System.EventArgs) Handles btnAlterar.Click
 
@@ -1396,6 +1396,7 @@ Public Class MovimentoBaixaNotaAbast
         btnCancelar.Visible = True
 
         grbDados.Enabled = True
+        AtualizaGridDadosRecebimento(lDataBaixa, lNumeroMovimento)
 
         dtgDados.Focus()
 
