@@ -747,4 +747,106 @@ Public Class DocumentoTelasTests
         Assert.Equal("1", String.Join(",", Ambiente.Consulta("SELECT [Numero do Movimento] FROM MovimentoFinanceiro WHERE Empresa = 534").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
     End Sub
 
+    ''' <summary>Company pEmpresa's customer pEmpresa with open notes of 100,00 (02/08/2031) and 50,00
+    ''' (05/08/2031), paid in cash (form pEmpresa) or by cheque (form pEmpresa + 1).</summary>
+    Private Shared Sub NotasDoCliente(ByVal pEmpresa As Short)
+        sgp_variaveis_globais.gEmpresa = pEmpresa
+        Call New CadastroDLL.cCliente With {.Codigo = pEmpresa, .RazaoSocial = "FROTA " & pEmpresa}.Incluir()
+        Call New CadastroDLL.cProduto With {.Codigo = pEmpresa, .Nome = "DIESEL " & pEmpresa}.Incluir()
+        Call New CadastroDLL.cTipoRecebimento With {.Codigo = pEmpresa, .Nome = "DINHEIRO " & pEmpresa}.Incluir()
+        Call New CadastroDLL.cTipoRecebimento With {.Codigo = pEmpresa + 1S, .Nome = "CHEQUE " & pEmpresa}.Incluir()
+        If Not New CadastroDLL.cLancamentoFinanceiro().LocalizarCodigo(CShort(5)) Then
+            Call New CadastroDLL.cLancamentoFinanceiro With {.Codigo = 5, .Nome = "BAIXA NOTA ABASTECIMENTO", .ContaDebito = "111020001", .ContaCredito = "112040001", .HistoricoPadrao = 7}.Incluir()
+        End If
+        For Each lNota As Object() In {New Object() {#8/2/2031#, 1, 100D}, New Object() {#8/5/2031#, 2, 50D}}
+            Call New CadastroDLL.cMovimentoNotaAbastecimento With {.Empresa = pEmpresa, .CodigoCliente = pEmpresa, .DataAbastecimento = lNota(0), .NumeroNota = lNota(1), .Ordem = 1,
+                                                                   .CodigoProduto2 = pEmpresa, .Periodo = "1", .TipoMovimento = 2, .Quantidade = 10D, .ValorTotal = lNota(2), .Origem = "ME"}.Incluir()
+        Next
+    End Sub
+
+    ''' <summary>A new receipt on 10/08/2031 of customer pCliente, whose open notes are listed (none checked).</summary>
+    Private Shared Sub Recebe(ByVal pTela As MovimentoBaixaNotaAbast, ByVal pCliente As Integer)
+        Aperta(pTela.btnNovo)
+        Escreve(pTela.txtDataRecebimento, "10/08/2031")
+        Foca(pTela.cboCliente)
+        pTela.cboCliente.SelectedValue = pCliente
+        Foca(pTela.dtgDados)
+    End Sub
+
+    ''' <summary>Checks every note listed and types pValor for payment form pForma on the receipt tab.</summary>
+    Private Shared Sub Paga(ByVal pTela As MovimentoBaixaNotaAbast, ByVal pForma As Integer, ByVal pValor As Decimal)
+        Aperta(pTela.btnMarcaTudo)
+        pTela.dtgDados.CurrentCell = New DataGridCell(1, 1)
+        pTela.TabControl1.SelectedIndex = 1
+        Application.DoEvents()
+        Dim lLinha As Integer = Enumerable.Range(0, 9999).First(Function(i) CInt(pTela.dtgRecebimento.Item(i, 0)) = pForma)
+        pTela.dtgRecebimento.Item(lLinha, 2) = pValor
+        pTela.dtgRecebimento.CurrentCell = New DataGridCell(lLinha, 0)
+    End Sub
+
+    ''' <summary>A receipt paid in cash and by cheque, changed on a new screen to cash alone: both of its
+    ''' financial entries give way to the new one, which keeps the receipt's typing stamp.</summary>
+    <Fact>
+    Public Sub BaixaNotaAbastecimentoEmDuasFormasAlteradaTrocaOsDoisLancamentos()
+        NotasDoCliente(9771)
+        Dim lTela As MovimentoBaixaNotaAbast = Ativa(Telas.Abre(Of MovimentoBaixaNotaAbast)())
+        Recebe(lTela, 9771)
+        Paga(lTela, 9771, 100D)
+        Paga(lTela, 9772, 50D)
+        Aperta(lTela.btnOk)
+        lTela.Close()
+        Dim lLinhas As Func(Of String()) = Function() Ambiente.Consulta("SELECT Valor, [Data da Digitacao], [Hora da Digitacao] FROM MovimentoFinanceiro WHERE Empresa = 9771 ORDER BY [Numero do Movimento] DESC").Rows.Cast(Of DataRow).Select(Function(r) CDec(r(0)).ToString("0.00") & "|" & r(1).ToString & "|" & r(2).ToString).ToArray()
+        Dim lAntes As String() = lLinhas()
+        Assert.Equal(2, lAntes.Length)
+        ' The screen opens on that receipt; changed, its payment grid is laid out again.
+        lTela = Ativa(Telas.Abre(Of MovimentoBaixaNotaAbast)())
+        Aperta(lTela.btnAlterar)
+        Paga(lTela, 9771, 150D)
+        Aperta(lTela.btnOk)
+        Assert.Equal("Operação Concluída!: Baixa de nota de abastecimento concluída com sucesso!", Telas.Mensagens.Last)
+        Assert.Equal({"150,00" & lAntes(0).Substring(lAntes(0).IndexOf("|"))}, lLinhas())
+        lTela.Close()
+    End Sub
+
+    ''' <summary>OK with no note checked, or with the end date cleared after the notes were listed, asks
+    ''' again and posts nothing.</summary>
+    <Fact>
+    Public Sub BaixaNotaAbastecimentoSemNotaOuSemDataNaoGrava()
+        NotasDoCliente(9773)
+        Dim lTela As MovimentoBaixaNotaAbast = Ativa(Telas.Abre(Of MovimentoBaixaNotaAbast)())
+        Recebe(lTela, 9773)
+        Aperta(lTela.btnOk)
+        Assert.Equal("Atenção!: Selecione ao menos uma nota para baixar.", Telas.Mensagens.Last)
+        Paga(lTela, 9773, 150D)
+        Escreve(lTela.txtDataFinal, "")
+        Aperta(lTela.btnOk)
+        Assert.Equal("Data Inválida!: Informe uma data final válida!", Telas.Mensagens.Last)
+        Assert.Equal(0L, Ambiente.Consulta("SELECT (SELECT COUNT(*) FROM MovimentoFinanceiro WHERE Empresa = 9773) + (SELECT COUNT(*) FROM MovimentoRecebimento WHERE Empresa = 9773)").Rows(0)(0))
+        lTela.Close()
+    End Sub
+
+    ''' <summary>A receipt changed while its financial entry cannot be deleted (held elsewhere): the
+    ''' change stops, and no new entry is posted beside the old one.</summary>
+    <Fact>
+    Public Sub BaixaNotaAbastecimentoAlteradaSemExcluirOAntigoPara()
+        NotasDoCliente(9775)
+        Dim lTela As MovimentoBaixaNotaAbast = Ativa(Telas.Abre(Of MovimentoBaixaNotaAbast)())
+        Recebe(lTela, 9775)
+        Paga(lTela, 9775, 150D)
+        Aperta(lTela.btnOk)
+        lTela.Close()
+        Ambiente.Executa("CREATE TRIGGER Retem9775 BEFORE DELETE ON MovimentoFinanceiro WHEN OLD.Empresa = 9775 BEGIN SELECT RAISE(ABORT, 'em uso'); END")
+        lTela = Ativa(Telas.Abre(Of MovimentoBaixaNotaAbast)())
+        Try
+            Aperta(lTela.btnAlterar)
+            Paga(lTela, 9775, 150D)
+            Aperta(lTela.btnOk)
+            Assert.Contains("Erro de Integridade!: Não foi possível excluir o registro financeiro!", Telas.Mensagens)
+            Assert.Equal(1L, Ambiente.Consulta("SELECT COUNT(*) FROM MovimentoFinanceiro WHERE Empresa = 9775").Rows(0)(0))
+        Finally
+            Ambiente.Executa("DROP TRIGGER Retem9775")
+            lTela.Close()
+        End Try
+    End Sub
+
 End Class
