@@ -411,8 +411,8 @@ Public Class BackupBancoDados
                 If gArqTxt.FolderExists(mPastaLocal) Then
 
                     ' Only the sgp .bak decides whether a rename is due. The CheqPosto and nuvem
-                    ' .bak files are then moved as well and must exist, or MoveFile throws and the
-                    ' remaining steps are skipped.
+                    ' .bak files are then moved as well when they exist (a failed backup of the
+                    ' previous day leaves none).
                     If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome & ".bak") Then
 
                         'Verifica se já foi feito o backup do dia
@@ -431,8 +431,8 @@ Public Class BackupBancoDados
                             ' target exists, so a second rename on the same date replaces the
                             ' earlier copy.
                             gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome & ".bak", mPastaLocal & "\" & sgp_nome & StringLocal)
-                            gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak", mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal)
-                            gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_nuvem & ".bak", mPastaLocal & "\" & sgp_nome_nuvem & StringLocal)
+                            If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak") Then gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak", mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal)
+                            If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_nuvem & ".bak") Then gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_nuvem & ".bak", mPastaLocal & "\" & sgp_nome_nuvem & StringLocal)
                             ' mFaztile also triggers copying the configuration files in Finally,
                             ' whether or not the database backups succeed.
                             mFaztile = True
@@ -523,12 +523,12 @@ Public Class BackupBancoDados
                                 x = 13
                                 mComando = "Comando:Renomear. Origem=" & mPastaLocal & "\" & sgp_nome_cheqposto & ".bak Destino=" & mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal
                                 If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal) Then gArqTxt.DeleteFile(mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal, True)
-                                gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak", mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal)
+                                If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak") Then gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_cheqposto & ".bak", mPastaLocal & "\" & sgp_nome_cheqposto & StringLocal)
 
                                 x = 14
                                 mComando = "Comando:Renomear. Origem=" & mPastaLocal & "\" & sgp_nome_nuvem & ".bak Destino=" & mPastaLocal & "\" & sgp_nome_nuvem & StringLocal
                                 If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_nuvem & StringLocal) Then gArqTxt.DeleteFile(mPastaLocal & "\" & sgp_nome_nuvem & StringLocal, True)
-                                gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_nuvem & ".bak", mPastaLocal & "\" & sgp_nome_nuvem & StringLocal)
+                                If gArqTxt.FileExists(mPastaLocal & "\" & sgp_nome_nuvem & ".bak") Then gArqTxt.MoveFile(mPastaLocal & "\" & sgp_nome_nuvem & ".bak", mPastaLocal & "\" & sgp_nome_nuvem & StringLocal)
 
                                 x = 15
                                 mFaztile = True

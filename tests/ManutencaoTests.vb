@@ -632,4 +632,23 @@ Public Class ManutencaoTests
                      End Sub)
     End Sub
 
+    <Fact>
+    Public Sub BackupSemAsCopiasDoCheqPostoEDaNuvemDoDiaAnteriorFazOsBancos()
+        Dim lCopias As String = Ambiente.Pasta & "C:\Bradeza.Net\Backup\"
+        Dim lHoje As String() = {lCopias & "sgp_data.bak", lCopias & "CheqPosto_data.bak", lCopias & "sgp_nuvem.bak"}
+        Dim lDatada As String = lCopias & "sgp_data_" & Today.AddDays(-3).ToString("dd_MM_yyyy") & ".bak"
+        ' The backup of 3 days ago made only the sgp copy.
+        Array.ForEach(lHoje, Sub(a) IO.File.Delete(a))
+        IO.File.WriteAllText(lHoje(0), "")
+        IO.File.SetLastWriteTime(lHoje(0), Today.AddDays(-3))
+        Try
+            EsperaFechar(Ativa(Abre(Of BackupBancoDados)()))
+            Assert.Contains("Cópia Concluída!: Cópia de segurança efetuada com sucesso!", Telas.Mensagens)
+            Assert.True(IO.File.Exists(lDatada))
+            Assert.All(lHoje, Sub(a) Assert.Equal(Today, IO.File.GetLastWriteTime(a).Date))
+        Finally
+            Array.ForEach(lHoje.Concat({lDatada}).ToArray(), Sub(a) IO.File.Delete(a))
+        End Try
+    End Sub
+
 End Class
