@@ -481,6 +481,11 @@ Public Class BackupBancoDados
                                         DeletaBackupAntigoCheqPosto(mPastaLocal & "\", 0)
                                         DeletaBackupAntigoNuvem(mPastaLocal & "\", 0)
                                     End If
+                                    ' The copies on the storage drive are pruned as those of the
+                                    ' backup folder are, even when a copy failed (a full drive).
+                                    DeletaBackupAntigoSgp(UnidBackup & Mid(mPastaLocal, 3) & "\", Qtd_Copia)
+                                    DeletaBackupAntigoCheqPosto(UnidBackup & Mid(mPastaLocal, 3) & "\", Qtd_Copia)
+                                    DeletaBackupAntigoNuvem(UnidBackup & Mid(mPastaLocal, 3) & "\", Qtd_Copia)
                                 End If
                             End If
                         End If

@@ -651,4 +651,29 @@ Public Class ManutencaoTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub BackupApagaAsCopiasAntigasDaUnidadeDeArmazenamento()
+        Dim lCopias As String = Ambiente.Pasta & "C:\Bradeza.Net\Backup\"
+        Dim lHoje As String() = {lCopias & "sgp_data.bak", lCopias & "CheqPosto_data.bak", lCopias & "sgp_nuvem.bak"}
+        ' On the storage drive, copies of yesterday and of 20 days ago; one day's kept.
+        Dim lOntem As String() = {"sgp_data", "CheqPosto_data", "sgp_nuvem"}.Select(Function(b) Ambiente.Pasta & "Q:\Bradeza.Net\Backup\" & b & "_a.bak").ToArray()
+        Dim lVinte As String() = lOntem.Select(Function(a) a.Replace("_a.bak", "_b.bak")).ToArray()
+        Array.ForEach(lHoje, Sub(a) IO.File.Delete(a))
+        For Each lCopia As String In lOntem.Concat(lVinte)
+            IO.File.WriteAllText(lCopia, "")
+            IO.File.SetLastWriteTime(lCopia, Today.AddDays(If(lCopia.EndsWith("_a.bak"), -1, -20)))
+        Next
+        WriteINI("BACKUP", "Unidade de Armazenamento das Copias", "Q:", gNomeArquivoINI)
+        WriteINI("BACKUP", "Quantidade de Copias", "1", gNomeArquivoINI)
+        Try
+            EsperaFechar(Ativa(Abre(Of BackupBancoDados)()))
+            Assert.All(lOntem, Sub(a) Assert.True(IO.File.Exists(a), a))
+            Assert.All(lVinte, Sub(a) Assert.False(IO.File.Exists(a), a))
+        Finally
+            WriteINI("BACKUP", "Unidade de Armazenamento das Copias", "", gNomeArquivoINI)
+            WriteINI("BACKUP", "Quantidade de Copias", "10", gNomeArquivoINI)
+            Array.ForEach(lHoje.Concat(lOntem).Concat(lVinte).ToArray(), Sub(a) IO.File.Delete(a))
+        End Try
+    End Sub
+
 End Class
