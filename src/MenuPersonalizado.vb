@@ -1574,11 +1574,11 @@ Partial Friend Class MenuPersonalizado
       MessageBox.Show("Erro na atribuição ao campo Ordem na tabela Entrada_Produto.", "Erro não Identificado!", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
     End Try
 
-    ' The source connection is closed after the copy whether the loop finished or threw.
+    ' The source connection is closed after the copy whether the loop finished or threw; the
+    ' routine returns True only when the copy finished.
     If Not ConexaoAzure.FechaConexao Then
       MessageBox.Show("Não foi possível fechar conexão com Azure Mobile.", "Erro de Conexão", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Error)
     End If
-    AtualizacaoEspecial_2014_05_29_01 = True
 FimSub:
   End Function
   ''' <summary>

@@ -289,4 +289,28 @@ Public Class InicioTests
         Ambiente.Executa("DELETE FROM EmailEnviado WHERE Empresa = 0")
     End Sub
 
+    <Fact>
+    Public Sub PassoDosPercentuaisQueFalhaNaoSeDaPorFeito()
+        Telas.Atende()
+        ChamaDrive()
+        bdSqlServer = True
+        ' A tax percentage with no name, which the step cannot read.
+        Dim lMobile As New cConexaoAzureMobile
+        Assert.True(lMobile.AbreConexao())
+        Assert.Equal(1, lMobile.ExecutaComandoSQL("INSERT INTO PercentualImposto VALUES (-1, 0, '96100001', 0, NULL, 12.5, 30.1)", 30))
+        Assert.True(lMobile.FechaConexao())
+        Assert.True(New CadastroDLL.cVersaoBancoDados With {.Versao = "9999.02", .Ordem = 1, .Descricao = "Percentuais", .StringComando = "REGISTRO ESPECIAL|@|2014_05_29_01|@|"}.Incluir())
+        Try
+            Using lMenu As New MenuPersonalizado
+                GetType(MenuPersonalizado).GetMethod("AtualizaVersaoBancoDados", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(lMenu, Nothing)
+            End Using
+            Assert.False(CBool(Ambiente.Consulta("SELECT Atualizado FROM VersaoBancoDados WHERE Versao = '9999.02'").Rows(0)(0)))
+        Finally
+            Ambiente.Executa("DELETE FROM VersaoBancoDados WHERE Versao = '9999.02'")
+            Assert.True(lMobile.AbreConexao())
+            lMobile.ExecutaComandoSQL("DELETE FROM PercentualImposto WHERE Id_PercentualImposto = -1", 30)
+            lMobile.FechaConexao()
+        End Try
+    End Sub
+
 End Class
