@@ -65,6 +65,10 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
     Dim lDataView As New DataView
     Dim lDvMovimentoCaixa As New DataView
     Dim lDvVendaProduto As New DataView
+    ''' <summary>
+    ''' The last product-only sale printed, so a new page goes on from the next one.
+    ''' </summary>
+    Dim lIndexVendaProduto As Integer
     Dim Bomba As New CadastroDLL.cBomba
     Dim Funcionario As New CadastroDLL.cFuncionario
 
@@ -508,7 +512,8 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lImprimeTotal = True
         Else
             VerificaVendaProdutoIsolado(Rel)
-            ImprimeTotal(Rel)
+            ' Product-only sales that fill the page defer the total to the next one.
+            If lLinha <= 220 Then ImprimeTotal(Rel)
         End If
     End Sub
     ''' <summary>
@@ -540,7 +545,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             ' after any product-only warnings.
             If lImprimeTotal Then
                 VerificaVendaProdutoIsolado(Rel)
-                ImprimeTotal(Rel)
+                If lLinha <= 220 Then ImprimeTotal(Rel)
             End If
             If lImprimeDados Then LoopDados(Rel)
 
@@ -710,7 +715,8 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lSQl = lSQl & " ORDER BY Data, Periodo, [Codigo do Funcionario]"
             lDvVendaProduto = Bomba.MontaDS(lSQl).Tables(0).DefaultView
             If lDvVendaProduto.Count > 0 Then
-                For iI = 0 To lDvVendaProduto.Count - 1
+                For iI = lIndexVendaProduto + 1 To lDvVendaProduto.Count - 1
+                    lIndexVendaProduto = iI
                     ' Filters the saved query result, so this depends on lDsTabela from
                     ' btnImprimir_Click, not on lDataView.
                     lDv = New DataView(lDsTabela.Tables(0))
@@ -742,6 +748,12 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                         lSubTotalQuantidade = 0
                         lSubEntrada = 0
                         lSubTotal = 0
+                        ' A full page goes on with the next sale and the total on a new page.
+                        If lLinha > 220 Then
+                            lMaisPagina = True
+                            lImprimeTotal = True
+                            Exit Sub
+                        End If
                     End If
                 Next
             End If
@@ -756,6 +768,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
         lInicioImpDados = False
         lFimImpDados = False
         lIndexDados = -1
+        lIndexVendaProduto = -1
         lContinuaDados = False
         lMaisPagina = False
         lImprimeDados = True

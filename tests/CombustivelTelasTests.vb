@@ -732,4 +732,25 @@ Public Class CombustivelTelasTests
         lTela.Close()
     End Sub
 
+    <Fact>
+    Public Sub AbastecimentoPorFuncionarioLevaAsVendasSoDeProdutosQueNaoCabemAOutraPagina()
+        Abastecimentos()
+        Executa("DELETE FROM Movimento_Lubrificante WHERE Empresa = " & Empresa)
+        ' Fourteen employees who only sold products that day: more than the page holds below the fills.
+        For lFuncionario As Integer = 20 To 33
+            Executa("INSERT INTO Movimento_Lubrificante (Empresa, Data, Periodo, [Numero da Ilha], [Tipo do Movimento], [Codigo do Tipo do SubEstoque], [Codigo do Produto2], [Codigo do Funcionario], Quantidade, [Valor Total]) VALUES (" & Empresa & ", '2024-05-10 00:00:00', 1, 1, 1, 1, 5, " & lFuncionario & ", 1, 10)")
+        Next
+        Dim lTela As Form = Abre(Of EmissaoAbastecimentoAutomacaoFuncionario)()
+        Telas.Digita(lTela, "txtDataInicial", "10/05/2024")
+        Telas.Digita(lTela, "txtDataFinal", "10/05/2024")
+        Telas.Dialogo = AddressOf Guarda
+        Telas.Clica(lTela, "btnImprimir")
+        Try
+            Assert.Equal(2, Paginas(mDocumento))
+        Finally
+            Executa("DELETE FROM Movimento_Lubrificante WHERE Empresa = " & Empresa)
+            lTela.Close()
+        End Try
+    End Sub
+
 End Class
