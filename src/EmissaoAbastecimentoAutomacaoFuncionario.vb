@@ -69,6 +69,10 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
     ''' The last product-only sale printed, so a new page goes on from the next one.
     ''' </summary>
     Dim lIndexVendaProduto As Integer
+    ''' <summary>
+    ''' The last cash row printed while a group's cash listing is cut by a full page; -1 otherwise.
+    ''' </summary>
+    Dim lIndexCaixa As Integer
     Dim Bomba As New CadastroDLL.cBomba
     Dim Funcionario As New CadastroDLL.cFuncionario
 
@@ -378,12 +382,16 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
             lSQl = lSQl & " ORDER BY MovimentoCaixaPista.Data, LancamentoPadrao.Nome, MovimentoCaixaPista.[Codigo do Lancamento Padrao]"
             lDvMovimentoCaixa = Bomba.MontaDS(lSQl).Tables(0).DefaultView
             If lDvMovimentoCaixa.Count > 0 Then
-                For iI = 0 To lDvMovimentoCaixa.Count - 1
+                For iI = lIndexCaixa + 1 To lDvMovimentoCaixa.Count - 1
+                    lIndexCaixa = iI
                     ImprimeDados(Rel, False, iI, True, True)
                     lSubEntrada = lSubEntrada + lDvMovimentoCaixa(iI)("Entrada")
                     lTotalEntrada = lTotalEntrada + lDvMovimentoCaixa(iI)("Entrada")
                     lSubTotal = lSubTotal + lDvMovimentoCaixa(iI)("Saida")
                     lTotal = lTotal + lDvMovimentoCaixa(iI)("Saida")
+                    ' A full page with rows still to list stops here; lIndexCaixa tells the caller,
+                    ' and the next page goes on from the following row.
+                    If lLinha > 220 And iI < lDvMovimentoCaixa.Count - 1 Then Exit Sub
                     ' Once the data rows are finished, sets the same flags as the end of
                     ' LoopDados, deferring the grand total to the next page.
                     If lLinha > 220 Then
@@ -393,6 +401,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                 Next
             End If
         End If
+        lIndexCaixa = -1
 
     End Sub
     ''' <summary>
@@ -419,6 +428,13 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                         ' the first employee.
                         If lSubTotal > 0 Then
                             LoopCaixa(Rel, lPeriodoImp)
+                            ' Cash rows cut by a full page: the next page lists the rest and
+                            ' then this row again.
+                            If lIndexCaixa >= 0 Then
+                                lIndexDados = iI - 1
+                                lMaisPagina = True
+                                Exit Sub
+                            End If
                             ImprimeDados(Rel, False, -1, False, False)
                             lSubTotalAbast = 0
                             lSubTotalQuantidade = 0
@@ -452,6 +468,11 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
                 If lCodigoFuncionarioImp <> lDataView(iI)("Codigo do Funcionario") Then
                     If lSubTotal > 0 Then
                         LoopCaixa(Rel, lPeriodoImp)
+                        If lIndexCaixa >= 0 Then
+                            lIndexDados = iI - 1
+                            lMaisPagina = True
+                            Exit Sub
+                        End If
                         ImprimeDados(Rel, False, -1, False, False)
                         lSubTotalAbast = 0
                         lSubTotalQuantidade = 0
@@ -503,6 +524,12 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
         ' Closes the group still open after the last data row, with its cash rows and subtotal.
         If lSubTotal > 0 Then
             LoopCaixa(Rel, lPeriodoImp)
+            ' Cut by a full page: the next page lists the rest before the subtotal.
+            If lIndexCaixa >= 0 Then
+                lImprimeDados = True
+                lMaisPagina = True
+                Exit Sub
+            End If
             ImprimeDados(Rel, False, -1, False, False)
         End If
         ' If the page is already full, the grand total is deferred to the next page through
@@ -769,6 +796,7 @@ Public Class EmissaoAbastecimentoAutomacaoFuncionario
         lFimImpDados = False
         lIndexDados = -1
         lIndexVendaProduto = -1
+        lIndexCaixa = -1
         lContinuaDados = False
         lMaisPagina = False
         lImprimeDados = True

@@ -753,4 +753,28 @@ Public Class CombustivelTelasTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub AbastecimentoPorFuncionarioLevaOsLancamentosDoCaixaQueNaoCabemAOutraPagina()
+        Abastecimentos()
+        Executa("UPDATE Funcionario SET [Codigo do Usuario] = 7 WHERE Empresa = " & Empresa)
+        Executa("DELETE FROM LancamentoPadrao WHERE Empresa = " & Empresa)
+        Executa("INSERT INTO LancamentoPadrao (Empresa, Codigo, Nome) VALUES (" & Empresa & ", 2, 'DINHEIRO'), (" & Empresa & ", 4, 'CHEQUE')")
+        ' The employee's cash entries of 48 days, two a day: more than two pages hold.
+        For lDia As Integer = 0 To 95
+            Executa("INSERT INTO MovimentoCaixaPista (Empresa, Data, [Numero do Movimento], Valor, [Codigo do Usuario], Periodo, [Codigo do Lancamento Padrao]) VALUES (" & Empresa & ", '" & New Date(2024, 5, 10).AddDays(lDia \ 2).ToString("yyyy-MM-dd") & " 00:00:00', " & lDia & ", 1, 7, 1, " & (2 + 2 * (lDia Mod 2)) & ")")
+        Next
+        Dim lTela As Form = Abre(Of EmissaoAbastecimentoAutomacaoFuncionario)()
+        Telas.Digita(lTela, "txtDataInicial", "10/05/2024")
+        Telas.Digita(lTela, "txtDataFinal", "26/06/2024")
+        Telas.Dialogo = AddressOf Guarda
+        Telas.Clica(lTela, "btnImprimir")
+        Try
+            Assert.Equal(3, Paginas(mDocumento))
+        Finally
+            Executa("DELETE FROM MovimentoCaixaPista WHERE Empresa = " & Empresa)
+            Executa("DELETE FROM LancamentoPadrao WHERE Empresa = " & Empresa)
+            lTela.Close()
+        End Try
+    End Sub
+
 End Class
