@@ -718,6 +718,8 @@ Public Class DocumentoTelasTests
         Assert.True(lFinanceiro.LocalizarUltimoEspecial(CShort(531), "REC.CARTAO"))
         Assert.Equal("472,64", lFinanceiro.Valor.ToString("0.00"))
         lTela.Close()
+        ' Its entries go: the kind lookups of FinanceiroTests walk every company.
+        Ambiente.Executa("DELETE FROM MovimentoFinanceiro WHERE Empresa = 531")
     End Sub
 
     <Fact>
@@ -745,6 +747,7 @@ Public Class DocumentoTelasTests
         lTela.Close()
         Assert.Equal("1|2", Ambiente.Consulta("SELECT [Numero do Lancamento] FROM Baixa_Cartao_Credito WHERE Empresa = 534").Rows(0)(0) & "|" & Ambiente.Consulta("SELECT [Numero do Lancamento] FROM Movimento_Cartao_Credito WHERE Empresa = 534").Rows(0)(0))
         Assert.Equal("1", String.Join(",", Ambiente.Consulta("SELECT [Numero do Movimento] FROM MovimentoFinanceiro WHERE Empresa = 534").Rows.Cast(Of DataRow).Select(Function(r) CStr(r(0)))))
+        Ambiente.Executa("DELETE FROM MovimentoFinanceiro WHERE Empresa = 534")
     End Sub
 
     ''' <summary>Company pEmpresa's customer pEmpresa with open notes of 100,00 (02/08/2031) and 50,00
@@ -806,6 +809,7 @@ Public Class DocumentoTelasTests
         Assert.Equal("Operação Concluída!: Baixa de nota de abastecimento concluída com sucesso!", Telas.Mensagens.Last)
         Assert.Equal({"150,00" & lAntes(0).Substring(lAntes(0).IndexOf("|"))}, lLinhas())
         lTela.Close()
+        Ambiente.Executa("DELETE FROM MovimentoFinanceiro WHERE Empresa = 9771")
     End Sub
 
     ''' <summary>OK with no note checked, or with the end date cleared after the notes were listed, asks
@@ -845,6 +849,7 @@ Public Class DocumentoTelasTests
             Assert.Equal(1L, Ambiente.Consulta("SELECT COUNT(*) FROM MovimentoFinanceiro WHERE Empresa = 9775").Rows(0)(0))
         Finally
             Ambiente.Executa("DROP TRIGGER Retem9775")
+            Ambiente.Executa("DELETE FROM MovimentoFinanceiro WHERE Empresa = 9775")
             lTela.Close()
         End Try
     End Sub
